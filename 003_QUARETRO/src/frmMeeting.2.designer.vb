@@ -1,0 +1,50 @@
+Partial Class frmMeeting
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents grp0 As System.Windows.Forms.GroupBox
+    Friend WithEvents lbl1 As System.Windows.Forms.Label
+    Friend WithEvents cbo1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl0 As System.Windows.Forms.Label
+    Friend WithEvents cbo0 As System.Windows.Forms.ComboBox
+    Friend WithEvents imglst As System.Windows.Forms.ImageList
+    Friend WithEvents cmd0 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents grp1 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmd3 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents cmd2 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents cmd1 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents lbl6 As System.Windows.Forms.Label
+    Friend WithEvents txt2 As System.Windows.Forms.TextBox
+    Friend WithEvents lkp0 As System.Windows.Forms.Button
+    Friend WithEvents lblOI As System.Windows.Forms.Label
+    Friend WithEvents txt1 As System.Windows.Forms.TextBox
+    Friend WithEvents lbl5 As System.Windows.Forms.Label
+    Friend WithEvents mskBlank As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents MenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents AddToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyMeetingToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents grp3 As System.Windows.Forms.GroupBox
+    Friend WithEvents lkp2 As System.Windows.Forms.Button
+    Friend WithEvents txt0 As System.Windows.Forms.TextBox
+    Friend WithEvents lbl2 As System.Windows.Forms.Label
+    Friend WithEvents lbl7 As System.Windows.Forms.Label
+    Friend WithEvents lkp1 As System.Windows.Forms.Button
+    Friend WithEvents msk0 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cbo2 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl3 As System.Windows.Forms.Label
+    Friend WithEvents cbo3 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl4 As System.Windows.Forms.Label
+    Friend WithEvents lbl8 As System.Windows.Forms.Label
+    Friend WithEvents rtf0 As System.Windows.Forms.RichTextBox
+    Friend WithEvents grp4 As System.Windows.Forms.GroupBox
+    Friend WithEvents grd1 As System.Windows.Forms.DataGridView
+    Friend WithEvents txt4 As System.Windows.Forms.TextBox
+    Friend WithEvents lbl9 As System.Windows.Forms.Label
+    Friend WithEvents lbl10 As System.Windows.Forms.Label
+    Friend WithEvents txt3 As System.Windows.Forms.TextBox
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuCut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuCopy As System.Windows.Forms.ToolStripMenuItem
+End Class

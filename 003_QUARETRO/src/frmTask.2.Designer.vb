@@ -1,0 +1,50 @@
+Partial Class frmTask
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents grp0 As System.Windows.Forms.GroupBox
+    Friend WithEvents lbl1 As System.Windows.Forms.Label
+    Friend WithEvents cbo1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl0 As System.Windows.Forms.Label
+    Friend WithEvents cbo0 As System.Windows.Forms.ComboBox
+    Friend WithEvents MenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents AddToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents grp2 As System.Windows.Forms.GroupBox
+    Friend WithEvents lkp11 As System.Windows.Forms.Button
+    Friend WithEvents lkp8 As System.Windows.Forms.Button
+    Friend WithEvents lkp10 As System.Windows.Forms.Button
+    Friend WithEvents lkp7 As System.Windows.Forms.Button
+    Friend WithEvents lkp9 As System.Windows.Forms.Button
+    Friend WithEvents lkp6 As System.Windows.Forms.Button
+    Friend WithEvents msk9 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents msk8 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents msk7 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents msk6 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents msk5 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents msk4 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents lbl25 As System.Windows.Forms.Label
+    Friend WithEvents lbl24 As System.Windows.Forms.Label
+    Friend WithEvents lbl23 As System.Windows.Forms.Label
+    Friend WithEvents txt11 As System.Windows.Forms.TextBox
+    Friend WithEvents txt9 As System.Windows.Forms.TextBox
+    Friend WithEvents txt10 As System.Windows.Forms.TextBox
+    Friend WithEvents lbl26 As System.Windows.Forms.Label
+    Friend WithEvents cbo4 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl22 As System.Windows.Forms.Label
+    Friend WithEvents lkp5 As System.Windows.Forms.Button
+    Friend WithEvents chk0 As System.Windows.Forms.CheckBox
+    Friend WithEvents lbl20 As System.Windows.Forms.Label
+    Friend WithEvents lbl21 As System.Windows.Forms.Label
+    Friend WithEvents lbl19 As System.Windows.Forms.Label
+    Friend WithEvents lbl18 As System.Windows.Forms.Label
+    Friend WithEvents lbl17 As System.Windows.Forms.Label
+    Friend WithEvents lbl16 As System.Windows.Forms.Label
+    Friend WithEvents lbl2 As System.Windows.Forms.Label
+    Friend WithEvents msk3 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents mskBlank As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txt0 As System.Windows.Forms.TextBox
+    Friend WithEvents lkp4 As System.Windows.Forms.Button
+    Friend WithEvents cbo3 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl13 As System.Windows.Forms.Label
+    Friend WithEvents lbl8 As System.Windows.Forms.Label
+End Class

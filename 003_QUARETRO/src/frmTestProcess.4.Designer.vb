@@ -1,0 +1,4 @@
+Partial Class frmTestProcess
+    Inherits System.Windows.Forms.Form
+
+End Class
