@@ -146,7 +146,7 @@ Public Class Formats
             While True
                 ' Every LF is removed and CR kept: "a" & vbCrLf & "b" gives "a" & vbCr & "b". The
                 ' class's own Right takes the tail, so a text ending in LF adds nothing more.
-                iFirstLF = InStr(iNextStart, sWhat, vbLf)
+                iFirstLF = InStr(CInt(iNextStart), sWhat, vbLf)
                 If iFirstLF Then
                     sTempString = sTempString & Mid(sWhat, iNextStart, iFirstLF - iNextStart)
                     iNextStart = iFirstLF + 1
