@@ -11,8 +11,8 @@ Public Class DBCompanyToolDA
         DB.Factory = CType(Factory, DbMainHelperDA.Providers)
         DB.ConnectionString = sConn
     End Sub
-    Public Sub ExecuteSQL(ByVal sSQL As String)
-        DB.ExecuteNonQuery(sSQL)
+    Public Sub ExecuteSQL(ByVal sSQL As String, ByVal ParamArray values() As Object)
+        DB.ExecuteNonQuery(sSQL, values)
     End Sub
     Public Function ReadData(ByVal sSQL As String) As DbDataReader
         Return DB.ExecuteReader(sSQL)
@@ -20,8 +20,8 @@ Public Class DBCompanyToolDA
     Public Function FindADORecord(ByVal sSQL As String) As DbDataReader
         Return ReadData(sSQL)
     End Function
-    Public Function ExecuteDataSet(ByVal sSQL As String) As DataSet
-        Return DB.ExecuteDataSet(sSQL)
+    Public Function ExecuteDataSet(ByVal sSQL As String, ByVal ParamArray values() As Object) As DataSet
+        Return DB.ExecuteDataSet(sSQL, values)
     End Function
     Public Function TableExists(ByVal sTable As String) As Boolean
         Try

@@ -23,6 +23,14 @@ Public Class DBTempToolDA
     Public Function ExecuteDataSet(ByVal sSQL As String) As DataSet
         Return DB.ExecuteDataSet(CommandType.Text, sSQL)
     End Function
+    Public Function TableExists(ByVal sTable As String) As Boolean
+        Try
+            DB.ExecuteDataSet(CommandType.Text, "SELECT * FROM [" & sTable & "] WHERE 1=0")
+            Return True
+        Catch
+            Return False
+        End Try
+    End Function
 
 
 End Class

@@ -248,6 +248,29 @@ Public Class DatabaseFunctionDA
         DB.ExecuteSQL(sWhatSQL)
     End Sub
     ' *****************************************************
+    ' The same two with values for the ? parameters of the text, in their order.
+    ' *****************************************************
+    Public Function ExecuteDataSet(ByVal nWhat As Integer, ByVal sWhatSQL As String, ByVal values() As Object) As DataSet
+        On Error Resume Next
+        Select Case nWhat
+            Case 0 : DB = DBMain
+            Case 1 : DB = DBCompany
+            Case 2 : DB = DBTemp
+        End Select
+
+        ExecuteDataSet = DB.ExecuteDataSet(sWhatSQL, values)
+    End Function
+    Public Sub ExecuteSQL(ByVal nWhat As Integer, ByVal sWhatSQL As String, ByVal values() As Object)
+        On Error Resume Next
+        Select Case nWhat
+            Case 0 : DB = DBMain
+            Case 1 : DB = DBCompany
+            Case 2 : DB = DBTemp
+        End Select
+
+        DB.ExecuteSQL(sWhatSQL, values)
+    End Sub
+    ' *****************************************************
     ' *****************************************************
     Public Function GetInntactUserInfo(ByVal nWhat As Integer) As String
         On Error Resume Next

@@ -3,14 +3,14 @@ Imports System.Data.Common
 Imports Microsoft.VisualBasic
 
 ''' <summary>
-''' The company database's helper. Its fields are Shared like those of DbMainHelperDA and
-''' DbTempHelperDA, but its own, so the company connection is not replaced when the main or the
-''' temporary database is opened.
+''' The company database's helper. Unlike DbMainHelperDA and DbTempHelperDA its connection belongs
+''' to the instance, so opening the main or the temporary database does not replace it, and BLLDF1
+''' can open a linked project while BLLDF keeps the current one.
 ''' </summary>
 Public Class DbCompanyHelperDA
-    Private Shared _connectionString As String
-    Private Shared oProviderFactory As DbProviderFactory
-    Private Shared Con As DbConnection
+    Private _connectionString As String
+    Private oProviderFactory As DbProviderFactory
+    Private Con As DbConnection
 
     Public Property ConnectionString() As String
         Get
@@ -35,7 +35,10 @@ Public Class DbCompanyHelperDA
         End Set
     End Property
 
-    Private Function PrepareCommand(ByVal cmdText As String) As DbCommand
+    ''' <summary>
+    ''' The command on the open connection; each value fills the next ? of the text in turn.
+    ''' </summary>
+    Private Function PrepareCommand(ByVal cmdText As String, ByVal ParamArray values() As Object) As DbCommand
         If Con.State <> ConnectionState.Open Then
             Con.ConnectionString = _connectionString
             Con.Open()
@@ -43,21 +46,26 @@ Public Class DbCompanyHelperDA
         Dim cmd As DbCommand = Con.CreateCommand()
         cmd.CommandType = CommandType.Text
         cmd.CommandText = cmdText
+        For Each value As Object In values
+            Dim parm As DbParameter = cmd.CreateParameter()
+            parm.Value = value
+            cmd.Parameters.Add(parm)
+        Next
         Return cmd
     End Function
 
-    Public Function ExecuteNonQuery(ByVal cmdText As String) As Integer
-        Return PrepareCommand(cmdText).ExecuteNonQuery()
+    Public Function ExecuteNonQuery(ByVal cmdText As String, ByVal ParamArray values() As Object) As Integer
+        Return PrepareCommand(cmdText, values).ExecuteNonQuery()
     End Function
 
     Public Function ExecuteReader(ByVal cmdText As String) As DbDataReader
         Return PrepareCommand(cmdText).ExecuteReader()
     End Function
 
-    Public Function ExecuteDataSet(ByVal cmdText As String) As DataSet
+    Public Function ExecuteDataSet(ByVal cmdText As String, ByVal ParamArray values() As Object) As DataSet
         Dim m_da As DbDataAdapter = oProviderFactory.CreateDataAdapter()
         Dim oDS As New DataSet
-        m_da.SelectCommand = PrepareCommand(cmdText)
+        m_da.SelectCommand = PrepareCommand(cmdText, values)
         m_da.Fill(oDS)
         Return oDS
     End Function

@@ -113,5 +113,13 @@ Partial Class frmCostControl
     Private bGrd As Boolean
     Private sTxtSearch As String
     Private bSearch As Boolean
+    ''' <summary>
+    ''' Message numbers of ShowMessage by name.
+    ''' </summary>
+    Private Class InnSys
+        Public Enum MessageType
+            DeleteLineConfirmation = 56
+        End Enum
+    End Class
 
 End Class

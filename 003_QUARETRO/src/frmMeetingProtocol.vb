@@ -9,6 +9,15 @@ Public Class frmMeetingProtocol
   Public sEmailErrorPro As String = String.Empty
 
   Private m_sTable As String = "Protocol"
+  ''' <summary>
+  ''' The Get4Combo codes this form asks for: a meeting type's description, a participant's
+  ''' e-mail address and a participant's name.
+  ''' </summary>
+  Private Enum Language
+    GBP = 9
+    Email = 7
+    PLP = 6
+  End Enum
 
   ''' <summary>
   ''' One handler serves all five buttons and picks the action by control name, so renaming a button

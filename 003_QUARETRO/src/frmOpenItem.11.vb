@@ -2,7 +2,6 @@ Partial Public Class frmOpenItem
     Inherits System.Windows.Forms.Form
 #Region "Lokale Variable"
 
-    Dim m_nOldSort As Short
 #End Region
 
 #Region "Control Array Save Data On Leave"

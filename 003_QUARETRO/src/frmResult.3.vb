@@ -106,11 +106,11 @@ Partial Public Class frmResult
             ' sBLMSK holds the empty mask text captured at load, so an untouched mask means no
             ' start date.
             If msk1.Text <> sBLMSK Then
-                If g_nDatabaseType = DBType.Access Then
+                If g_nDatabaseType = DatabaseType.Access Then
                     ' The backslashes keep literal slashes regardless of culture, so 15 March 2024
                     ' becomes #03/15/2024#.
                     sStartDate = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = DBType.SQL Then
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                     ' For any other database type sStartDate stays empty, as if no date were
                     ' entered.
                     sStartDate = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), g_sDateFormat) & "')"

@@ -7,6 +7,13 @@ Public Class frmTablesEdit
   Public m_sText As String
 
   Public m_sBtnNameEdit As String
+  ''' <summary>
+  ''' Err values that UpdateDataWithValidation gives a field: passed, or its value is already used.
+  ''' </summary>
+  Private Enum gErrBox
+    errOK = 0
+    errUnique = 2
+  End Enum
 
   Private Sub cmd0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd0.Click
     Me.Close()

@@ -698,6 +698,16 @@ Partial Public Class frmTask
         grp3.Enabled = True
     End Sub
 
+    Private Sub Exp0Language()
+        Try
+            ' The title comes from the language file, else the designer's, indented by 3 spaces.
+            Dim sString As String = profile.ReadProfileString(Me.Name, "Exp0", g_sFrmLngFile)
+            If sString = "" Then sString = exp0.TitleText
+            exp0.TitleText = Space(3) & sString
+        Catch ex As Exception
+        End Try
+    End Sub
+
     Private Sub rtf0_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rtf0.MouseDown
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then

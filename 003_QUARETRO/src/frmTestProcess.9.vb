@@ -186,55 +186,6 @@ Partial Public Class frmTestProcess
         End Try
     End Sub
 
-    Sub OILinkedCR()
-        Dim mDataView As DataView
-        Dim strTemp As String = String.Empty
-        Dim strData As String = String.Empty
-        Dim strEmpNum As String = String.Empty
-        Dim nCR As Integer = 0
-
-        Try
-
-            If Not IsNothing(grd.Item("CR Number", grd.CurrentRow.Index).Value) Then
-                strData = grd.Item("CR Number", grd.CurrentRow.Index).Value.ToString
-            Else
-                strData = "0"
-            End If
-
-            ' An empty cell has already become "0". Any other non-numeric text throws here, and
-            ' the Catch ends the method without a message.
-            nCR = strData
-
-            strTemp = "SELECT Result.Nr FROM Result WHERE (Result.Nr = " & nCR & ")"
-            mDataView = BLLDF.ExecuteDataTable(1, strTemp).DefaultView
-
-            ' The result screen opens only if the linked result record exists. Otherwise message
-            ' 441 is shown.
-            If mDataView.Count > 0 Then
-                frmMain.nav0.Checked = False
-                frmMain.nav2.Checked = True
-                frmMain.lblNum.Text = "3"
-                frmResult.sEmpNum = strData
-                frmResult.bBtnShowCR = True
-                frmResult.MdiParent = frmMain
-                frmResult.Dock = DockStyle.Fill
-                frmResult.sEmpNum = strData
-                frmResult.nTCode = "1"
-                ' cbo1 must be read before Me.Dispose below.
-                strEmpNum = Get100Code(Trim(cbo1.Text.ToString))
-                frmResult.sEmpTempCR = strEmpNum
-                ' The form is disposed before the result screen is shown, so nothing on it may be
-                ' used after this line.
-                Me.Dispose()
-                frmResult.Show()
-                frmResult.Activate()
-            Else
-                MsgBox(ShowMessage(441), vbExclamation, Text)
-            End If
-
-        Catch ex As Exception
-        End Try
-    End Sub
     Private Sub GrdRowChange()
         Dim I As Integer = 0
         Try

@@ -15,7 +15,7 @@ Public Class frmUserLogIn
         sName = Trim(txt0.Text)
         ' The typed password goes through GetPassChars before it is compared with the stored
         ' value, which is read unchanged.
-        sPass = GetPassChars(txt1.Text, True)
+        sPass = F.GetPassChars(txt1.Text, True)
         ' Only this exact name is checked against the CTF table, with its password in the Text
         ' column; every other name is looked up in MLB002.
         If (sName = "Supervisor") Then

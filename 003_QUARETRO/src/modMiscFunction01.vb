@@ -961,7 +961,7 @@ Module modMiscFunction01
         SaveCTF = BLLDF.AddData(1, arrField, "CTF")
 
     End Function
-    Public Function GetCTF(ByVal sWhatCode As String, ByVal sWhatDefault As String) As String
+    Public Function GetCTF(ByVal sWhatCode As String, Optional ByVal sWhatDefault As String = "") As String
         Dim sSql As String
         Dim DataView1 As DataView
 

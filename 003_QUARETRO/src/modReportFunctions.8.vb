@@ -87,7 +87,7 @@ Partial Module modReportFunctions
 
                 ' Formula text must be a quoted string, hence the double quotes (character 34)
                 ' around it. An empty value leaves the formula's design-time text in place.
-                If sVal.Length > 0 Then oField.Text = CChar(34) & sVal & CChar(34)
+                If sVal.Length > 0 Then oField.Text = Chr(34) & sVal & Chr(34)
 
             Next
 
@@ -127,7 +127,7 @@ Partial Module modReportFunctions
 
                     End Select
 
-                    If sVal.Length > 0 Then oField.Text = CChar(34) & sVal & CChar(34)
+                    If sVal.Length > 0 Then oField.Text = Chr(34) & sVal & Chr(34)
 
                 ElseIf Left(sText, 2) = "Co" Then 'fill company information
                     SendValues(oField)
@@ -239,7 +239,7 @@ Partial Module modReportFunctions
 
                 ' Empty text keeps the design-time formula. Non-empty text is quoted so Crystal
                 ' reads it as a string.
-                If sVal.Length > 0 Then oField.Text = CChar(34) & sVal & CChar(34)
+                If sVal.Length > 0 Then oField.Text = Chr(34) & sVal & Chr(34)
 
             Next
 
@@ -277,7 +277,7 @@ Partial Module modReportFunctions
 
                     End Select
 
-                    If sVal.Length > 0 Then oField.Text = CChar(34) & sVal & CChar(34)
+                    If sVal.Length > 0 Then oField.Text = Chr(34) & sVal & Chr(34)
 
                 ElseIf Left(sText, 2) = "Co" Then 'fill company information
                     SendValues(oField)

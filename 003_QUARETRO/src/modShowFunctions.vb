@@ -240,7 +240,7 @@ Module modShowFunctions
     ''' Fills a combo with "Description + Space(100) + Nr" items, and employees as "LastName
     ''' FirstName" plus Nr. bflag matters only for employees and hides inactive ones.
     ''' </summary>
-    Public Sub ShowCombo(ByVal cboWhat As ComboBox, ByVal nTable As Short, ByVal bflag As Boolean, ByVal sForm As String)
+    Public Sub ShowCombo(ByVal cboWhat As ComboBox, ByVal nTable As Short, Optional ByVal bflag As Boolean = True, Optional ByVal sForm As String = "")
         Dim i As Short
         Dim rsSearch As DataView
         Dim sSQL As String
@@ -324,7 +324,7 @@ Module modShowFunctions
     ''' items carry the Space(100) code; the others hold plain text, for which Get100Code returns
     ''' "".
     ''' </summary>
-    Public Sub ShowCheckCombo(ByVal cboWhat As ComboBox, ByVal nTable As Short, ByVal bflag As Boolean, ByVal sForm As String)
+    Public Sub ShowCheckCombo(ByVal cboWhat As ComboBox, ByVal nTable As Short, ByVal bflag As Boolean, Optional ByVal sForm As String = "")
         Dim i As Short
         Dim rsSearch As DataView
         Dim sSQL As String
