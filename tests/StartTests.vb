@@ -1,0 +1,20 @@
+Imports QUARETRO
+Imports Xunit
+
+Public Class StartTests
+    Inherits ProgramTest
+
+    <Fact>
+    Public Sub ANewProjectGetsItsTablesAndTheSeededGroups()
+        Dim sFile As String = NewProject()
+        Assert.True(IO.File.Exists(sFile))
+        Assert.Equal("Project1.mdb", g_sCompanyName)
+        For Each sTable As String In {"Meeting", "Open Item", "Result", "Task", "TestProcess", "CostControl", "Employees", "MDetails"}
+            Assert.True(BLLDF.TableExists(1, sTable), sTable)
+        Next
+        For Each sTable As String In {"MainMeeting", "MainOI", "MainResult", "MainTask", "MainTestProcess", "MainCostControl"}
+            Assert.True(Rows("SELECT * FROM [" & sTable & "]").Rows.Count > 0, sTable)
+        Next
+        Assert.True(MainForm().tViewMeet.Nodes.Count > 0)
+    End Sub
+End Class
