@@ -51,5 +51,9 @@ End Module
 Public MustInherit Class ProgramTest
     Protected Sub New()
         SetUp()
+        ' A docked window that an earlier test left open would stand in the way of frmMain's handlers.
+        For Each c As System.Windows.Forms.Form In MainForm().MdiChildren
+            c.Dispose()
+        Next
     End Sub
 End Class

@@ -8,7 +8,7 @@ Public Class StartTests
     Public Sub ANewProjectGetsItsTablesAndTheSeededGroups()
         Dim sFile As String = NewProject()
         Assert.True(IO.File.Exists(sFile))
-        Assert.Equal("Project1.mdb", g_sCompanyName)
+        Assert.Equal(sFile.Substring(sFile.LastIndexOf("\"c) + 1), g_sCompanyName)
         For Each sTable As String In {"Meeting", "Open Item", "Result", "Task", "TestProcess", "CostControl", "Employees", "MDetails"}
             Assert.True(BLLDF.TableExists(1, sTable), sTable)
         Next

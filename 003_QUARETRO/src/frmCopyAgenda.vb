@@ -379,10 +379,10 @@ Public Class frmCopyAgenda
                                 ' system node is a root node.
                                 nTempNode = tv.Nodes(tmpNodes(0).Index).Nodes.Add(sCode, sCode)
                             Case 1
-                                sCodeDesc = ReturnFilter1(nSystem, m_sTable)
+                                sCodeDesc = ReturnFilter1(nSystem, m_sTableMD)
                                 NC = tv.Nodes
                                 tmpnodessg = NC.Find(sCodeDesc, True)
-                                sCodeDesc = ReturnFilter1(sNodeG, m_sTable)
+                                sCodeDesc = ReturnFilter1(sNodeG, m_sTableMD)
                                 If sCodeDesc.Length <> 0 Then
                                     NC = tv.Nodes
                                     tmpNodeG = NC.Find(sCodeDesc, True)
@@ -391,12 +391,12 @@ Public Class frmCopyAgenda
                                     nTempNode = tv.Nodes(tmpnodessg(0).Index).Nodes(tmpNodeG(0).Index).Nodes.Add(sCode, sCode)
                                 End If
                             Case 2
-                                sCodeDesc = ReturnFilter1(nSystem, m_sTable)
+                                sCodeDesc = ReturnFilter1(nSystem, m_sTableMD)
                                 NC = tv.Nodes
                                 tmpnodessg = NC.Find(sCodeDesc, True)
-                                sCodeDesc = ReturnFilter1(sSG, m_sTable)
+                                sCodeDesc = ReturnFilter1(sSG, m_sTableMD)
                                 If sCodeDesc.Length <= 0 Then
-                                    sCodeDesc = ReturnFilter1(sNodeG, m_sTable)
+                                    sCodeDesc = ReturnFilter1(sNodeG, m_sTableMD)
                                     NC = tv.Nodes
                                     tmpNodeG = NC.Find(sCodeDesc, True)
                                     nNodeG = CShort(tmpNodeG(0).Index)
@@ -411,7 +411,7 @@ Public Class frmCopyAgenda
                                         tmpNodeG = NC.Find(sCodeDesc, True)
                                         nNodeSG = CShort(tmpNodeG(0).Index)
 
-                                        sCodeDesc = ReturnFilter1(sNodeG, m_sTable)
+                                        sCodeDesc = ReturnFilter1(sNodeG, m_sTableMD)
                                         tmpNodeG = NC.Find(sCodeDesc, True)
                                         nNodeG = CShort(tmpNodeG(0).Index)
 
@@ -419,18 +419,18 @@ Public Class frmCopyAgenda
                                     End If
                                 End If
                             Case 3
-                                sCodeDesc = ReturnFilter1(nSystem, m_sTable)
+                                sCodeDesc = ReturnFilter1(nSystem, m_sTableMD)
                                 NC = tv.Nodes
                                 tmpnodessg = NC.Find(sCodeDesc, True)
-                                sCodeDesc = ReturnFilter1(sNodeE, m_sTable)
+                                sCodeDesc = ReturnFilter1(sNodeE, m_sTableMD)
                                 If sCodeDesc.Length <= 0 Then
-                                    sCodeDesc = ReturnFilter1(sSG, m_sTable)
+                                    sCodeDesc = ReturnFilter1(sSG, m_sTableMD)
                                     If sCodeDesc.Length <> 0 Then
                                         NC = tv.Nodes
                                         tmpNodeG = NC.Find(sCodeDesc, True)
                                         nNodeSG = CShort(tmpNodeG(0).Index)
 
-                                        sCodeDesc = ReturnFilter1(sNodeG, m_sTable)
+                                        sCodeDesc = ReturnFilter1(sNodeG, m_sTableMD)
                                         tmpNodeG = NC.Find(sCodeDesc, True)
                                         nNodeG = CShort(tmpNodeG(0).Index)
 
@@ -441,7 +441,7 @@ Public Class frmCopyAgenda
                                     End If
                                 End If
                                 If sCodeDesc.Length <= 0 Then
-                                    sCodeDesc = ReturnFilter1(sNodeG, m_sTable)
+                                    sCodeDesc = ReturnFilter1(sNodeG, m_sTableMD)
                                     NC = tv.Nodes
                                     tmpNodeG = NC.Find(sCodeDesc, True)
                                     nNodeG = CShort(tmpNodeG(0).Index)
@@ -457,11 +457,11 @@ Public Class frmCopyAgenda
                                             tmpNodeG = NC.Find(sCodeDesc, True)
                                             nNodeE = CShort(tmpNodeG(0).Index)
 
-                                            sCodeDesc = ReturnFilter1(sNodeG, m_sTable)
+                                            sCodeDesc = ReturnFilter1(sNodeG, m_sTableMD)
                                             tmpNodeG = NC.Find(sCodeDesc, True)
                                             nNodeG = CShort(tmpNodeG(0).Index)
 
-                                            sCodeDesc = ReturnFilter1(sSG, m_sTable)
+                                            sCodeDesc = ReturnFilter1(sSG, m_sTableMD)
                                             tmpNodeG = NC.Find(sCodeDesc, True)
                                             nNodeSG = CShort(tmpNodeG(0).Index)
 
@@ -622,8 +622,8 @@ Public Class frmCopyAgenda
                     j = j + 1
                     ReDim Preserve arrField(j)
                     arrField(j).Name = "PTime"
-                    ' The # delimiters mark a date literal in the SQL text.
-                    arrField(j).Value = "#" & F.CheckForQuote(Trim(drv("PTime").ToString)) & "#"
+                    ' The # delimiters mark a date literal in the SQL text; an empty PTime is Null.
+                    If IsDate(drv("PTime")) Then arrField(j).Value = "#" & F.CheckForQuote(Trim(drv("PTime").ToString)) & "#" Else arrField(j).Value = "Null"
                     arrField(j).Validate = False
                     arrField(j).bNum = False
                     arrField(j).Label = Nothing
@@ -641,7 +641,7 @@ Public Class frmCopyAgenda
                     j = j + 1
                     ReDim Preserve arrField(j)
                     arrField(j).Name = "TNote"
-                    arrField(j).Value = "'" & F.CheckForQuote(Trim(drv("PNote").ToString)) & "'"
+                    arrField(j).Value = "'" & F.CheckForQuote(Trim(drv("TNote").ToString)) & "'"
                     arrField(j).Validate = False
                     arrField(j).bNum = False
                     arrField(j).Label = Nothing
@@ -659,11 +659,10 @@ Public Class frmCopyAgenda
                     j = j + 1
                     ReDim Preserve arrField(j)
                     arrField(j).Name = "TDueDate"
-                    ' DateTime.Parse throws on an empty or unreadable TDueDate. The Catch then
-                    ' ends the whole copy, so rows already sent stay written and later rows are
-                    ' skipped. The escaped slashes keep "/" literal whatever the culture's date
-                    ' separator is.
-                    sDate = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(drv("TDueDate").ToString)))), "MM\/dd\/yyyy") & "#"
+                    ' An empty TDueDate is copied as Null. The escaped slashes keep "/" literal
+                    ' whatever the culture's date separator is.
+                    sDate = ""
+                    If IsDate(drv("TDueDate")) Then sDate = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(drv("TDueDate").ToString)))), "MM\/dd\/yyyy") & "#"
                     If sDate.Length > 0 Then
                         arrField(j).Value = sDate
                     Else
@@ -692,14 +691,14 @@ Public Class frmCopyAgenda
                     arrField(j).Label = Nothing
                     arrField(j).Textbox = Nothing
 
-                    ' One where entry per row, naming the target meeting from m_nNrCopyA rather
-                    ' than the source meeting nNr.
-                    j = 0
-                    ReDim Preserve arrWhere(j)
-                    arrWhere(j).Name = "MDetails"
-                    arrWhere(j).Value = " = " & m_nNrCopyA & ""
+                    ' Each row is added to the target meeting m_nNrCopyA rather than the source
+                    ' meeting nNr.
+                    j = j + 1
+                    ReDim Preserve arrField(j)
+                    arrField(j).Name = "Meeting"
+                    arrField(j).Value = m_nNrCopyA
 
-                    BLLDF.updateData(1, arrField, "MDetails", arrWhere)
+                    BLLDF.AddData(1, arrField, "MDetails")
 
                 Next
             End If

@@ -52,8 +52,8 @@ Partial Public Class frmCostControl
                         'format and cell indent
                         .DefaultCellStyle.Format = arrGrdCol(nI).ColumnFormat
                         .DefaultCellStyle.Alignment = arrGrdCol(nI).ColumnAlignment
-                        'column width
-                        .Width = arrGrdCol(nI).ColumnWidth
+                        'column width (.NET raises 0 to MinimumWidth, Mono refuses it)
+                        .Width = Math.Max(arrGrdCol(nI).ColumnWidth, .MinimumWidth)
                     End With
                     grd.Columns.Add(c)
                     ' Column 0 holds Nr, the row key read by the mouse and selection handlers, so
@@ -148,7 +148,7 @@ Partial Public Class frmCostControl
 
         n += 1
         ReDim Preserve arrGrdCol(n)
-        arrGrdCol(n).ColumnName = "Fixed cost"
+        arrGrdCol(n).ColumnName = "Fixed Cost"
         arrGrdCol(n).ColumnDatafield = "FixedCost"
         arrGrdCol(n).ColumnWidth = 70
         arrGrdCol(n).ColumnAlignment = DataGridViewContentAlignment.MiddleRight

@@ -295,6 +295,9 @@ Partial Public Class frmCostControl
             sSql = CreateSQL(bLock)
             dvDaten = BLLDF.ExecuteDataTable(1, sSql).DefaultView
 
+            ' Mono raises CellValueChanged for the cells of each row added with its values (.NET with
+            ' row -1, which the handler passes over); bCbo makes the handler leave them alone.
+            bCbo = True
             If dvDaten.Count Then
                 For i = 0 To dvDaten.Count - 1
                     With dvDaten(i)
@@ -367,6 +370,7 @@ Partial Public Class frmCostControl
             End If
         Catch ex As Exception
         Finally
+            bCbo = False
         End Try
     End Sub
 

@@ -75,6 +75,15 @@ Partial Public Class frmCostControl
                     End If
                 End If
             End If
+            ' Quick search (txtSearch1): lines whose employee's last or first name, or whose
+            ' performance type, begins with the search text. -1 keeps an empty list valid.
+            If bSearch AndAlso sTxtSearch.Length > 0 Then
+                Dim dtEmp As DataTable = BLLDF.ExecuteDataTable(1, "SELECT Nr FROM Employees WHERE LastName LIKE ? OR FirstName LIKE ?", sTxtSearch & "%", sTxtSearch & "%")
+                Dim dtType As DataTable = BLLDF.ExecuteDataTable(1, "SELECT Nr FROM PerformanceTypeS WHERE Description LIKE ?", sTxtSearch & "%")
+                sSQL &= If(bWhere, "AND ", "WHERE ") & "(([" & m_sTable & "].Employee IN (-1" & String.Concat(dtEmp.Rows.Cast(Of DataRow).Select(Function(r) "," & r("Nr").ToString)) & ")) "
+                sSQL &= "OR ([" & m_sTable & "].PerformanceType IN (-1" & String.Concat(dtType.Rows.Cast(Of DataRow).Select(Function(r) "," & r("Nr").ToString)) & "))) "
+                bWhere = True
+            End If
             'PerformanceTypes
             If Trim(cbo7.Text.ToString) <> "" And cbo7.SelectedIndex <> 0 Then
                 strTemp = Get100Code(Trim(cbo7.Text.ToString))
@@ -98,6 +107,13 @@ Partial Public Class frmCostControl
         Return sSQL
     End Function
 
+    ''' <summary>
+    ''' Mono raises CellValueChanged for every write to a cell, .NET only for a write that changes its
+    ''' value, and this handler writes the cells it reacts to; the value last handled for each cell
+    ''' stands in for the one before, so that such a write ends as it does in .NET.
+    ''' </summary>
+    Private cellValues As New Dictionary(Of DataGridViewCell, String)
+
     Private Sub grd_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grd.CellValueChanged
         Dim sTotal As Double ' Rate/hr * Effort in hrs
         Dim sISVal As Double
@@ -106,6 +122,11 @@ Partial Public Class frmCostControl
         Dim sNu1 As String = String.Empty
         Dim sText As String = String.Empty
         Try
+            If e.RowIndex >= 0 Then
+                Dim cell As DataGridViewCell = grd(e.ColumnIndex, e.RowIndex)
+                If cellValues.ContainsKey(cell) AndAlso cellValues(cell) = CStr(cell.Value) Then Exit Sub
+                cellValues(cell) = CStr(cell.Value)
+            End If
             bSaved = True
             bChanged = True
             nIndex = e.RowIndex
@@ -256,16 +277,18 @@ Partial Public Class frmCostControl
                     nRate = 0
                 End If
             End If
-            ' Total = rate * hours + fixed cost, e.g. 50 * 8 + 100 = 500. Any mix of zeros not
-            ' matched below leaves the total at 0.
+            ' Total = rate * hours + fixed cost, e.g. 50 * 8 + 100 = 500; a missing rate or
+            ' hours leaves the fixed cost, and all three missing give 0.
             If nTemp <> 0 And nHours <> 0 And nRate <> 0 Then
                 nTotal = (nTemp * nHours) + nRate
             ElseIf nTemp = 0 And nHours <> 0 And nRate <> 0 Then
-                nTotal = 0 + nHours + nRate
+                nTotal = 0 * nHours + nRate
             ElseIf nTemp <> 0 And nHours = 0 And nRate <> 0 Then
-                nTotal = 0 + nTemp + nRate
+                nTotal = nTemp * 0 + nRate
             ElseIf nTemp <> 0 And nHours <> 0 And nRate = 0 Then
                 nTotal = (nTemp * nHours) + 0
+            ElseIf nRate <> 0 Then
+                nTotal = nRate
             End If
         Catch ex As Exception
 

@@ -123,7 +123,7 @@ End Sub
         ' A change to blank text also enables Create, so Save_Click checks for blanks again.
         cmd1.Enabled = True
     End Sub
-    Private Sub chk0_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chk0_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk0.CheckedChanged
         txt0.Text = ""
         txt1.Text = ""
     End Sub

@@ -199,7 +199,8 @@ Public Class frmDocument
                         .HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                         .DefaultCellStyle.Format = arrGrdCol(nCount).ColumnFormat
                         .DefaultCellStyle.Alignment = arrGrdCol(nCount).ColumnAlignment
-                        .Width = arrGrdCol(nCount).ColumnWidth
+                        ' A width under MinimumWidth (the hidden 0-width columns) is taken as MinimumWidth.
+                        .Width = Math.Max(arrGrdCol(nCount).ColumnWidth, .MinimumWidth)
                     End With
 
                     grd.Columns.Add(gTxt)

@@ -51,7 +51,7 @@ Public Class frmDocuments01
             For Each SubDir In System.IO.Directory.GetDirectories(FolderPath)
                 ' The node text is only the last path segment. The full path is kept in Tag, and
                 ' AfterSelect and BeforeExpand read it from there.
-                Dim ObjSubNode As TreeNode = TNode.Nodes.Add(SubDir.Substring(SubDir.LastIndexOf("\"c) + 1))
+                Dim ObjSubNode As TreeNode = TNode.Nodes.Add(IO.Path.GetFileName(SubDir))
                 ObjSubNode.Tag = SubDir
                 ' This placeholder child makes the node show an expand sign before its subfolders
                 ' are read. It is replaced on the first expand or select, so an empty folder keeps
@@ -96,7 +96,7 @@ Public Class frmDocuments01
                     Me.AddImages(Fname)
                     ' The first argument is the shown name. The second is the image key, the full
                     ' path used by AddImages.
-                    lst0.Items.Add(Fname.Substring(Fname.LastIndexOf("\"c) + 1), Fname.ToString)
+                    lst0.Items.Add(IO.Path.GetFileName(Fname), Fname.ToString)
                     ' These sub-items fill the type and date columns that TreeLoad creates, in
                     ' that order.
                     lst0.Items(i).SubItems.Add(ExtStr.ToString & " File")

@@ -208,6 +208,7 @@ Public Class frmEmployee
             ' Grid Anzeige  ===========================================================
             If Me.grd.Columns.Count > 0 Then Me.grd.Columns.Clear()
             If Me.grd.Rows.Count > 0 Then Me.grd.Rows.Clear()
+            If Me.grd1.Columns.Count > 0 Then Me.grd1.Columns.Clear()
 
             ' =======================================================================
             ' Spaltennamen einlesen in das Array

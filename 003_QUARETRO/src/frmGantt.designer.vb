@@ -325,7 +325,7 @@ Partial Class frmGantt
         Me.ShowIcon = False
         Me.ShowInTaskbar = False
         Me.Text = "Gantt"
-        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        'Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.Panel1.ResumeLayout(False)
         Me.SplitContainer1.Panel1.ResumeLayout(False)
         Me.SplitContainer1.Panel2.ResumeLayout(False)

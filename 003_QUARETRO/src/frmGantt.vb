@@ -15,7 +15,7 @@ Public Class frmGantt
     Private bColExist As Boolean
 
     ''' <summary>
-    ''' Chart row last clicked; BeforeDelete reads grd2 at this index.
+    ''' Chart row last clicked.
     ''' </summary>
     Private nRowIndex As Integer
     ''' <summary>
@@ -384,8 +384,8 @@ Public Class frmGantt
     End Sub
 
     ''' <summary>
-    ''' Nr is read from grd2 at nRowIndex, the row last clicked in the chart or the data grid. This
-    ''' relies on grd2 and the chart sharing one row order. An Nr of 0 deletes nothing from the
+    ''' Nr is read from the selected chart task: grd2 keeps the query's order, which differs from the
+    ''' chart's once a task is moved or added. An Nr of 0 deletes nothing from the
     ''' table, and the chart deletion still goes ahead. Cancel keeps the task in the chart when the
     ''' user declines here or in DeleteData, which asks a second time.
     ''' </summary>
@@ -393,7 +393,7 @@ Public Class frmGantt
         Try
             Dim nRows As Integer
             If MessageBox.Show(Me, ShowMessage(56) & " " & Gantt1.SelectedItems.Count.ToString & ShowMessage(1356), ShowMessage(1357), MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                nRows = grd2.Item("Nr", nRowIndex).Value
+                nRows = Val(CType(Gantt1.SelectedItems(0), KS.Gantt.TaskItem).GetProperty("Nr"))
                 If nRows > 0 Then
                     If DeleteData(nRows) = False Then
                         e.Cancel = True
@@ -583,19 +583,17 @@ Public Class frmGantt
             ' Save to original name.mpp
             sPreInfo = lbl.Text
             ' With an imported file in lbl, that file is deleted and replaced by a copy of
-            ' sSaveFile. Without one, Kill is called on sSaveFile, and the copy below runs only if
-            ' that file still exists afterwards.
+            ' sSaveFile. Without one, sSaveFile is the saved project and stays.
             If sPreInfo.Length = 0 Then
                 sPreInfo = sSaveFile
-                Kill(sSaveFile)
             End If
-            If sSaveFile <> "" And System.IO.File.Exists(sSaveFile) Then
+            If sPreInfo <> sSaveFile And System.IO.File.Exists(sSaveFile) Then
                 If System.IO.File.Exists(sPreInfo) Then System.IO.File.Delete(sPreInfo)
                 System.IO.File.Copy(sSaveFile, sPreInfo)
             End If
             bChanged = False
 
-            MsgBox(1358, MsgBoxStyle.Information, 1356)
+            MsgBox(ShowMessage(1358), MsgBoxStyle.Information, ShowMessage(1356))
 
         Catch ex As Exception
         Finally
@@ -631,7 +629,6 @@ Public Class frmGantt
             If Gantt1.Tasks.Count > 0 Then
                 Gantt1.Tasks.Clear()
                 'Unload task gantt
-                bLoading = False
             End If
             If grd.Rows.Count > 0 Then grd.Rows.Clear()
             Gantt1.ShowIcons = False
@@ -733,6 +730,8 @@ Public Class frmGantt
                 For i = 0 To dtData.Count - 1
                     dr1 = dtData(i)
                     nNr = dr1.Item("Nr")
+                    ' A predecessor that matches no row (none, or filtered out) links to nothing.
+                    sPercent = String.Empty
                     ' Predecessor holds comma-separated table Nr values compared as exact text.
                     ' For "5,9" on task Nr 12, the keys of rows 5 and 9 go into row 12's column 2
                     ' as "key5;;key9", with no separator after the last one. An entry such as " 9"
@@ -815,8 +814,8 @@ Public Class frmGantt
                 End If
             End If
 
-            ' The AfterAutoMoveItems handler saves only while bLoading and bAdd are both False.
-            ' After the Tasks.Clear above, bLoading is already False at this point.
+            ' The AfterAutoMoveItems handler saves only while bLoading and bAdd are both False, so
+            ' a reload (a filter change) writes nothing to the table.
             Gantt1.AutoMoveItems()
             Gantt1.ZoomToFit()
             Gantt1.ResumeItemLayout()
@@ -935,7 +934,8 @@ Public Class frmGantt
                     arrField(nField).Name = "Predecessor"
 
                     ' Column 2 holds predecessor keys joined by ";;". Each key is mapped to a
-                    ' table Nr through ReturnNR. Empty text stores 0.
+                    ' table Nr through ReturnNR, and the Nr values are stored comma-separated, as
+                    ' LoadToGantt reads them. Empty text stores 0.
                     If Not Information.IsNothing(grd.Item(2, i).Value) Then
                         sPreInfo = Trim(grd.Item(2, i).Value.ToString)
                         If sPreInfo <> "" Then
@@ -950,7 +950,7 @@ Public Class frmGantt
                                     If nNr > 0 Then
                                         nRefNr = ReturnNR(CShort(nNr))
                                         If sPreInfo1.Length > 0 Then
-                                            sPreInfo1 = sPreInfo1 & ";;" & nRefNr.ToString
+                                            sPreInfo1 = sPreInfo1 & "," & nRefNr.ToString
                                         Else
                                             sPreInfo1 = nRefNr.ToString
                                         End If
@@ -961,9 +961,7 @@ Public Class frmGantt
                             sPreInfo1 = "0"
                         End If
                     End If
-                    ' Val keeps only the leading number of the joined text: "12;;15" is stored as
-                    ' 12, and an empty string as 0.
-                    arrField(nField).Value = Val(Trim(sPreInfo1))
+                    arrField(nField).Value = "'" & Trim(sPreInfo1) & "'"
                     arrField(nField).Validate = False
                     arrField(nField).bNum = False
                     arrField(nField).Label = Nothing
@@ -1120,7 +1118,7 @@ Public Class frmGantt
                                     ' the row as existing. nNewNr is the value UpodateGantt1_Nr
                                     ' stamps on the chart task.
                                     grd.Item(6, i).Value = iValue
-
+                                    Gantt1.Tasks.Item(grd.Item(0, i).Value.ToString).SetProperty("Nr", iValue.ToString)
 
                                 End If
                             End If
@@ -1191,7 +1189,7 @@ Public Class frmGantt
                                 nNewNr = iValue
 
                                 grd.Item(6, i).Value = iValue
-
+                                Gantt1.Tasks.Item(grd.Item(0, i).Value.ToString).SetProperty("Nr", iValue.ToString)
 
                             End If
                         End If
@@ -1514,8 +1512,8 @@ Public Class frmGantt
     End Sub
 
     ''' <summary>
-    ''' Returns column 6 of the first grd row whose column 1 equals nNr. With grd in the
-    ''' SaveGrdUpdate layout, column 6 is the table Nr stored on the task. An empty grd gives 0.
+    ''' Returns column 6 of the first grd row whose column 0, the Gantt key, equals nNr. With grd in
+    ''' the SaveGrdUpdate layout, column 6 is the table Nr stored on the task. An empty grd gives 0.
     ''' </summary>
     Public Function ReturnNR(ByVal nNr As Short) As Integer 'to return Nr from a gantt row index 
         Dim i As Short
@@ -1523,7 +1521,7 @@ Public Class frmGantt
 
         Try
             For i = 0 To grd.RowCount - 1
-                nRefNr = grd.Item(1, i).Value
+                nRefNr = grd.Item(0, i).Value
                 If nRefNr = nNr Then
                     nRefNr = grd.Item(6, i).Value
                     Exit For
@@ -1831,7 +1829,7 @@ Public Class frmGantt
 
     ''' <summary>
     ''' Rebuilds grd in the nine-column layout Save2Table reads by position. Changing the order here
-    ''' means changing the indexes there. Column 2 is left empty.
+    ''' means changing the indexes there. Column 2 holds the predecessor keys, each followed by ";;".
     ''' </summary>
     Private Sub SaveGrdUpdate()
         Dim item As KS.Gantt.TaskItem
@@ -1840,7 +1838,11 @@ Public Class frmGantt
             If grd.RowCount > 0 Then grd.Rows.Clear()
 
             For Each item In Gantt1.Tasks
-                Dim sArray() As String = {item.Key.ToString, item.Dependencies.ToString, "", item.Text, CStr(item.PercentDone), CStr(item.Status), CStr(item.GetProperty("Nr")), CStr(item.StartDate), CStr(item.EndDate)}
+                Dim sPre As String = String.Empty
+                For Each itemRelation As KS.Gantt.TaskRelation In item.Dependencies
+                    sPre = sPre & itemRelation.Task.Key & ";;"
+                Next
+                Dim sArray() As String = {item.Key.ToString, item.Dependencies.ToString, sPre, item.Text, CStr(item.PercentDone), CStr(item.Status), CStr(item.GetProperty("Nr")), CStr(item.StartDate), CStr(item.EndDate)}
                 grd.Rows.Add(sArray)
             Next
 

@@ -8,4 +8,5 @@ Partial Class frmMain
     Friend WithEvents cmd14 As System.Windows.Forms.ToolStripButton
     Friend WithEvents cmd21 As System.Windows.Forms.ToolStripButton
     Friend WithEvents CopyMeeting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyAgendaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class

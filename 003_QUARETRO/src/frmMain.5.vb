@@ -244,7 +244,7 @@ Partial Public Class frmMain
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub tViewMeet_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles tViewMeet.DragDrop, tViewOI.DragDrop, tViewTask.DragDrop, tViewResult.DragDrop
+    Private Sub tViewMeet_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles tViewMeet.DragDrop, tViewOI.DragDrop, tViewTask.DragDrop, tViewResult.DragDrop, tViewTP.DragDrop
 
         Dim sSplit() As String = Nothing
         Dim tnCp As TreeNode
@@ -310,7 +310,7 @@ Partial Public Class frmMain
     ''' parent's text starts with "2". An open item needs the same with "1". Other pages are
     ''' accepted on any node. Only the direct parent is checked, not the root.
     ''' </summary>
-    Private Sub tViewMeet_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles tViewMeet.DragOver, tViewOI.DragOver, tViewTask.DragOver, tViewResult.DragOver
+    Private Sub tViewMeet_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles tViewMeet.DragOver, tViewOI.DragOver, tViewTask.DragOver, tViewResult.DragOver, tViewTP.DragOver
         Dim tnCp As TreeNode
         Dim tv As TreeView
         Dim pt As Point
@@ -368,7 +368,7 @@ Partial Public Class frmMain
     End Sub
 #End Region
 
-    Private Sub tView_MouseDown1(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tViewMeet.MouseDown, tViewOI.MouseDown, tViewTask.MouseDown, tViewResult.MouseDown
+    Private Sub tView_MouseDown1(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tViewMeet.MouseDown, tViewOI.MouseDown, tViewTask.MouseDown, tViewResult.MouseDown, tViewTP.MouseDown
         Dim sCode As String = String.Empty
         If e.Button = Windows.Forms.MouseButtons.Right Then
             Dim tviewC As TreeView

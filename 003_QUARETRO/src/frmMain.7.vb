@@ -350,4 +350,8 @@ Partial Public Class frmMain
             ShowOtherCombo(frmOpenItem.cbo11, 6)
         End If
     End Sub
+    Private Sub mnu1_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu1_0.Click
+        frmEmailSettings.ShowDialog()
+        frmEmailSettings.Dispose()
+    End Sub
 End Class

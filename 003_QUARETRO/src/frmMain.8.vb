@@ -45,12 +45,13 @@ Partial Public Class frmMain
         If MdiChildren.Length <> 0 Then
             Select Case ActiveMdiChild.Name
                 Case "frmMeetingS"
-                    ' nTempOI holds the meeting number only for the query below; it is overwritten
-                    ' later with the highest open item number.
+                    ' nTempOI holds the meeting number only for the query below; then it holds the
+                    ' highest open item number, 0 while there is none.
                     nTempOI = frmMeetingS.nNr
 
                     sSQL = "SELECT * FROM [MDetails] WHERE ((Meeting = " & nTempOI & ") AND (TPositionType = 'A')) ORDER By Nr;"
                     Dim oData As DataView = BLLDF.ExecuteDataTable(TransactionType.SELECT, sSQL).DefaultView
+                    nTempOI = 0
 
                     If oData.Count <> 0 Then
                         nListCount = oData.Count
@@ -436,7 +437,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub CopyAgendaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CopyAgendaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyAgendaToolStripMenuItem.Click
         frmCopyAgenda.ShowDialog()
         frmCopyAgenda.Dispose()
     End Sub
@@ -458,7 +459,7 @@ Partial Public Class frmMain
             ' The grid's current row supplies the meeting to copy from only when the grid has more
             ' than one row; otherwise 1 is used.
             If frmMeeting.grd.RowCount > 1 Then
-                frmMeetingS.m_nTempNR = frmMeeting.grd("nr", frmMeeting.grd.CurrentRow.Index).Value
+                frmMeetingS.m_nTempNR = frmMeeting.grd("Nr", frmMeeting.grd.CurrentRow.Index).Value
             Else
                 frmMeetingS.m_nTempNR = 1
             End If

@@ -58,6 +58,7 @@ Partial Class frmMain
         Me.cmd20 = New System.Windows.Forms.ToolStripDropDownButton
         Me.NewMeeting = New System.Windows.Forms.ToolStripMenuItem
         Me.CopyMeeting = New System.Windows.Forms.ToolStripMenuItem
+        Me.CopyAgendaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.imglst = New System.Windows.Forms.ImageList(Me.components)
         Me.navPane = New DevComponents.DotNetBar.NavigationPane
         Me.NavigationPanePanel4 = New DevComponents.DotNetBar.NavigationPanePanel
@@ -451,7 +452,7 @@ Partial Class frmMain
         'cmd20
         '
         Me.cmd20.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.cmd20.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewMeeting, Me.CopyMeeting})
+        Me.cmd20.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewMeeting, Me.CopyMeeting, Me.CopyAgendaToolStripMenuItem})
         Me.cmd20.Image = My.Resources.Resources._new
         Me.cmd20.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.cmd20.Name = "cmd20"
@@ -472,6 +473,12 @@ Partial Class frmMain
         Me.CopyMeeting.Name = "CopyMeeting"
         Me.CopyMeeting.Size = New System.Drawing.Size(151, 22)
         Me.CopyMeeting.Text = "Copy Meeting"
+        '
+        'CopyAgendaToolStripMenuItem
+        '
+        Me.CopyAgendaToolStripMenuItem.Name = "CopyAgendaToolStripMenuItem"
+        Me.CopyAgendaToolStripMenuItem.Size = New System.Drawing.Size(151, 22)
+        Me.CopyAgendaToolStripMenuItem.Text = "Copy Agenda"
         '
         'imglst
         '

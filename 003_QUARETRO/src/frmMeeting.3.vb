@@ -330,7 +330,8 @@ Partial Public Class frmMeeting
                             .HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                             .DefaultCellStyle.Format = arrGrdCol(j).ColumnFormat
                             .DefaultCellStyle.Alignment = arrGrdCol(j).ColumnAlignment
-                            .Width = arrGrdCol(j).ColumnWidth
+                            ' A width under MinimumWidth (the hidden 0-width columns) is taken as MinimumWidth.
+                            .Width = Math.Max(arrGrdCol(j).ColumnWidth, .MinimumWidth)
                         End With
                         grd.Columns.Add(Column)
                         ' Nr and the leader number are kept in the grid but hidden.

@@ -230,10 +230,10 @@ Partial Public Class frmMeeting
                         sText = .Item("MeetingText").ToString
                         sText = Trim(sText)
                         If Len(sText) >= 3 Then
-                            ' Text is treated as RTF when it starts with "{" and its third-to-last
-                            ' character is "}". For example, "{\rtf1 x}" followed by CR LF passes,
-                            ' because Trim removes only spaces.
-                            If sText.Substring(0, 1) = "{" And sText.Substring(sText.Length - 3, 1) = "}" Then
+                            ' Text is treated as RTF when it starts with "{" and ends with "}" before
+                            ' its line end. For example, "{\rtf1 x}" followed by CR LF (Windows) or
+                            ' LF (Mono) passes, because Trim removes only spaces.
+                            If sText.Substring(0, 1) = "{" And sText.TrimEnd(ControlChars.Cr, ControlChars.Lf).EndsWith("}") Then
                                 rtf0.Rtf = .Item("MeetingText").ToString
                             Else
                                 ' Plain text goes through frmMain.rtf to be converted into RTF.

@@ -85,8 +85,8 @@ Partial Public Class frmMeeting
             nC = nC + 1
             ReDim Preserve arrField(nC)
             arrField(nC).Name = ("MeetingType")
-            If Trim(cbo0.Text) <> "" And cbo0.SelectedIndex <> 0 Then
-                sGet = Get100Code(Trim(cbo0.Text))
+            If Trim(cbo3.Text) <> "" And cbo3.SelectedIndex <> 0 Then
+                sGet = Get100Code(Trim(cbo3.Text))
                 arrField(nC).Value = CStr(Val(Trim(sGet)))
             Else
                 arrField(nC).Value = 0

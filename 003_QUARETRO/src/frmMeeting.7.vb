@@ -451,9 +451,8 @@ Partial Public Class frmMeeting
                 frmMeetingS.nNr = 1
             End If
 
-            ' DataGridView column names match without regard to case, so "nr" finds the Nr column.
             ' This is the meeting being copied.
-            frmMeetingS.m_nTempNR = grd("nr", grd.CurrentRow.Index).Value
+            frmMeetingS.m_nTempNR = grd("Nr", grd.CurrentRow.Index).Value
             m_iTemp = frmMeetingS.nNr
             frmMeetingS.bProtocol = True
             If frmMain.MdiChildren.Length <> 0 Then

@@ -671,7 +671,7 @@ Partial Class frmMeeting
         Me.MinimizeBox = False
         Me.Name = "frmMeeting"
         Me.ShowIcon = False
-        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        'Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.grp0.ResumeLayout(False)
         Me.grp0.PerformLayout()
         Me.grp1.ResumeLayout(False)

@@ -199,7 +199,8 @@ Public Class frmMeetingP
                     .HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                     .DefaultCellStyle.Format = arrGrdCol(nCol).ColumnFormat
                     .DefaultCellStyle.Alignment = arrGrdCol(nCol).ColumnAlignment
-                    .Width = arrGrdCol(nCol).ColumnWidth
+                    ' A width under MinimumWidth (the hidden 0-width column) is taken as MinimumWidth.
+                    .Width = Math.Max(arrGrdCol(nCol).ColumnWidth, .MinimumWidth)
                 End With
 
                 'The grd1
@@ -211,7 +212,7 @@ Public Class frmMeetingP
                     .HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                     .DefaultCellStyle.Format = arrGrdCol(nCol).ColumnFormat
                     .DefaultCellStyle.Alignment = arrGrdCol(nCol).ColumnAlignment
-                    .Width = arrGrdCol(nCol).ColumnWidth
+                    .Width = Math.Max(arrGrdCol(nCol).ColumnWidth, .MinimumWidth)
                 End With
 
                 'Add the column to the grid:

@@ -11,12 +11,12 @@ Public Class frmMeetingProtocol
   Private m_sTable As String = "Protocol"
   ''' <summary>
   ''' The Get4Combo codes this form asks for: a meeting type's description, a participant's
-  ''' e-mail address and a participant's name.
+  ''' e-mail address and a participant's name with the code that UpdateParticipantProtocol reads.
   ''' </summary>
   Private Enum Language
     GBP = 9
     Email = 7
-    PLP = 6
+    PLP = 1
   End Enum
 
   ''' <summary>

@@ -65,21 +65,21 @@ Public Class frmMeetingS
             arrField = Nothing
         Else
             BLLDF.ExecuteSQL(1, "INSERT INTO [Meeting] ([MeetingType], [Title], [MeetingText], [MeetingLeader], [MeetingDate], [TimeM], [Code], [Initials]) " &
-                             "SELECT [MeetingType], [Title], [MeetingText], [MeetingLeader], [MeetingDate], [TimeM], [Code], [Initials] FROM [Meeting] WHERE ([Nr] = " & nFrom & ")")
+                             "SELECT [MeetingType], [Title], [MeetingText], [MeetingLeader], [MeetingDate], [TimeM], [Code], [Initials] FROM [Meeting] WHERE ([Nr] = ?)", nFrom)
         End If
         ' The new meeting is the one with the highest Nr, as frmMeeting reads it after an insert.
         dvTemp = BLLDF.ExecuteDataTable(1, CreateSQLTop(m_sTable)).DefaultView
         If dvTemp.Count > 0 Then nNr = CInt(dvTemp(0)("Nr"))
         If nFrom <> 0 Then
-            BLLDF.ExecuteSQL(1, "INSERT INTO [MDetails] ([Meeting], " & MD_COLUMNS & ") SELECT " & nNr & ", " & MD_COLUMNS &
-                             " FROM [MDetails] WHERE ([Meeting] = " & nFrom & ")")
+            BLLDF.ExecuteSQL(1, "INSERT INTO [MDetails] ([Meeting], " & MD_COLUMNS & ") SELECT ?, " & MD_COLUMNS &
+                             " FROM [MDetails] WHERE ([Meeting] = ?)", nNr, nFrom)
         End If
     End Sub
 
     ''' <summary>Shows the meeting's title, leader, type and date, and names the window after it.</summary>
     Private Sub ShowHeader()
         Dim dvTemp As DataView
-        dvTemp = BLLDF.ExecuteDataTable(1, "SELECT * FROM [Meeting] WHERE ([Nr] = " & nNr & ")").DefaultView
+        dvTemp = BLLDF.ExecuteDataTable(1, "SELECT * FROM [Meeting] WHERE ([Nr] = ?)", nNr).DefaultView
         If dvTemp.Count > 0 Then
             With dvTemp(0)
                 txt0.Text = .Item("Title").ToString
@@ -107,8 +107,8 @@ Public Class frmMeetingS
 
         If Not IsNothing(tView.SelectedNode) Then sSelected = tView.SelectedNode.Name
         tView.Nodes.Clear()
-        dvTemp = BLLDF.ExecuteDataTable(1, "SELECT * FROM [MDetails] WHERE ([Meeting] = " & nNr & ") " &
-                                        "ORDER BY [Kind], [System], [Group], [SubGroup], [Element], [Code]").DefaultView
+        dvTemp = BLLDF.ExecuteDataTable(1, "SELECT * FROM [MDetails] WHERE ([Meeting] = ?) " &
+                                        "ORDER BY [Kind], [System], [Group], [SubGroup], [Element], [Code]", nNr).DefaultView
         For Each oRow As DataRowView In dvTemp
             sText = oRow("Code").ToString
             If oRow("Description").ToString <> "" Then sText &= " - " & oRow("Description").ToString
@@ -153,7 +153,7 @@ Public Class frmMeetingS
         m_nItemNr = 0
         txt2.Text = "" : txt3.Text = "" : txt5.Text = "" : rtf0.Text = ""
         cbo2.SelectedIndex = -1 : cbo3.SelectedIndex = -1 : cbo4.SelectedIndex = -1 : cbo5.SelectedIndex = -1
-        dvTemp = BLLDF.ExecuteDataTable(1, "SELECT * FROM [MDetails] WHERE ([Nr] = " & nItem & ")").DefaultView
+        dvTemp = BLLDF.ExecuteDataTable(1, "SELECT * FROM [MDetails] WHERE ([Nr] = ?)", nItem).DefaultView
         If dvTemp.Count > 0 Then
             m_nItemNr = nItem
             With dvTemp(0)
@@ -278,10 +278,10 @@ Public Class frmMeetingS
         frmMeetingProtocol.Dispose()
     End Sub
 
-    ''' <summary>Copy Agenda: items of another meeting into this one (frmCopyAgenda reads nNr).</summary>
+    ''' <summary>Copy Agenda: items of another meeting into this one, through frmMain's Copy Agenda
+    ''' (frmCopyAgenda reads nNr).</summary>
     Private Sub cmd4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd4.Click
-        frmCopyAgenda.ShowDialog()
-        frmCopyAgenda.Dispose()
+        frmMain.CopyAgendaToolStripMenuItem.PerformClick()
         ShowDataTv()
     End Sub
 

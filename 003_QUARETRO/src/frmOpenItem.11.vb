@@ -116,8 +116,10 @@ Partial Public Class frmOpenItem
 #End Region
 
 #Region "Control Array Mouse Click"
-    Private Sub cbo5_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbo13.MouseClick, cbo11.MouseClick, cbo10.MouseClick, cbo9.MouseClick, cbo8.MouseClick, cbo7.MouseClick, cbo6.MouseClick, cbo5.MouseClick
-        ' A click in a combo counts as a change too, since a pick from the list raises no KeyDown.
+    Private Sub cbo5_MouseClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo13.MouseClick, cbo11.MouseClick, cbo10.MouseClick, cbo9.MouseClick, cbo8.MouseClick, cbo7.MouseClick, cbo6.MouseClick, cbo5.MouseClick, _
+                                                                                 cbo13.Click, cbo11.Click, cbo10.Click, cbo9.Click, cbo8.Click, cbo7.Click, cbo6.Click, cbo5.Click
+        ' A click in a combo counts as a change too, since a pick from the list raises no KeyDown. Mono
+        ' raises Click, not MouseClick, for a click on a drop-down list.
         bTChange = True
     End Sub
 #End Region
@@ -437,6 +439,7 @@ Partial Public Class frmOpenItem
 
     Private Sub grd_UserAddedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles grd.UserAddedRow
         Dim sTemp As String = String.Empty
+        Dim bEdited As Boolean = bChanged, nEdited As Integer = nIndex
 
         Try
             sTemp = EmployeeNr(sChckCbo1)
@@ -475,6 +478,9 @@ Partial Public Class frmOpenItem
                 sTemp = cbo12.Text
                 cbo13.Text = sTemp
             End If
+            ' The defaults are no edit of their own: a row edited before keeps its pending save, and the
+            ' new row is saved once the user has typed into it.
+            bChanged = bEdited : nIndex = nEdited
         Catch ex As Exception
 
         End Try

@@ -186,7 +186,8 @@ Partial Public Class frmOpenItem
         Dim aField(0) As inntactDeclares.innGlobal.utField
         Dim aWhere(1) As inntactDeclares.innGlobal.utField
         Try
-            nCR = Val(grd("CR Number", grd.CurrentRow.Index).Value)
+            ' SaveDataRow saves the row edited before the selection moved (nIndex), not the current one.
+            nCR = Val(grd("CR Number", If(nIndex >= 0, nIndex, grd.CurrentRow.Index)).Value)
             If nCR > 0 And IsDate(sDone) Then
                 aField(0).Name = "DateDone"
                 If g_nDatabaseType = 0 Then

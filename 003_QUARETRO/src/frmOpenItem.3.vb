@@ -254,7 +254,8 @@ Partial Public Class frmOpenItem
                 ' The list reloads only when an employee is checked. frmMain.EmpNrMain changes
                 ' only when GetEmpNr returns a non-empty number.
                 If chckCbo1.Text.Length > 0 Then
-                    sTemp = chckCbo1.Text
+                    ' GetEmpNr takes the name alone, without the Space(100) and number of the item.
+                    sTemp = Split(chckCbo1.Text, Space(100))(0)
                     sTemp = GetEmpNr(sTemp)
                     If sTemp.Length > 0 Then
                         frmMain.EmpNrMain = sTemp

@@ -72,7 +72,8 @@ Partial Public Class frmOpenItem
                             .HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                             .DefaultCellStyle.Format = arrGrdCol(i).ColumnFormat
                             .DefaultCellStyle.Alignment = arrGrdCol(i).ColumnAlignment
-                            .Width = arrGrdCol(i).ColumnWidth
+                            ' A width under MinimumWidth (the hidden 0-width columns) is taken as MinimumWidth.
+                            .Width = Math.Max(arrGrdCol(i).ColumnWidth, .MinimumWidth)
                         End With
                         Me.grd.Columns.Add(gCoCol) : gCoCol = Nothing
                         If i = 0 Or i = 1 Then
@@ -140,6 +141,8 @@ Partial Public Class frmOpenItem
 
         Try
             Me.Cursor = Cursors.WaitCursor
+            ' A pending edit belongs to rows that are replaced now.
+            bChanged = False : nIndex = -1
 
             ' An empty meeting number loads one record through GridData(0). CLng runs before the
             ' value is built into the SQL text, and a non-numeric value throws there; the catch
@@ -158,6 +161,10 @@ Partial Public Class frmOpenItem
             Else
                 GridData(nNr)
             End If
+            ' Adding a row with its values raises a cell change for each value on Mono: the loaded rows
+            ' are no edit, and the details show the current row, not the last row's Title and Responsible.
+            bChanged = False : nIndex = -1
+            If grd.RowCount > 1 Then ClearDetails() : ShowDetails(grd.CurrentRow.Index)
 
         Catch ex As Exception
 

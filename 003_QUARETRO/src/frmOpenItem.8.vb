@@ -61,7 +61,7 @@ Partial Public Class frmOpenItem
             End If
             nOldRow = m_nRow
             grd.SelectionMode = DataGridViewSelectionMode.FullRowSelect
-            bCell = True
+            bCell = False
 
             ' Pending edits are written once per change. nIndex is reset to -1 below, so a second
             ' event for the same row skips this block.
@@ -308,10 +308,10 @@ Partial Public Class frmOpenItem
                     sVal = Trim(sVal)
                     ' Values shorter than three characters are always treated as plain text.
                     If Len(sVal) >= 3 Then
-                        ' Text is taken as RTF only when it starts with "{" and its third-last
-                        ' character is "}", as in "{\rtf1 x}" followed by CR LF. Trim removes
-                        ' spaces only, so those two trailing characters are still there.
-                        If sVal.Substring(0, 1) = "{" And sVal.Substring(sVal.Length - 3, 1) = "}" Then
+                        ' Text is taken as RTF only when it starts with "{" and ends with "}" and a
+                        ' line end: CR LF, or LF alone as Mono's RichTextBox writes it. Trim removes
+                        ' spaces only, so the line end is still there.
+                        If sVal.Substring(0, 1) = "{" And sVal.TrimEnd(vbCr, vbLf).EndsWith("}") Then
                             rtf0.Rtf = dvRow("Comments").ToString
                         Else
                             ' Plain text is turned into RTF by passing it through the main form's

@@ -127,11 +127,11 @@ Partial Public Class frmOpenItem
     Private bTxtChange As Boolean
     Private IsHandleAdded As Boolean
     ''' <summary>
-    ''' These eight fields have no initializer and stay Nothing until assigned. Code that reads them
-    ''' before then must allow for Nothing.
+    ''' These fields, sChckCbo1 apart, have no initializer and stay Nothing until assigned. Code that
+    ''' reads them before then must allow for Nothing; the responsible filter is read without a check.
     ''' </summary>
     Private sChckCbo0 As String
-    Private sChckCbo1 As String
+    Private sChckCbo1 As String = String.Empty
     Private sChckCbo2 As String
     Private sChckCbo3 As String
     Private sChckCbo4 As String

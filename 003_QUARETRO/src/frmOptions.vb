@@ -204,14 +204,6 @@ Public Class frmOptions
     Private Sub ShowNavButtons()
         Try
             If chk0.Checked = True Then
-                frmMain.nav7.Visible = False
-                frmMain.nav7.Enabled = False
-            Else
-                frmMain.nav7.Visible = True
-                frmMain.nav7.Enabled = True
-            End If
-
-            If chk1.Checked = True Then
                 frmMain.nav0.Visible = False
                 frmMain.nav0.Enabled = False
             Else
@@ -219,7 +211,7 @@ Public Class frmOptions
                 frmMain.nav0.Enabled = True
             End If
 
-            If chk2.Checked = True Then
+            If chk1.Checked = True Then
                 frmMain.nav1.Visible = False
                 frmMain.nav1.Enabled = False
             Else
@@ -227,7 +219,7 @@ Public Class frmOptions
                 frmMain.nav1.Enabled = True
             End If
 
-            If chk3.Checked = True Then
+            If chk2.Checked = True Then
                 frmMain.nav5.Visible = False
                 frmMain.nav5.Enabled = False
             Else
@@ -235,12 +227,20 @@ Public Class frmOptions
                 frmMain.nav5.Enabled = True
             End If
 
-            If chk5.Checked = True Then
+            If chk3.Checked = True Then
                 frmMain.nav2.Visible = False
                 frmMain.nav2.Enabled = False
             Else
                 frmMain.nav2.Visible = True
                 frmMain.nav2.Enabled = True
+            End If
+
+            If chk5.Checked = True Then
+                frmMain.nav6.Visible = False
+                frmMain.nav6.Enabled = False
+            Else
+                frmMain.nav6.Visible = True
+                frmMain.nav6.Enabled = True
             End If
 
             frmMain.navPane.RecalcLayout()
@@ -456,7 +456,7 @@ Public Class frmOptions
         Dim sText As String = String.Empty
         Dim bOK As Boolean = False
         Try
-            sText = txt0.Text.Trim
+            sText = txt10.Text.Trim
             bOK = SaveCTF("MailH", sText)
             sText = txt9.Text.Trim
             bOK = SaveCTF("MailF", sText)

@@ -63,7 +63,7 @@ Public Class frmPerformanceTypeDetails
         i_Renamed = i_Renamed + 1
 
         ReDim Preserve arrField(i_Renamed)
-        arrField(i_Renamed).Name = "Description "
+        arrField(i_Renamed).Name = "Description"
         arrField(i_Renamed).Value = "'" & F.CheckForQuote(Trim(txt2.Text)) & "'"
         arrField(i_Renamed).Validate = True
         arrField(i_Renamed).bNum = False
@@ -72,7 +72,7 @@ Public Class frmPerformanceTypeDetails
         i_Renamed = i_Renamed + 1
 
         ReDim Preserve arrField(i_Renamed)
-        arrField(i_Renamed).Name = "Unit "
+        arrField(i_Renamed).Name = "Unit"
         arrField(i_Renamed).Value = "'" & F.CheckForQuote(Trim(txt5.Text)) & "'"
         arrField(i_Renamed).Validate = False
         arrField(i_Renamed).bNum = False
@@ -81,7 +81,7 @@ Public Class frmPerformanceTypeDetails
         i_Renamed = i_Renamed + 1
 
         ReDim Preserve arrField(i_Renamed)
-        arrField(i_Renamed).Name = "Income "
+        arrField(i_Renamed).Name = "Income"
         arrField(i_Renamed).Value = "'" & F.CheckForQuote(Trim(txt3.Text)) & "'"
         arrField(i_Renamed).Validate = False
         arrField(i_Renamed).bNum = False
@@ -90,7 +90,7 @@ Public Class frmPerformanceTypeDetails
         i_Renamed = i_Renamed + 1
 
         ReDim Preserve arrField(i_Renamed)
-        arrField(i_Renamed).Name = "VatCode "
+        arrField(i_Renamed).Name = "VatCode"
         arrField(i_Renamed).Value = "'" & F.CheckForQuote(Trim(txt4.Text)) & "'"
         arrField(i_Renamed).Validate = False
         arrField(i_Renamed).bNum = False
@@ -99,7 +99,7 @@ Public Class frmPerformanceTypeDetails
         i_Renamed = i_Renamed + 1
 
         ReDim Preserve arrField(i_Renamed)
-        arrField(i_Renamed).Name = "Expense "
+        arrField(i_Renamed).Name = "Expense"
         If chk0.Checked = True Then
             arrField(i_Renamed).Value = CStr(1)
         Else
@@ -112,7 +112,7 @@ Public Class frmPerformanceTypeDetails
         i_Renamed = i_Renamed + 1
 
         ReDim Preserve arrField(i_Renamed)
-        arrField(i_Renamed).Name = "AmountPerUnit "
+        arrField(i_Renamed).Name = "AmountPerUnit"
         ' Parsing uses the invariant culture with only a sign and a decimal point allowed. "12.50"
         ' and "-3.5" are accepted. "1,5" and "1,234.5" fail, and an empty box falls back to
         ' "0.00".

@@ -117,8 +117,10 @@ Partial Public Class frmResult
 
 #Region " cbo_Click "
     Private Sub cbo5_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
-      Handles cbo7.MouseClick, cbo5.MouseClick, cbo3.MouseClick, cbo4.MouseClick, cbo11.MouseClick, cbo12.MouseClick
+      Handles cbo7.MouseClick, cbo5.MouseClick, cbo3.MouseClick, cbo4.MouseClick, cbo11.MouseClick, cbo12.MouseClick, _
+      cbo7.MouseDown, cbo5.MouseDown, cbo3.MouseDown, cbo4.MouseDown, cbo11.MouseDown, cbo12.MouseDown
         ' Opening a combo with the mouse counts as an edit even if the value stays the same.
+        ' (Mono raises no MouseClick on a combo box, so its MouseDown serves as well.)
         bTChange = True
     End Sub
 #End Region

@@ -169,7 +169,7 @@ Partial Public Class frmResult
     Private Function GetCRinTP(ByVal nCR As Integer) As Integer
         Dim dv As DataView
         Try
-            dv = BLLDF.ExecuteDataTable(1, "SELECT Nr FROM TestProcess WHERE ResultNr = " & nCR).DefaultView
+            dv = BLLDF.ExecuteDataTable(1, "SELECT Nr FROM TestProcess WHERE ResultNr = ?", nCR).DefaultView
             If dv.Count > 0 Then Return CInt(dv(0)("Nr"))
         Catch ex As Exception
         End Try
@@ -177,22 +177,34 @@ Partial Public Class frmResult
     End Function
 
     ''' <summary>
-    ''' Closes the open items of the current result that are still open with the result's done
-    ''' date sDone. Text that is no date, such as the blank mask, changes nothing.
+    ''' Closes the open items of the saved result that are still open with the result's done date:
+    ''' SaveDataRow hands over its date literal (#MM/dd/yyyy# or CONVERT), SaveData the msk2 text.
+    ''' Text that is no date, such as the blank mask, changes nothing.
     ''' </summary>
     Private Sub UpdateCloseOI(ByVal sDone As String)
         Dim nCR As Integer
         Dim aField(1) As inntactDeclares.innGlobal.utField
         Dim aWhere(1) As inntactDeclares.innGlobal.utField
         Try
-            nCR = Val(grd("Nr", grd.CurrentRow.Index).Value)
-            If nCR > 0 And IsDate(sDone) Then
-                aField(0).Name = "DateDone"
+            ' SaveDataRow runs for the edited row nIndex after the selection has moved on.
+            If nIndex >= 0 Then
+                nCR = Val(grd("Nr", nIndex).Value)
+            Else
+                nCR = Val(grd("Nr", grd.CurrentRow.Index).Value)
+            End If
+            aField(0).Name = "DateDone"
+            If F.Left(sDone, 1) = "#" Or F.Left(sDone, 8) = "CONVERT(" Then
+                aField(0).Value = sDone
+            ElseIf IsDate(sDone) Then
                 If g_nDatabaseType = 0 Then
                     aField(0).Value = "#" & Format(CDate(sDone), "MM\/dd\/yyyy") & "#"
                 Else
                     aField(0).Value = "CONVERT(DATETIME,'" & Format(CDate(sDone), g_sDateFormat) & "')"
                 End If
+            Else
+                Exit Sub
+            End If
+            If nCR > 0 Then
                 ' A done open item is shown as closed.
                 aField(1).Name = "Show"
                 aField(1).Value = "'1'"

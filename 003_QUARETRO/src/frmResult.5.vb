@@ -172,7 +172,8 @@ Partial Public Class frmResult
                             ' its default.
                             .DefaultCellStyle.Format = arrGrdCol(nix).ColumnFormat
                             .DefaultCellStyle.Alignment = arrGrdCol(nix).ColumnAlignment
-                            .Width = arrGrdCol(nix).ColumnWidth
+                            ' A width under MinimumWidth (the hidden 0-width columns) is taken as MinimumWidth.
+                            .Width = Math.Max(arrGrdCol(nix).ColumnWidth, .MinimumWidth)
                         End With
                         grd.Columns.Add(mTxtColumn)
 
@@ -373,6 +374,9 @@ Partial Public Class frmResult
                         bLoading = False
                     End If
                 Next nix
+                ' Mono raises SelectionChanged while a row is added, before its values are in: the
+                ' current row's details and the main window's buttons are shown once the rows are in.
+                grd_SelectionChanged(grd, Nothing)
                 ' This button is enabled whenever the query returned records, even if every record
                 ' was then filtered out.
                 cmd4.Enabled = True

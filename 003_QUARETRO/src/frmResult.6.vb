@@ -208,6 +208,9 @@ Partial Public Class frmResult
 
     Private Sub grd_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grd.CellValueChanged
         Dim sCode As String
+        ' Mono sets the values of a row being added (bLoading) after it is in the grid, and raises
+        ' this for each; .NET sets them before, so a loaded row is no change.
+        If bLoading Then Exit Sub
         Try
             bChanged = True
             nIndex = e.RowIndex

@@ -156,9 +156,9 @@ Partial Public Class frmResult
                     arrField(nFld).bNum = False
                     arrField(nFld).Label = lbl2
                     arrField(nFld).Textbox = txt0
-                    ' UpdateCloseOI gets the Date Done text and runs before the row itself is
+                    ' UpdateCloseOI gets the same date literal and runs before the row itself is
                     ' written.
-                    UpdateCloseOI(grd.Item("Date Done", nRow).Value.ToString)
+                    UpdateCloseOI(sTmpDate)
                 End If
             End If
 

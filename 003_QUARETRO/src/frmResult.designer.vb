@@ -1144,7 +1144,7 @@ Partial Class frmResult
         Me.MinimizeBox = False
         Me.Name = "frmResult"
         Me.ShowIcon = False
-        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        'Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.grp0.ResumeLayout(False)
         Me.grp0.PerformLayout()
         Me.grp4.ResumeLayout(False)

@@ -20,6 +20,8 @@ Public Class frmResultOI
             frmSearch.Text = frmSearch.Text & " - Link Open Item"
             frmSearch.ShowDialog()
             frmSearch.Dispose()
+            ' Reloaded, so that a link just added carries its Nr, by which Remove deletes it.
+            ShowData()
             EnableB()
         Catch ex As Exception
         End Try
@@ -110,7 +112,8 @@ Public Class frmResultOI
                     .HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                     .DefaultCellStyle.Format = arrGrdCol(iCol).ColumnFormat
                     .DefaultCellStyle.Alignment = arrGrdCol(iCol).ColumnAlignment
-                    .Width = arrGrdCol(iCol).ColumnWidth
+                    ' A width under MinimumWidth (the hidden 0-width columns) is taken as MinimumWidth.
+                    .Width = Math.Max(arrGrdCol(iCol).ColumnWidth, .MinimumWidth)
                 End With
                 grd.Columns.Add(oCol)
                 If iCol = 3 Then

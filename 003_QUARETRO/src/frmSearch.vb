@@ -268,7 +268,8 @@ Public Class frmSearch
           .DefaultCellStyle.Format = arrGrdCol(iKey).ColumnFormat
           .DefaultCellStyle.Alignment = CType(arrGrdCol(iKey).ColumnAlignment, DataGridViewContentAlignment)
 
-          .Width = CInt(arrGrdCol(iKey).ColumnWidth)
+          ' A width under MinimumWidth (the hidden 0-width columns) is taken as MinimumWidth.
+          .Width = Math.Max(CInt(arrGrdCol(iKey).ColumnWidth), .MinimumWidth)
 
         End With
 

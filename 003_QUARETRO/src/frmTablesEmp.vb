@@ -319,12 +319,10 @@ Public Class frmTablesEmp
                 Dim b3 As Boolean
                 If Len(sSql1) >= 3 Then
                     b1 = sSql1.Substring(0, 1) = "{"
-                    ' Stored memos are treated as RTF only when they start with "{" and the third
-                    ' character from the end is "}". Trim strips only spaces, so RTF saved as
-                    ' "{\rtf1 ...}" plus a trailing CR LF still passes (for "{x}" & vbCrLf, length
-                    ' 5, index 2 is "}"). Anything else is plain text and is converted through
-                    ' frmMain.rtf.
-                    b2 = sSql1.Substring(sSql1.Length - 3, 1) = "}"
+                    ' Stored memos are treated as RTF only when they start with "{" and end with "}"
+                    ' before the trailing line break (CR LF on Windows, LF under Mono). Anything
+                    ' else is plain text and is converted through frmMain.rtf.
+                    b2 = sSql1.TrimEnd().EndsWith("}")
                     If b1 And b2 Then
                         rtf0.Rtf = dv.Item(0).Item("Comments").ToString
                     Else

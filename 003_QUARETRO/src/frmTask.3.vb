@@ -298,12 +298,13 @@ Partial Public Class frmTask
             '31/10/2007
             If m_nSort = 0 Then
                 ' When m_nSort is 0 the columns are rebuilt from scratch. When it is nonzero, the
-                ' existing columns are kept and only the rows are cleared and reloaded.
-                If grd.Columns.Count > 0 Then
-                    grd.Columns.Clear()
-                End If
+                ' existing columns are kept and only the rows are cleared and reloaded. The rows go
+                ' first, while their cells still exist for the SelectionChanged that clearing raises.
                 If grd.Rows.Count > 0 Then
                     grd.Rows.Clear()
+                End If
+                If grd.Columns.Count > 0 Then
+                    grd.Columns.Clear()
                 End If
                 '31/10/2007
                 LoadGridNames()
@@ -331,7 +332,8 @@ Partial Public Class frmTask
                             .HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                             .DefaultCellStyle.Format = arrGrdCol(j).ColumnFormat
                             .DefaultCellStyle.Alignment = arrGrdCol(j).ColumnAlignment
-                            .Width = CInt(arrGrdCol(j).ColumnWidth)
+                            ' A width under MinimumWidth (the hidden 0-width column) is taken as MinimumWidth.
+                            .Width = Math.Max(CInt(arrGrdCol(j).ColumnWidth), .MinimumWidth)
                         End With
                         grd.Columns.Add(column)
                         ' grd.Columns(j) is the column just added, because columns are added

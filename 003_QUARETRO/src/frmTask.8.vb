@@ -742,4 +742,115 @@ Partial Public Class frmTask
 
         End Try
     End Sub
+
+    Private Sub ToolStripMenuCut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuCut.Click
+        Try
+            If rtf0.SelectedText.Length > 0 Then
+                Clipboard.SetText(rtf0.SelectedText)
+                rtf0.SelectedText = ""
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub ToolStripMenuCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuCopy.Click
+        Try
+            If rtf0.SelectedText.Length > 0 Then Clipboard.SetText(rtf0.SelectedText)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub ToolStripMenuPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuPaste.Click
+        Try
+            rtf0.Rtf &= Clipboard.GetText()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' OK clears the whole text, not only the selection.
+    ''' </summary>
+    Private Sub ToolStripMenuDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuDelete.Click
+        Try
+            If MsgBoxResult.Ok = MsgBox(ShowMessage(1339), MsgBoxStyle.OkCancel, ShowMessage(1340)) Then
+                rtf0.Rtf = ""
+                rtf0.Text = ""
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Gantt Chart: frmGantt takes this form's place; its Close button (cmd2) shows this form again.
+    ''' </summary>
+    Private Sub cmd0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd0.Click
+        Try
+            frmGantt.MdiParent = frmMain
+            frmGantt.Dock = DockStyle.Fill
+            frmGantt.Show()
+            frmGantt.Activate()
+            Me.Hide()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub cmd4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd4.Click
+        Try
+            If Not IsNothing(grd.Item("Nr", grd.CurrentRow.Index).Value) Then
+                If grd.Item("Nr", grd.CurrentRow.Index).Value.ToString <> "" Then
+                    frmDocument.nType = 4
+                    frmDocument.nTypeNr = Val(grd.Item("Nr", grd.CurrentRow.Index).Value.ToString)
+                    frmDocument.ShowDialog()
+                    frmDocument.Dispose()
+                    bChanged = False
+                    ShowDetails(Val(grd.CurrentRow.Index))
+                End If
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Expanding or collapsing shows the search box and hides cboS.
+    ''' </summary>
+    Private Sub exp0_ExpandedChanged(ByVal sender As Object, ByVal e As DevComponents.DotNetBar.ExpandedChangeEventArgs) Handles exp0.ExpandedChanged
+        Try
+            PictureBox2.Visible = True
+            txtSearch1.Visible = True
+            GroupPanel1.Visible = True
+            cboS.Visible = False
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Every keystroke reloads the grid with the text as search; bSearch is True only while
+    ''' ShowData1 runs.
+    ''' </summary>
+    Private Sub txtSearch1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSearch1.TextChanged
+        Try
+            If grd.RowCount > 0 Then
+                grd.Rows.Clear()
+            End If
+            sTxtSearch = txtSearch1.Text
+            bSearch = True
+            ShowData1()
+            bSearch = False
+            txtSearch1.Focus()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Leaving the grid saves a row edited in it, as a change of row does.
+    ''' </summary>
+    Private Sub grd_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grd.Leave
+        Try
+            If grd.RowCount - 1 > 0 Then
+                grd.SelectedCells(5).Selected = True
+                grd_SelectionChanged(grd, Nothing)
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
 End Class

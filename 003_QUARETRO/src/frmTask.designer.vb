@@ -1017,7 +1017,7 @@ Partial Class frmTask
         Me.MinimizeBox = False
         Me.Name = "frmTask"
         Me.ShowIcon = False
-        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        'Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.grp0.ResumeLayout(False)
         Me.grp0.PerformLayout()
         Me.MenuStrip.ResumeLayout(False)

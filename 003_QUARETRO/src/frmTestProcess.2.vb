@@ -208,8 +208,9 @@ Partial Public Class frmTestProcess
                             .DefaultCellStyle.Format = arrGrdCol(jj).ColumnFormat
                             .DefaultCellStyle.Alignment = arrGrdCol(jj).ColumnAlignment
                             ' Width is read from entry jj + 1. For example, jj = 3 gets
-                            ' arrGrdCol(4).ColumnWidth = 80, and jj = 0 gets 0.
-                            .Width = arrGrdCol(jj + 1).ColumnWidth
+                            ' arrGrdCol(4).ColumnWidth = 80, and jj = 0 gets 0, which .NET raises
+                            ' to MinimumWidth and Mono refuses, so it is raised here.
+                            .Width = Math.Max(arrGrdCol(jj + 1).ColumnWidth, .MinimumWidth)
                         End With
                         grd.Columns.Add(c)
                         ' Columns 1 and 2 stay in the grid but are hidden. Columns 0, 3 and 17 are

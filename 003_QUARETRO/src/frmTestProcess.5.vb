@@ -232,13 +232,12 @@ Partial Public Class frmTestProcess
                         If .Item("PMemo").ToString <> "" Then
                             rText = .Item("PMemo").ToString
                             rText = Trim(rText)
-                            ' The length check keeps Substring(Length - 3) from getting a negative
-                            ' start.
+                            ' Text shorter than 3 characters is taken as plain text.
                             If Len(rText) >= 3 Then
-                                ' Text is treated as RTF when it starts with "{" and its
-                                ' third-last character is "}". For example, "{\rtf1 x}" followed
-                                ' by CR LF passes, because Trim removes only spaces.
-                                bLastLine = (rText.Substring(0, 1) = "{") And (rText.Substring(rText.Length - 3, 1) = "}")
+                                ' Text is treated as RTF when it starts with "{" and ends with
+                                ' "}" and its line end: CR LF as Windows writes it, LF as Mono
+                                ' writes it. Trim removes only spaces.
+                                bLastLine = (rText.Substring(0, 1) = "{") And rText.TrimEnd(vbCr, vbLf).EndsWith("}")
                                 If bLastLine Then
                                     rtf0.Rtf = .Item("PMemo").ToString
                                 Else
@@ -257,7 +256,7 @@ Partial Public Class frmTestProcess
                             rText2 = .Item("TMemo").ToString
                             rText2 = Trim(rText2)
                             If Len(rText2) >= 3 Then
-                                bLastLine = (rText2.Substring(0, 1) = "{") And (rText2.Substring(rText2.Length - 3, 1) = "}")
+                                bLastLine = (rText2.Substring(0, 1) = "{") And rText2.TrimEnd(vbCr, vbLf).EndsWith("}")
                                 If bLastLine Then
                                     rtf1.Rtf = .Item("TMemo").ToString
                                 Else
@@ -277,7 +276,7 @@ Partial Public Class frmTestProcess
                         ShowAttachmentGrid(grd1, 5, CType(Val(grd.Item("Nr", nWhat).Value.ToString), Integer))
 
                         cmd4.Enabled = True
-                        frmMain.cmd4.Enabled = True
+                        frmMain.cmd12.Enabled = True
                     End With
                 Else
                     ' No stored record matches this Nr, so the panels are emptied and cmd4 and the

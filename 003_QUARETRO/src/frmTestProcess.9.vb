@@ -163,6 +163,9 @@ Partial Public Class frmTestProcess
                         End If
                     End With
                 Next I
+                ' Mono raises CellValueChanged for the cells of each row added here, which marks the
+                ' last row as edited; the rows of the list are not edits, so nothing is to be saved.
+                bChanged = False
                 cmd4.Enabled = True
             Else
                 ClearDetails()

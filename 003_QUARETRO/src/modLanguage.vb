@@ -1937,122 +1937,122 @@ Module modLanguage
                     sMessage = "Memo"
                 Case 1314
                     sMessage = "SoundPath"
-                Case 1315
-                    sMessage = "Date Closed: "
                 Case 1316
-                    sMessage = "Description: "
+                    sMessage = "Date Closed: "
                 Case 1317
-                    sMessage = "Meeting Type: "
+                    sMessage = "Description: "
                 Case 1318
-                    sMessage = "Deadline: "
+                    sMessage = "Meeting Type: "
                 Case 1319
-                    sMessage = "Version: "
+                    sMessage = "Deadline: "
                 Case 1320
-                    sMessage = "Result Nr.: "
+                    sMessage = "Version: "
                 Case 1321
-                    sMessage = "Status: "
+                    sMessage = "Result Nr.: "
                 Case 1322
-                    sMessage = "Preparation Due Date: "
+                    sMessage = "Status: "
                 Case 1323
-                    sMessage = "Test Due Date: "
+                    sMessage = "Preparation Due Date: "
                 Case 1324
-                    sMessage = "Preparation Memo: "
+                    sMessage = "Test Due Date: "
                 Case 1325
-                    sMessage = "Test Memo: "
+                    sMessage = "Preparation Memo: "
                 Case 1326
-                    sMessage = "Test Process: "
+                    sMessage = "Test Memo: "
                 Case 1327
-                    sMessage = "Place, Time: "
+                    sMessage = "Test Process: "
                 Case 1328
-                    sMessage = "Header: "
+                    sMessage = "Place, Time: "
                 Case 1329
-                    sMessage = "Footer: "
+                    sMessage = "Header: "
                 Case 1330
-                    sMessage = "Planned End Date: "
+                    sMessage = "Footer: "
                 Case 1331
-                    sMessage = "Actual End Date: "
+                    sMessage = "Planned End Date: "
                 Case 1332
-                    sMessage = "Task: "
+                    sMessage = "Actual End Date: "
                 Case 1333
-                    sMessage = "Document exist in other record, Overwrite?"
+                    sMessage = "Task: "
                 Case 1334
-                    sMessage = "Employee's OI"
+                    sMessage = "Document exist in other record, Overwrite?"
                 Case 1335
-                    sMessage = "OVERDUE"
+                    sMessage = "Employee's OI"
                 Case 1336
-                    sMessage = "due today"
+                    sMessage = "OVERDUE"
                 Case 1337
-                    sMessage = "due soon"
+                    sMessage = "due today"
                 Case 1338
-                    sMessage = "Will delete all contents in this comment, Continue?"
+                    sMessage = "due soon"
                 Case 1339
-                    sMessage = "Delete/Clear comments"
+                    sMessage = "Will delete all contents in this comment, Continue?"
                 Case 1340
-                    sMessage = "Open Item:"
+                    sMessage = "Delete/Clear comments"
                 Case 1341
-                    sMessage = "Cost Controlling"
+                    sMessage = "Open Item:"
                 Case 1342
-                    sMessage = "Project"
+                    sMessage = "Cost Controlling"
                 Case 1343
-                    sMessage = "Workbench Update"
+                    sMessage = "Project"
                 Case 1344
-                    sMessage = "You are using the updated version of Workbench!"
+                    sMessage = "Workbench Update"
                 Case 1345
-                    sMessage = "New version of Workbench is available, do you want to proceed the update?"
+                    sMessage = "You are using the updated version of Workbench!"
                 Case 1346
-                    sMessage = "Upload Documents"
+                    sMessage = "New version of Workbench is available, do you want to proceed the update?"
                 Case 1347
-                    sMessage = "Word Documents (*.doc)|*.doc|"
-                ' Entries 1347 to 1351 each end with "|" so that they can be joined in order into
-                ' one file dialog filter. Entry 1352 has no trailing bar and is the one that can
-                ' close such a filter.
+                    sMessage = "Upload Documents"
                 Case 1348
-                    sMessage = "Excel Files (*.xls)|*.xls|"
+                    sMessage = "Word Documents (*.doc)|*.doc|"
+                ' Entries 1348 to 1352 each end with "|" so that they can be joined in order into
+                ' one file dialog filter. Entry 1353 has no trailing bar and is the one that can
+                ' close such a filter.
                 Case 1349
-                    sMessage = "Powerpoint (*.ppt)|*.ppt|"
+                    sMessage = "Excel Files (*.xls)|*.xls|"
                 Case 1350
-                    sMessage = "Access (*.mdb)|*.mdb|"
+                    sMessage = "Powerpoint (*.ppt)|*.ppt|"
                 Case 1351
-                    sMessage = "Text Files (*.txt)|*.txt|"
+                    sMessage = "Access (*.mdb)|*.mdb|"
                 Case 1352
-                    sMessage = "All Files (*.*)|*.*"
+                    sMessage = "Text Files (*.txt)|*.txt|"
                 Case 1353
-                    sMessage = "Open Project File"
+                    sMessage = "All Files (*.*)|*.*"
                 Case 1354
-                    sMessage = "Images (*.mpp)|*.mpp"
-                ' Entry 1355 begins with a space, so text placed in front of it stays separated
-                ' from it.
+                    sMessage = "Open Project File"
                 Case 1355
-                    sMessage = " selected items ?"
+                    sMessage = "Images (*.mpp)|*.mpp"
+                ' Entry 1356 begins with a space, so text placed in front of it stays separated
+                ' from it.
                 Case 1356
-                    sMessage = "Gantt "
+                    sMessage = " selected items ?"
                 Case 1357
-                    sMessage = "Save successfull"
+                    sMessage = "Gantt "
                 Case 1358
-                    sMessage = "New Data added, do you want to save?"
+                    sMessage = "Save successfull"
                 Case 1359
-                    sMessage = "Please select a folder to download the file."
+                    sMessage = "New Data added, do you want to save?"
                 Case 1360
-                    sMessage = "Please select Document path for"
+                    sMessage = "Please select a folder to download the file."
                 Case 1361
-                    sMessage = "An email was not sent successfully."
+                    sMessage = "Please select Document path for"
                 Case 1362
-                    sMessage = "File Name"
+                    sMessage = "An email was not sent successfully."
                 Case 1363
-                    sMessage = "File Type"
+                    sMessage = "File Name"
                 Case 1364
-                    sMessage = "Date Modified"
+                    sMessage = "File Type"
                 Case 1365
-                    sMessage = "Documents"
+                    sMessage = "Date Modified"
                 Case 1366
-                    sMessage = "Cost Information"
+                    sMessage = "Documents"
                 Case 1367
-                    sMessage = "Cannot link to the code itself, please change the code or link to other root."
+                    sMessage = "Cost Information"
                 Case 1368
-                    sMessage = "You had selected an option that cannot link this data, please change the option."
+                    sMessage = "Cannot link to the code itself, please change the code or link to other root."
                 Case 1369
-                    sMessage = "Select All"
+                    sMessage = "You had selected an option that cannot link this data, please change the option."
                 Case 1370
+                    sMessage = "Select All"
+                Case 1371
                     sMessage = "You filtered more than one employee, Please assign Responsible for this record."
             End Select
         End If

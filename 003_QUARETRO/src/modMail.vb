@@ -63,8 +63,8 @@ Module modMail
                     If GetCTF("NPSet", "") = "True" Then
                         MySMTP.Credentials = New System.Net.NetworkCredential(GetCTF("GUser", ""), GetCTF("GPass", ""))
                     End If
-                    ' MSet defaults to "5". Values "2" to "5" turn SSL on, and any other value
-                    ' leaves it off.
+                    ' MSet defaults to "5". Values "3" to "5" turn SSL on; "2" (a plain
+                    ' connection) and any other value leave it off.
                     sMailAddress = GetCTF("MSet", "5")
                     Select Case sMailAddress
                         Case "5"
@@ -74,7 +74,7 @@ Module modMail
                         Case "3"
                             MySMTP.EnableSsl = True
                         Case "2"
-                            MySMTP.EnableSsl = True
+                            MySMTP.EnableSsl = False
                     End Select
                 End If
                 Try
@@ -161,7 +161,7 @@ Module modMail
                     Case "3"
                         MySMTP.EnableSsl = True
                     Case "2"
-                        MySMTP.EnableSsl = True
+                        MySMTP.EnableSsl = False
                 End Select
 
             End If

@@ -81,6 +81,10 @@ Partial Module modMain
 
         Factory = 2  'inntact Factory
 
+        'Open the main catalog
+        g_sInntactCatalog = profile.ReadProfileString("General", "sMainMDB3", "")
+        BLLDF.InitDB(eDatabase.MainDB, Factory, g_sServer, g_sInntactCatalog, g_sLoginName, g_sPassword, g_bWindowsAuthentication)
+
         Call PrepReportVars()
 
         frmAbout.Dispose()

@@ -828,7 +828,8 @@ Module modShowFunctions
                         .HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                         .DefaultCellStyle.Format = modServiceDeclares.arrGrdCol(i).ColumnFormat
                         .DefaultCellStyle.Alignment = modServiceDeclares.arrGrdCol(i).ColumnAlignment
-                        .Width = modServiceDeclares.arrGrdCol(i).ColumnWidth
+                        ' A width under MinimumWidth (the hidden 0-width columns) is taken as MinimumWidth.
+                        .Width = Math.Max(modServiceDeclares.arrGrdCol(i).ColumnWidth, .MinimumWidth)
                     End With
                     grdWhat.Columns.Add(grd)
                     If i = 0 Then
@@ -1048,6 +1049,9 @@ Module modShowFunctions
             rsSearch = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
             If rsSearch.Count > 0 Then
                 lRetValue = CInt(rsSearch.Item(0)("Nr"))
+            Else
+                ' No such employee: 0, not the position of the space kept from above.
+                lRetValue = 0
             End If
         Catch ex As Exception
         End Try

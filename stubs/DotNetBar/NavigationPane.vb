@@ -174,6 +174,11 @@ Namespace DevComponents.DotNetBar
 
         ''' <summary>Lays out a button for each visible item and shows the checked item's panel.</summary>
         Public Sub RecalcLayout()
+            ' A hidden item cannot stay the shown one: the first visible button item takes its place.
+            If Selected IsNot Nothing AndAlso Not Selected.Visible Then
+                Dim first As ButtonItem = Items.OfType(Of ButtonItem)().FirstOrDefault(Function(b) b.Visible)
+                If first IsNot Nothing Then first.Checked = True : Return
+            End If
             Dim y As Integer = 0
             Dim h As Integer = 32 + ItemPaddingTop + ItemPaddingBottom
             For Each item As BaseItem In Items

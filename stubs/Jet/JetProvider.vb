@@ -249,8 +249,25 @@ Namespace Global.Jet
         End Function
 
         Private Function Run(ByVal sql As String) As Integer
-            Inner.CommandText = JetSql.Rewrite(sql)
+            Inner.CommandText = JetSql.Rewrite(WithFieldList(sql))
             Return Inner.ExecuteNonQuery()
+        End Function
+
+        ''' <summary>
+        ''' INSERT INTO t SELECT ... without a field list: Jet appends each selected column to the
+        ''' field of the same name, SQLite by position, so the list is named from the SELECT.
+        ''' </summary>
+        Private Function WithFieldList(ByVal sql As String) As String
+            Dim m As Match = Regex.Match(sql, "^\s*INSERT\s+INTO\s+((?:\w+\.)?(?:\[[^\]]+\]|\w+))\s+(SELECT\b.*)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            If Not m.Success Then Return sql
+            Dim columns As New List(Of String)
+            Inner.CommandText = JetSql.Rewrite(m.Groups(2).Value)
+            Using r As DbDataReader = Inner.ExecuteReader(CommandBehavior.SchemaOnly)
+                For i As Integer = 0 To r.FieldCount - 1
+                    columns.Add("[" & r.GetName(i) & "]")
+                Next
+            End Using
+            Return "INSERT INTO " & m.Groups(1).Value & " (" & String.Join(", ", columns) & ") " & m.Groups(2).Value
         End Function
     End Class
 

@@ -30,6 +30,8 @@ Namespace Global.Jet
                 ' Jet names an index within its table, SQLite within the database.
                 s = Regex.Replace(s, "\bINDEX\s+(\w+)\s+ON\s+(\[([^\]]+)\]|(\w+))", "INDEX [$3$4_$1] ON $2", I)
                 s = Regex.Replace(s, "\s+WITH\s+PRIMARY\b", "", I)
+                ' Jet takes the reserved word Group after a table name (MainResult.Group), SQLite only in brackets.
+                s = Regex.Replace(s, "\.Group\b", ".[Group]", I)
                 ' UPDATE [T] SET [T].[a] = ...: SQLite names the column alone.
                 If bUpdate Then s = Regex.Replace(s, "(\bSET\s+|,\s*)(?:\[[^\]]+\]|\w+)\.(\[[^\]]+\]|\w+)(\s*=)", "$1$2$3", I)
                 If bTable Then

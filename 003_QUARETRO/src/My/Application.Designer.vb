@@ -18,6 +18,7 @@ Namespace My
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
             Me.MainForm = Global.QUARETRO.frmMain
+            AddHandler Me.MainForm.MdiChildActivate, AddressOf MdiChildActivated
         End Sub
     End Class
 End Namespace
