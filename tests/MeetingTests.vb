@@ -139,6 +139,20 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
+    Public Sub Job2ListedRowsAreNoEditWhenAnotherRowIsChosen()
+        ' Choosing a row saves the row edited before; the listed rows are no edit (though Mono
+        ' reports their cells as set), so none is written back, e.g. with its title trimmed.
+        NewMeetingProject()
+        Dim nNr As Integer = AddMeeting("Retro  ", 1, 1, "1")
+        AddMeeting("Kickoff", 1, 1, "1")
+        Dim m As frmMeeting = OpenMeetings()
+        Assert.Equal("Kickoff,Retro  ", Titles(m))
+        m.grd.CurrentCell = m.grd("Agenda/Title", 0)
+        Run(m, "grd_SelectionChanged", m.grd, EventArgs.Empty)
+        Assert.Equal("Retro  ", Rows("SELECT [Title] FROM [Meeting] WHERE [Nr] = " & nNr).Rows(0)(0))
+    End Sub
+
+    <Fact>
     Public Sub Job4NewAndCopiedMeetingsOpenWithTheirAgendaTree()
         NewMeetingProject()
         Dim nFrom As Integer = AddMeeting("Kickoff", 1, 1, "1")

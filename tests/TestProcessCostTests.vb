@@ -242,8 +242,13 @@ Public Class TestProcessCostTests
         tp.cbo6.SelectedIndex = Item(tp.cbo6, "A")
         tp.grd.CurrentCell = tp.grd.Item(3, 0)
         tp.TPLinkOI()
-        Assert.Equal(CStr(n1), Global.QUARETRO.My.MyProject.Forms.frmOpenItem.sTPNum)
         Assert.True(tp.IsDisposed)
+        ' It opens the open item section on the items made from that test, not on its group.
+        BLLDF.ExecuteSQL(1, "INSERT INTO [Open Item] (OpenItem, Code, Responsible, TPNumber) VALUES (9, '1', ?, 0)", nA)
+        Dim list As frmOpenItem = Global.QUARETRO.My.MyProject.Forms.frmOpenItem
+        Run(list, "frmOpenItem_Load", list, EventArgs.Empty)
+        Run(list, "frmOpenItem_Shown", list, EventArgs.Empty)
+        Assert.Equal({2, oi("OpenItem").ToString}, {list.grd.Rows.Count, list.grd.Item("Ref Nr", 0).Value.ToString})
     End Sub
 
     <Fact>

@@ -21,11 +21,11 @@ Partial Public Class frmCostControl
             ' loading fails.
             bLoading = True
             Me.Cursor = Cursors.WaitCursor
-            If grd.Columns.Count > 0 Then
-                grd.Columns.Clear()
-            End If
             If grd.Rows.Count > 0 Then
                 grd.Rows.Clear()
+            End If
+            If grd.Columns.Count > 0 Then
+                grd.Columns.Clear()
             End If
             ' LoadGridNames must run before InitializeButtons and the loop, because both index
             ' arrGrdCol(0) to arrGrdCol(10).
@@ -333,6 +333,9 @@ Partial Public Class frmCostControl
 
         bNew = False
         Dim sError As String = String.Empty
+        ' Mono raises this while rows are cleared, before they go and with no current row; .NET once
+        ' they are gone.
+        If IsNothing(grd.CurrentRow) Then Exit Sub
         Try
             ' bLoading is True for the whole handler and is cleared in Finally.
             bLoading = True

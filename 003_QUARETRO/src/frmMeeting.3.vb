@@ -309,8 +309,9 @@ Partial Public Class frmMeeting
             ' A zero m_nSort rebuilds every column. LoadGridNames must run before
             ' InitializeButtons, which reads arrGrdCol for the column names.
             If m_nSort = 0 Then
-                If grd.Columns.Count > 0 Then grd.Columns.Clear()
+                ' Rows go first: .NET drops them with the last column, Mono keeps them without cells.
                 If grd.Rows.Count > 0 Then grd.Rows.Clear()
+                If grd.Columns.Count > 0 Then grd.Columns.Clear()
                 LoadGridNames()
                 InitializeButtons()
                 ClearDetails()
@@ -444,6 +445,11 @@ Partial Public Class frmMeeting
                         End If
                     End With
                 Next i
+                ' Mono raises CellValueChanged for each cell of a row added with its values, and
+                ' SelectionChanged before they are in: the loaded rows are no edit, and the details
+                ' show the current row.
+                bChanged = False : nIndex = -1
+                If grd.RowCount > 1 Then ShowDetails(grd.CurrentRow.Index)
                 Me.cmd4.Enabled = True
             Else
                 grd.Rows(0).Selected = True

@@ -40,6 +40,10 @@ Partial Public Class frmMeeting
                 Else
                     bCancel = True
                 End If
+            ElseIf e.KeyCode = Keys.Delete AndAlso Not grid.CurrentRow.IsNewRow Then
+                ' The grid deletes no row itself (Mono would, raising no UserDeletingRow), so the
+                ' Del key takes the grid's own delete path here.
+                grd_UserDeletingRow(grid, New DataGridViewRowCancelEventArgs(grid.CurrentRow))
             End If
             If e.KeyCode = Keys.F2 Then
                 ' F2 allows cell editing. SelectionChanged restores FullRowSelect and clears

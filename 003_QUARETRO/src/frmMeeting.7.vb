@@ -594,6 +594,8 @@ Partial Public Class frmMeeting
     Private Sub grd_UserAddedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles grd.UserAddedRow
         Dim nrb As String = String.Empty
         Dim aWord() As String
+        Dim bWas As Boolean = bChanged
+        Dim nWas As Integer = nIndex
         Try
             ' A new row is filled with the main employee as leader and today's date in
             ' g_sDateFormat.
@@ -612,11 +614,14 @@ Partial Public Class frmMeeting
                 grd("Meeting Type", grd.CurrentRow.Index).Value = nrb
             End If
             cbo3.Text = nrb
-            ' This marks the added row as pending for SaveData1.
-            bChanged = True
         Catch ex As Exception
 
         End Try
+        ' .NET raises this once the user types into the new row, Mono already when the new row
+        ' becomes current (after a delete too): the defaults alone are no edit, so a pending edit
+        ' stays as it was until the user's own edit is in.
+        bChanged = bWas Or grd.IsCurrentCellDirty
+        nIndex = If(grd.IsCurrentCellDirty, grd.CurrentRow.Index, nWas)
     End Sub
 
 End Class

@@ -622,6 +622,7 @@ Partial Class frmMeeting
         Me.Panel1.Size = New System.Drawing.Size(1183, 336)
         Me.Panel1.TabIndex = 88
         'grd
+        Me.grd.AllowUserToDeleteRows = False
         Me.grd.AllowUserToResizeRows = False
         DataGridViewCellStyle3.BackColor = System.Drawing.Color.FromArgb(CType(CType(214, Byte), Integer), CType(CType(231, Byte), Integer), CType(CType(255, Byte), Integer))
         DataGridViewCellStyle3.ForeColor = System.Drawing.Color.Black

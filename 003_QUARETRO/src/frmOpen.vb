@@ -467,7 +467,7 @@ Public Class frmOpen
                         ' reopens that project instead of the one just chosen.
                         sFile = frmMain.sTempPath.ToString
 
-                        Me.Dispose()
+                        Me.Hide()
                         bok = OpenDatabase(sFile, False)
                         ReOpenTable(bok)
 

@@ -166,8 +166,8 @@ Partial Public Class frmTestProcess
                 ' The combo, button and checkbox columns are the same objects on every rebuild. A
                 ' DataGridView column can belong to only one grid at a time, and Columns.Add
                 ' throws otherwise, so they must be detached here before being added again below.
-                If grd.Columns.Count > 0 Then grd.Columns.Clear()
                 If grd.Rows.Count > 0 Then grd.Rows.Clear()
+                If grd.Columns.Count > 0 Then grd.Columns.Clear()
                 ' InitializeButtons reads arrGrdCol, so LoadGridNames must run first. Both must
                 ' finish before the loop adds the prepared columns.
                 Call LoadGridNames()
