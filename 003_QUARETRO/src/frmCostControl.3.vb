@@ -21,6 +21,7 @@ Partial Public Class frmCostControl
             ' loading fails.
             bLoading = True
             Me.Cursor = Cursors.WaitCursor
+            ' Rows go first: .NET drops them with the last column, Mono keeps them without cells.
             If grd.Rows.Count > 0 Then
                 grd.Rows.Clear()
             End If

@@ -166,6 +166,7 @@ Partial Public Class frmTestProcess
                 ' The combo, button and checkbox columns are the same objects on every rebuild. A
                 ' DataGridView column can belong to only one grid at a time, and Columns.Add
                 ' throws otherwise, so they must be detached here before being added again below.
+                ' Rows go first: .NET drops them with the last column, Mono keeps them without cells.
                 If grd.Rows.Count > 0 Then grd.Rows.Clear()
                 If grd.Columns.Count > 0 Then grd.Columns.Clear()
                 ' InitializeButtons reads arrGrdCol, so LoadGridNames must run first. Both must
