@@ -199,6 +199,29 @@ Public Class ResultTests
     End Sub
 
     <Fact>
+    Public Sub AfterCreateOITheOpenItemsFilterListsTheResult()
+        Dim nA As Integer = Login()
+        Dim r1 As Integer = AddResult(nA, "Login fails")
+        Dim res As frmResult = Pick(OpenResult(), 0)
+        Run(res, "CreateOI", CStr(r1))
+        res.cbo6.SelectedIndex = Item(res.cbo6, "Y")
+        Assert.Equal({2, r1}, {res.grd.Rows.Count, CInt(res.grd.Item("Nr", 0).Value)})
+    End Sub
+
+    <Fact>
+    Public Sub ASecondCreateOICopiesTheResultsDocumentsOnly()
+        Dim nA As Integer = Login()
+        Dim r1 As Integer = AddResult(nA, "Login fails")
+        BLLDF.ExecuteSQL(1, "UPDATE Result SET Documents = ? WHERE Nr = ?", True, r1)
+        BLLDF.ExecuteSQL(1, "INSERT INTO Documents (Type, TypeNr, Document, DocumentPath, Comments) VALUES (3, ?, 'spec.txt', 'C:\docs\', '')", r1)
+        Dim res As frmResult = Pick(OpenResult(), 0)
+        ' The first open item's copy has the result's number too (both are the first of their table).
+        Run(res, "CreateOI", CStr(r1))
+        Run(res, "CreateOI", CStr(r1))
+        Assert.Equal(1, Rows("SELECT * FROM Documents WHERE Type = 2 AND TypeNr = " & NewNr("Open Item")).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub Job5LinksOpenItemsAndOpensTheLinkedOne()
         Dim nA As Integer = Login()
         Dim r1 As Integer = AddResult(nA, "Login fails")
@@ -294,6 +317,22 @@ Public Class ResultTests
         res.ShowDetails(0)
         Assert.True(res.chk2.Checked)
         Assert.Equal(0, d.nNR)
+    End Sub
+
+    <Fact>
+    Public Sub ATestProcessGetsTheResultsDocumentsOnly()
+        Dim nA As Integer = Login()
+        Dim r1 As Integer = AddResult(nA, "Login fails")
+        BLLDF.ExecuteSQL(1, "UPDATE Result SET Documents = ? WHERE Nr = ?", True, r1)
+        BLLDF.ExecuteSQL(1, "INSERT INTO Documents (Type, TypeNr, Document, DocumentPath, Comments) VALUES (3, ?, 'spec.txt', 'C:\docs\', '')", r1)
+        Dim res As frmResult = Pick(OpenResult(), 0)
+        ' The open item's copy has the result's number too.
+        Run(res, "CreateOI", CStr(r1))
+        Dim d As frmTestProcessD = Global.QUARETRO.My.MyProject.Forms.frmTestProcessD
+        d.Show()
+        res.chk2.Checked = True
+        d.cmd1.PerformClick()
+        Assert.Equal(1, Rows("SELECT * FROM Documents WHERE Type = 5").Rows.Count)
     End Sub
 
     <Fact>

@@ -469,9 +469,9 @@ Partial Public Class frmResult
             If dv1.Count <> 0 Then
                 nNr = Val(dv1(0)("Nr").ToString.Trim)
             End If
-            ' Each Documents row with this TypeNr is copied as a new Type 2 row. The text values
+            ' Each Documents row of this result is copied as a new Type 2 row. The text values
             ' are quoted and passed through CheckForQuote.
-            sTable = "SELECT * FROM Documents WHERE TypeNr = " & lTemp & ""
+            sTable = "SELECT * FROM Documents WHERE Type = " & DokArt.lResult & " AND TypeNr = " & lTemp & ""
             dv = (BLLDF.ExecuteDataTable(1, sTable)).DefaultView
             If dv.Count > 0 Then
                 For n = 0 To dv.Count - 1

@@ -138,6 +138,7 @@ Partial Public Class frmResult
             sCreate = sCreate & "WHERE (([" & m_sTable & "].[Nr] = " & sNr & ")) "
 
             BLLDF.ExecuteSQL(1, sCreate)
+            saveOINumber(CInt(sNr), CInt(ShowOINum(CLng(sNr))))
 
         Catch ex As Exception
 

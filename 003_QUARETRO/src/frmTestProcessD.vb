@@ -401,7 +401,7 @@ Public Class frmTestProcessD
             End If
 
             ' Documents attached to the result are found by its number passed in lTemp.
-            sSQL = "SELECT * FROM Documents WHERE TypeNr = " & lTemp & ""
+            sSQL = "SELECT * FROM Documents WHERE Type = 3 AND TypeNr = " & lTemp & ""
             dvDoc = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
             If dvDoc.Count > 0 Then
                 For i As Integer = 0 To dvDoc.Count - 1
