@@ -184,19 +184,51 @@ Public Class OpenItemTests
         Dim n1 As Integer = AddOI("Wiring", nA)
         Dim f As frmOpenItem = OpenItems()
         f.grd.CurrentCell = f.grd("Title", 0)
-        Dim sFile As String = TestFolder & "\plan.txt"
+        ' Mono hands the drop a "/" path: the item keeps the name, the Documents folder a copy.
+        Dim sFile As String = IO.Path.Combine(TestFolder, "plan.txt")
         IO.File.WriteAllText(sFile, "plan")
         Dim d As New DataObject(DataFormats.FileDrop, New String() {sFile})
         Run(f, "grd1_DragDrop", f.grd1, New DragEventArgs(d, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
         Assert.Equal("plan.txt", BLLDF.ExecuteDataTable(1, "SELECT Document FROM Documents WHERE Type = 2 AND TypeNr = ?", n1).Rows(0)(0))
         Assert.True(CBool(f.grd("Documents", 0).Value))
         Assert.Equal("plan.txt", f.grd1.Item("Document Name", 0).Value.ToString)
+        Assert.Equal("plan", IO.File.ReadAllText(g_sAppPath & "Documents\plan.txt"))
         ' "Attachment" hands the item to frmDocument (shown already, so its ShowDialog refuses).
         Dim doc As frmDocument = Global.QUARETRO.My.MyProject.Forms.frmDocument
         doc.Show()
         Run(f, "cmd4_Click", f.cmd4, EventArgs.Empty)
         Assert.Equal({2, n1}, {CInt(doc.nType), CInt(doc.nTypeNr)})
         doc.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Job1TheListOpensOnTheOpenItemsOnly()
+        Dim nA As Integer = Login()
+        AddOI("Wiring", nA)
+        BLLDF.ExecuteSQL(1, "UPDATE [Open Item] SET DateDone = '2024-05-01 00:00:00' WHERE Nr = ?", AddOI("Export", nA))
+        Assert.Equal("Wiring", Titles(OpenItems()))
+    End Sub
+
+    <Fact>
+    Public Sub Job2AnEmptiedTitleIsRefused()
+        Dim nA As Integer = Login()
+        Dim n1 As Integer = AddOI("Wiring", nA)
+        Dim f As frmOpenItem = OpenItems()
+        ' Under Mono the emptied cell holds "". The refusal's message box is closed when it shows.
+        Dim sMsg As String = Nothing
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each m As Form In Application.OpenForms
+                                   If m.Modal Then t.Stop() : sMsg = m.Text : m.Close() : Exit For
+                               Next
+                           End Sub
+        t.Start()
+        f.grd.CurrentCell = f.grd("Title", 0)
+        f.grd("Title", 0).Value = ""
+        Run(f, "grd_Leave", f.grd, EventArgs.Empty)
+        t.Dispose()
+        Assert.Equal(ShowMessage(391), sMsg)
+        Assert.Equal("Wiring", Item(n1)("Title").ToString)
     End Sub
 
     <Fact>

@@ -243,7 +243,9 @@ Public Class TestProcessCostTests
         tp.grd.CurrentCell = tp.grd.Item(3, 0)
         tp.TPLinkOI()
         Assert.True(tp.IsDisposed)
-        ' It opens the open item section on the items made from that test, not on its group.
+        ' It opens the open item section on the items made from that test, not on its group (the
+        ' list shows "Open Only" at first, so the item is opened again).
+        BLLDF.ExecuteSQL(1, "UPDATE [Open Item] SET DateDone = NULL WHERE Nr = ?", oi("Nr"))
         BLLDF.ExecuteSQL(1, "INSERT INTO [Open Item] (OpenItem, Code, Responsible, TPNumber) VALUES (9, '1', ?, 0)", nA)
         Dim list As frmOpenItem = Global.QUARETRO.My.MyProject.Forms.frmOpenItem
         Run(list, "frmOpenItem_Load", list, EventArgs.Empty)

@@ -303,11 +303,10 @@ Public Class Formats
         sTempString = ""
         Try
             iCharLen = Len(sWhatPath)
-            ' iSlash counts the characters after the last backslash, so "C:\dir\a.txt" gives
-            ' "a.txt". Only "\" splits, not "/". A path ending in "\", or with no backslash, comes
-            ' back whole.
+            ' iSlash counts the characters after the last backslash or slash, so "C:\dir\a.txt"
+            ' and "/dir/a.txt" give "a.txt". A path ending in one, or with neither, comes back whole.
             For iSlash = 0 To iCharLen - 1
-                If Mid(sWhatPath, iCharLen - iSlash, 1) = "\" Then
+                If Mid(sWhatPath, iCharLen - iSlash, 1) = "\" Or Mid(sWhatPath, iCharLen - iSlash, 1) = "/" Then
                     sTempString = Right(sWhatPath, iSlash)
                     Exit For
                 End If

@@ -130,6 +130,7 @@ Partial Public Class frmOpenItem
             ' while bLoading is still True.
             sSort = ShowMessage(404) + Space(100) + "0"
             chckCbo5.CheckBoxItems(sSort).Checked = True
+            sChckCbo5 = CheckedCodes(chckCbo5)
             ' CreateSQLPrint applies this only to the sort orders that have their own case.
             m_Desc = True
 

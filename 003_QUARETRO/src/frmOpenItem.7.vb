@@ -31,7 +31,7 @@ Partial Public Class frmOpenItem
             ReDim Preserve arrField(nCount)
             arrField(nCount).Name = "Title"
             ' The title is required. Without it nothing is written and the method returns early.
-            If Not IsNothing(grd("Title", nRow).Value) Then
+            If Not IsNothing(grd("Title", nRow).Value) AndAlso Trim(grd("Title", nRow).Value.ToString) <> "" Then
                 scode = F.CheckForQuote(Trim(grd("Title", nRow).Value.ToString))
                 arrField(nCount).Value = "'" & F.CheckForQuote(Trim(grd("Title", nRow).Value.ToString)) & "'"
             Else
