@@ -71,6 +71,8 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 doc.PrinterSettings.Collate = collated
                 AddHandler doc.PrintPage,
                     Sub(sender As Object, e As PrintPageEventArgs)
+                        ' Mono's printer page counts in points, not in the hundredths of an inch of the margins.
+                        e.Graphics.ScaleTransform(0.72F, 0.72F)
                         Dim y As Single = e.MarginBounds.Top
                         While nLine < lines.Length AndAlso y + font.GetHeight(e.Graphics) <= e.MarginBounds.Bottom
                             e.Graphics.DrawString(lines(nLine), font, Brushes.Black, e.MarginBounds.Left, y)
