@@ -359,4 +359,67 @@ Public Class TestProcessCostTests
         Assert.Equal({100.0, 100.0, 0.0}, {cc.ComputeDifference(400, 500), cc.ComputeDifference(500, 400), cc.ComputeDifference(500, 0)})
         cc.Dispose()
     End Sub
+
+    <Fact>
+    Public Sub CostLineStoresTheTotalWithItsLastField()
+        Dim nA As Integer = Login()
+        CostTables()
+        AddLine(nA, 1, 2)
+        SaveCTF("Cost", "True")
+        Dim cc As frmCostControl = OpenCostControl("1 - Build", "2 - Run")
+        cc.grd.CurrentCell = cc.grd.Item(4, 0)
+        cc.txt2.Text = "10"
+        ' Under the keyboard Leave comes before LostFocus.
+        Run(cc, "txt1_KeyDown", cc.txt2, New KeyEventArgs(Keys.D0))
+        Run(cc, "txt1_Leave", cc.txt2, EventArgs.Empty)
+        Assert.Equal("110", Rows("SELECT Total FROM CostControl").Rows(0)(0).ToString)
+    End Sub
+
+    <Fact>
+    Public Sub CostAddAloneStoresNoLine()
+        Dim nA As Integer = Login()
+        CostTables()
+        AddLine(nA, 1, 2)
+        SaveCTF("Cost", "True")
+        Dim cc As frmCostControl = OpenCostControl("1 - Build", "2 - Run")
+        Run(cc, "AddToolStripMenuItem1_Click", Nothing, EventArgs.Empty)
+        cc.grd.CurrentCell = cc.grd.Item(4, 0)
+        Assert.Equal(1, Rows("SELECT * FROM CostControl").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CostSecondNewLineKeepsItsValues()
+        Dim nA As Integer = Login()
+        Dim nB As Integer = AddEmployee("Jones", "Bob")
+        CostTables()
+        AddLine(nA, 1, 2)
+        SaveCTF("Cost", "True")
+        Dim cc As frmCostControl = OpenCostControl("1 - Build", "2 - Run")
+        ' With its handle the grid keeps a current row through the reload, as on the screen.
+        Dim h As IntPtr = cc.grd.Handle
+        Run(cc, "AddToolStripMenuItem1_Click", Nothing, EventArgs.Empty)
+        cc.cbo1.SelectedIndex = Item(cc.cbo1, "1")
+        Run(cc, "txt1_Leave", cc.cbo1, EventArgs.Empty)
+        cc.cbo0.SelectedIndex = Item(cc.cbo0, CStr(nB))
+        Run(cc, "txt1_Leave", cc.cbo0, EventArgs.Empty)
+        Dim r As DataRow = Rows("SELECT * FROM CostControl ORDER BY Nr DESC").Rows(0)
+        Assert.Equal({CStr(nB), "1", "50", "2", "1"}, {r("Employee").ToString, r("PerformanceType").ToString, r("Rate").ToString, r("Phase").ToString, r("Category").ToString})
+    End Sub
+
+    <Fact>
+    Public Sub CostDifferenceAgainstTheActualOfTheRowChosen()
+        Dim nA As Integer = Login()
+        CostTables()
+        AddLine(nA, 1, 2) : AddLine(nA, 1, 2)
+        SaveCTF("Cost", "True")
+        Dim cc As frmCostControl = OpenCostControl("1 - Build", "2 - Run")
+        ' Grid row 1 is the line Nr 1: its actual, stored when row 0 is chosen again.
+        For Each n As Integer In {0, 1}
+            cc.grd.CurrentCell = cc.grd.Item(7, n)
+            cc.grd.Item(7, n).Value = "150"
+        Next
+        cc.grd.CurrentCell = cc.grd.Item(7, 0)
+        Dim r As DataRow = Rows("SELECT * FROM CostControl ORDER BY Nr").Rows(0)
+        Assert.Equal({"100", "150", "50"}, {r("Total").ToString, r("ISValue").ToString, r("Difference").ToString})
+    End Sub
 End Class

@@ -398,6 +398,8 @@ Partial Public Class frmCostControl
             ' Details are refreshed only when the grid has more than one row.
             If grd.RowCount > 1 Then
 
+                ' The row selected above raised this handler again, which cleared bLoading.
+                bLoading = True
                 Call ClearDetails()
                 If bRight Then
                     ShowDetails(m_nRow)

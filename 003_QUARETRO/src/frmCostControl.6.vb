@@ -390,11 +390,17 @@ Partial Public Class frmCostControl
     ''' A row added by the user gets phase and category from PhaseCat_Update.
     ''' </summary>
     Private Sub grd_UserAddedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles grd.UserAddedRow
+        Dim bWas As Boolean = bChanged
+        Dim nWas As Integer = nIndex
         Try
             PhaseCat_Update()
         Catch ex As Exception
 
         End Try
+        ' .NET raises this once the user types into the new row, Mono already when the new row
+        ' becomes current: the defaults alone are no edit.
+        bChanged = bWas Or grd.IsCurrentCellDirty
+        nIndex = If(grd.IsCurrentCellDirty, grd.CurrentRow.Index, nWas)
     End Sub
 
     Private Sub cbo0_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo0.SelectedIndexChanged, cbo1.SelectedIndexChanged, cbo2.SelectedIndexChanged, cbo3.SelectedIndexChanged
@@ -500,6 +506,8 @@ Partial Public Class frmCostControl
     Private Sub txt1_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo1.Leave, txt1.Leave, cbo0.Leave, cbo2.Leave, cbo3.Leave, txt2.Leave
         Dim bSkipall As Boolean = False
         Try
+            ' The save takes txt3; under the keyboard Leave comes before LostFocus, which sets it.
+            txt3.Text = ComputeTotal(False).ToString("#,##0.00")
             ' Count - 1 leaves out the grid's last row, so this branch is taken when at least one
             ' other row exists.
             If grd.Rows.Count - 1 <> 0 Then
@@ -525,6 +533,8 @@ Partial Public Class frmCostControl
                             End Try
                         End If
                         ShowData1()
+                        ' Shown as a row change shows it: the new row is back first and current.
+                        grd_SelectionChanged(grd, EventArgs.Empty)
                         GrdRowChange()
                     End If
                 End If
@@ -540,6 +550,8 @@ Partial Public Class frmCostControl
                     End If
 
                     ShowData1()
+                    ' Shown as a row change shows it: the new row is back first and current.
+                    grd_SelectionChanged(grd, EventArgs.Empty)
                     GrdRowChange()
                 End If
             End If
