@@ -295,6 +295,76 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
+    Public Sub Job2ANewTestShowsItsDetailsAfterItsFirstSave()
+        ' The first field left saves the new test and reloads the list; the next field's save
+        ' takes the details shown, so they must be the new test's. With its handle, as on screen,
+        ' the grid takes a current row on the reload.
+        Dim nA As Integer = Login()
+        Dim tp As frmTestProcess = OpenTestProcess()
+        Dim h As IntPtr = tp.grd.Handle
+        Run(tp, "AddToolStripMenuItem1_Click", Nothing, EventArgs.Empty)
+        tp.cbo3.SelectedIndex = Item(tp.cbo3, CStr(nA))
+        Run(tp, "cbo5_MouseClick", tp.cbo3, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Run(tp, "SavedataOnLeave_Leave", tp.cbo3, EventArgs.Empty)
+        tp.msk0.Text = "03/05/2024"
+        Run(tp, "cbo5_MouseClick", tp.cbo3, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Run(tp, "SavedataOnLeave_Leave", tp.msk0, EventArgs.Empty)
+        Assert.Equal(New Date(2024, 3, 5), CDate(Mine(nA).Rows(0)("PDueDate")))
+    End Sub
+
+    <Fact>
+    Public Sub Job2AddAloneStoresNoTest()
+        ' Mono raises UserAddedRow as the new row becomes current, before anything is typed.
+        Login()
+        Dim tp As frmTestProcess = OpenTestProcess()
+        Dim h As IntPtr = tp.grd.Handle
+        Run(tp, "AddToolStripMenuItem1_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(0, Rows("SELECT * FROM TestProcess").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Job1AndJob6TheStatusOKIsSavedAndFiltered()
+        ' "OK" is the first entry of the status lists.
+        Dim nA As Integer = Login()
+        Dim d As New frmTestProcessD
+        d.Show()
+        d.cbo0.SelectedIndex = Item(d.cbo0, CStr(nA))
+        d.cbo1.SelectedIndex = Item(d.cbo1, CStr(nA))
+        d.cbo2.SelectedIndex = Item(d.cbo2, "O")
+        d.cmd1.PerformClick()
+        AddTest(nA, nA, "V")
+        Dim tp As frmTestProcess = OpenTestProcess()
+        tp.cbo2.SelectedIndex = Item(tp.cbo2, "O")
+        Assert.Equal({2, CStr(Mine(nA).Rows(0)("Nr"))}, {tp.grd.Rows.Count, tp.grd.Item("Nr", 0).Value.ToString})
+    End Sub
+
+    <Fact>
+    Public Sub Job1SortsByTheStatusWritten()
+        Dim nA As Integer = Login()
+        AddTest(nA, nA, "V")
+        Dim n2 As Integer = AddTest(nA, nA, "N")
+        Dim tp As frmTestProcess = OpenTestProcess()
+        ClickHeader(tp, 14)
+        Assert.Equal(CStr(n2), tp.grd.Item("Nr", 0).Value.ToString)
+    End Sub
+
+    <Fact>
+    Public Sub Job5TheItemsMadeForAnotherTesterAreListed()
+        ' The test's tester, Bob Jones, is the item's responsible, not Anna Smith logged in.
+        Dim nA As Integer = Login()
+        Dim n1 As Integer = AddTest(nA, AddEmployee("Jones", "Bob"), "V")
+        Dim tp As frmTestProcess = OpenTestProcess()
+        tp.cbo1.SelectedIndex = 0
+        tp.grd.CurrentCell = tp.grd.Item(3, 0)
+        Run(tp, "CreateOI", CStr(n1))
+        tp.TPLinkOI()
+        Dim list As frmOpenItem = Global.QUARETRO.My.MyProject.Forms.frmOpenItem
+        Run(list, "frmOpenItem_Load", list, EventArgs.Empty)
+        Run(list, "frmOpenItem_Shown", list, EventArgs.Empty)
+        Assert.Equal(2, list.grd.Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub Job8ListsTheLinesOfANodeAsTheCostSettingNestsThem()
         Dim nA As Integer = Login()
         Dim nB As Integer = AddEmployee("Jones", "Bob")

@@ -12,6 +12,7 @@ Partial Public Class frmTestProcess
             If nNr > 0 Then
                 frmMain.lblNum.Text = "2"
                 frmOpenItem.sTPNum = nNr.ToString
+                frmOpenItem.sEmpTemp = grd.Item("TResponsibleNr", grd.CurrentRow.Index).Value.ToString
                 frmOpenItem.bBtnShowOI = True
                 frmOpenItem.MdiParent = frmMain
                 frmOpenItem.Dock = DockStyle.Fill

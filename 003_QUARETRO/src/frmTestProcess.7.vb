@@ -323,7 +323,7 @@ Partial Public Class frmTestProcess
             If dvMain.Count <> 0 Then
                 With dvMain(0)
                     sBody = ShowMessage(495) & .Item("Nr").ToString.Trim & vbCrLf
-                    sEmpNum = .Item("TStatus").ToString.Trim
+                    sEmpNum = .Item("TStatus2").ToString.Trim
                     sBody = sBody & ShowMessage(1322) & sEmpNum & vbCrLf
                     If Not .Item("PDueDate").ToString.Trim = "" Then
                         sEmpNum = FormatDateTime(CDate(.Item("PDueDate").ToString.Trim), DateFormat.ShortDate).ToString.Trim

@@ -339,6 +339,8 @@ Partial Public Class frmTestProcess
 
     Private Sub grd_UserAddedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles grd.UserAddedRow
         Dim sTemp As String = String.Empty
+        Dim bWas As Boolean = bChanged
+        Dim nWas As Integer = nIndex
         Try
             ' New rows get the employee logged in on the main form as the responsible person.
             sTemp = Get4Combo(CStr(frmMain.EmpNrMain), 1)
@@ -347,6 +349,11 @@ Partial Public Class frmTestProcess
             frmMain.cmd12.Enabled = True
         Catch ex As Exception
         End Try
+        ' .NET raises this once the user types into the new row, Mono already when the new row
+        ' becomes current: the default alone is no edit, so a pending edit stays as it was until
+        ' the user's own edit is in.
+        bChanged = bWas Or grd.IsCurrentCellDirty
+        nIndex = If(grd.IsCurrentCellDirty, grd.CurrentRow.Index, nWas)
     End Sub
 
 End Class

@@ -164,9 +164,11 @@ Partial Public Class frmTestProcess
                     End With
                 Next I
                 ' Mono raises CellValueChanged for the cells of each row added here, which marks the
-                ' last row as edited; the rows of the list are not edits, so nothing is to be saved.
+                ' last row as edited, and SelectionChanged before they are in: the rows of the list
+                ' are not edits, so nothing is to be saved, and the details show the current row.
                 bChanged = False
                 cmd4.Enabled = True
+                If grd.RowCount > 1 Then ShowDetails(grd.CurrentRow.Index)
             Else
                 ClearDetails()
                 ' The grid keeps a new-row placeholder, so RowCount - 1 is the number of real

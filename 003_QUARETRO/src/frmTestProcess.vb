@@ -187,7 +187,8 @@ Partial Public Class frmTestProcess
                 sSQL &= "WHERE ((MainResult.Code = '" & sTCode & "') OR (MainResult.Group = '" & sTCode & "') OR (MainResult.SubGroup = '" & sTCode & "') OR ([" & m_sTable & "].Code = '" & sTCode & "')) "
             End If
 
-            ' Index 0 of these filter combos means no filter, so it never adds a condition.
+            ' Index 0 of these filter combos means no filter, so it never adds a condition; the
+            ' status list (cbo2) has no such entry.
             If Trim(cbo0.Text.ToString) <> "" And cbo0.SelectedIndex <> 0 Then
                 sCode = Get100Code(Trim(cbo0.Text.ToString))
                 If sCode <> "" Then
@@ -200,7 +201,7 @@ Partial Public Class frmTestProcess
                     sSQL &= "AND ([" & m_sTable & "].TResponsible = " & SqlNumber(sCode) & ") "
                 End If
             End If
-            If Trim(cbo2.Text.ToString) <> "" And cbo2.SelectedIndex <> 0 Then
+            If Trim(cbo2.Text.ToString) <> "" Then
                 sCode = Get100Code(Trim(cbo2.Text.ToString))
                 If sCode <> "" Then
                     sSQL &= "AND ([" & m_sTable & "].TStatus2 = '" & Replace(sCode, "'", "''") & "') "
@@ -308,9 +309,9 @@ Partial Public Class frmTestProcess
                     End If
                 Case 14     'Status
                     If m_Desc Then
-                        sSQL &= "ORDER By [" & m_sTable & "].TStatus desc;"
+                        sSQL &= "ORDER By [" & m_sTable & "].TStatus2 desc;"
                     Else
-                        sSQL &= "ORDER By [" & m_sTable & "].TStatus;"
+                        sSQL &= "ORDER By [" & m_sTable & "].TStatus2;"
                     End If
                 Case Else
                     sSQL &= "ORDER By [" & m_sTable & "].Code, [" & m_sTable & "].Nr desc;"

@@ -90,7 +90,7 @@ Public Class frmTestProcessD
             lCounter = lCounter + 1
             ReDim Preserve arrField(lCounter)
             arrField(lCounter).Name = "TStatus2"
-            If Trim(cbo2.Text) <> "" And cbo2.SelectedIndex <> 0 Then
+            If Trim(cbo2.Text) <> "" Then
                 sTemp = Get100Code(Trim(cbo2.Text))
                 ' Status is stored as quoted text, so no choice gives an empty string rather than
                 ' 0 or NULL.
