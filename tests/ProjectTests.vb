@@ -24,6 +24,23 @@ Public Class ProjectTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>
+    ''' Runs a user's action that opens modal dialogs; a timer hands each modal dialog, as it comes
+    ''' up, to answer, which does there what the user would.
+    ''' </summary>
+    Private Shared Sub WithDialogs(ByVal action As Action, ByVal answer As Action(Of Form))
+        ' A dialog shown again gets a new window handle, so each showing is answered once.
+        Dim done As New HashSet(Of IntPtr)
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim d As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Visible AndAlso x.Modal)
+                                   If d IsNot Nothing AndAlso done.Add(d.Handle) Then d.BeginInvoke(Sub() answer(d))
+                               End Sub
+            t.Start()
+            action()
+        End Using
+    End Sub
+
     Private Shared Function CTF(ByVal sCode As String) As String
         Dim t As DataTable = Rows("SELECT [Text] FROM [CTF] WHERE [Code] = '" & sCode & "'")
         Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0).ToString)
@@ -267,5 +284,71 @@ Public Class ProjectTests
         d.Show()
         Assert.Equal("MIVELOR.MDB", d.info2.Text)
         d.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ANewProjectUnderTheOpenProjectsNameAsksTheLogInOnce()
+        Dim sFile As String = NewProject()
+        CheckEmployees()
+        BLLDF.ExecuteSQL(1, "INSERT INTO [Employees] ([Initials], [LastName], [Inactive], [Pword]) VALUES (?, ?, 0, ?)", "JD", "Doe", F.GetPassChars("pw1", True))
+        Dim o As frmOpen = Forms.frmOpen
+        Dim nLogIns As Integer = 0
+        MainForm().m_sLogin = "True"
+        o.opt1.Checked = True
+        WithDialogs(Sub() Raise(o, "cmd1_Click", o.cmd1),
+                    Sub(d)
+                        If TypeOf d Is frmCreateDatabase Then
+                            Dim c As frmCreateDatabase = DirectCast(d, frmCreateDatabase)
+                            c.txt0.Text = TestFolder
+                            c.txt1.Text = Path.GetFileNameWithoutExtension(sFile)
+                            Raise(c, "Save_Click", c.cmd1)
+                        ElseIf TypeOf d Is frmEmpLogIn Then
+                            Dim l As frmEmpLogIn = DirectCast(d, frmEmpLogIn)
+                            nLogIns += 1
+                            ' A log-in asked again would be asked for ever: the test ends that loop.
+                            If nLogIns > 1 Then o.bloginOpen = True
+                            l.txt0.Text = "JD"
+                            l.txt1.Text = "pw1"
+                            Raise(l, "cmd1_Click", l.cmd0)
+                        Else
+                            ' "Project already exists in this directory."
+                            d.DialogResult = DialogResult.OK
+                        End If
+                    End Sub)
+        MainForm().m_sLogin = ""
+        Assert.Equal(1, nLogIns)
+        Assert.Equal(sFile, g_sCompanyCatalog)
+        o.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub CancelAtTheLogInThenYesShowsTheSelectProjectDialogAgain()
+        Dim sFile As String = NewProject()
+        CheckEmployees()
+        BLLDF.ExecuteSQL(1, "INSERT INTO [Employees] ([Initials], [LastName], [Inactive]) VALUES (?, ?, 0)", "JD", "Doe")
+        Global.QUARETRO.My.MySettings.Default.LastCompany = sFile
+        Dim f As frmMain = MainForm()
+        Dim opened As New List(Of Form)
+        f.m_sLogin = "True"
+        WithDialogs(Sub() Raise(f, "ChangeCompany_Click", f.mnu0_2),
+                    Sub(d)
+                        If TypeOf d Is frmOpen AndAlso opened.Count = 0 Then
+                            opened.Add(d)
+                            Dim o As frmOpen = DirectCast(d, frmOpen)
+                            o.opt0.Checked = True
+                            Raise(o, "cmd1_Click", o.cmd1)
+                        ElseIf TypeOf d Is frmOpen Then
+                            opened.Add(d)
+                            DirectCast(d, frmOpen).cmd0.PerformClick()
+                        ElseIf TypeOf d Is frmEmpLogIn Then
+                            Raise(d, "cmd0_Click", DirectCast(d, frmEmpLogIn).cmd1)
+                        Else
+                            ' "Select another company?"
+                            d.DialogResult = DialogResult.Yes
+                        End If
+                    End Sub)
+        f.m_sLogin = ""
+        Assert.Equal(2, opened.Count)
+        Assert.NotSame(opened(0), opened(1))
     End Sub
 End Class

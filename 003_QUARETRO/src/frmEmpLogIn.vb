@@ -152,8 +152,11 @@ Public Class frmEmpLogIn
                 Else
 
                     If MsgBox(ShowMessage(512), MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, Me.Text) = MsgBoxResult.Yes Then
-                        frmOpen.Dispose()
-                        Me.Dispose()
+                        ' The Select Project dialog and this one are still modal: hidden, not disposed, so
+                        ' that their loops end. Cleared default instances give the new ones fresh forms.
+                        frmOpen.Hide()
+                        My.Forms.m_frmOpen = Nothing
+                        My.Forms.m_frmEmpLogIn = Nothing
                         frmOpen.ShowDialog()
                         frmOpen.Hide()
                         frmOpen.sReturn = ""

@@ -231,9 +231,9 @@ Public Class frmOpen
                 OpenNew = OpenDatabase(g_sNew, True)
 
                 If frmMain.m_sLogin = "True" Then
-                    ' With login enabled, this form is disposed before LoginLoad shows the login
+                    ' With login enabled, this form is hidden before LoginLoad shows the login
                     ' dialog.
-                    Me.Dispose()
+                    Me.Hide()
                     LoginLoad()
 
                     frmMain.Text = g_sAppTitle & " - [" & g_sCompanyName & "]"
