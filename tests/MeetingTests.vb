@@ -219,6 +219,20 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
+    Public Sub Job5CopyAgendaListsTheMeetingsOfTheChosenType()
+        NewMeetingProject()
+        AddMeeting("Kickoff", 1, 1, "1")
+        AddMeeting("Budget review", 2, 2, "1")
+        Dim c As frmCopyAgenda = Forms.frmCopyAgenda
+        Run(c, "frmCopyAgenda_Load", c, EventArgs.Empty)
+        ' A meeting is current, as on the screen, when the type is chosen.
+        c.grd.CurrentCell = c.grd("Agenda/Title", 1)
+        c.cbo0.SelectedIndex = Item(c.cbo0, "2")
+        Assert.Equal({"Budget review"}, c.grd.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Agenda/Title").Value)).ToArray)
+        c.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub Job7InvitationIsSavedAndExportedForTheMail()
         NewMeetingProject()
         Dim nNr As Integer = AddMeeting("Kickoff", 1, 1, "1")

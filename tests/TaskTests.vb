@@ -140,6 +140,23 @@ Public Class TaskTests
     End Sub
 
     <Fact>
+    Public Sub ATaskTypedIntoTheGridsNewRowIsAddedAndLeavesTheNewestTask()
+        ' Mono raises UserAddedRow as soon as the new row is current, before anything is typed. A
+        ' refused save would wait for the OK of its message (491); the timer closes it.
+        Using t As New Timer With {.Interval = 500, .Enabled = True}
+            AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList.ForEach(Sub(f) f.Close())
+            OpenTasks()
+            Dim g As DataGridView = Task().grd
+            g.CurrentCell = g("Description", g.NewRowIndex)
+            g.BeginEdit(False)
+            g.EditingControl.Text = "Write spec"
+            g.EndEdit()
+        End Using
+        Assert.Equal("Other group", Value("SELECT [Description] FROM [Task] WHERE [Nr] = ?", 4))
+        Assert.Equal("1", Value("SELECT COUNT(*) FROM [Task] WHERE [Description] = ? AND [Code] = ?", "Write spec", "1"))
+    End Sub
+
+    <Fact>
     Public Sub TaskDetailsSaveToTheListAndTheShowFilterFollowsThem()
         OpenTasks()
         Dim nRow As Integer = Array.IndexOf(GridTexts(), "Build parts")
@@ -158,6 +175,19 @@ Public Class TaskTests
         Assert.Equal({"Build all parts"}, GridTexts())
         Choose(Task().cbo1, "Open Only")
         Assert.Equal({"Test parts", "Design spec"}, GridTexts())
+    End Sub
+
+    <Fact>
+    Public Sub TheDetailsShowAndSaveTheIntroductionAsText()
+        ' The introduction as Mono writes RTF: "}" and a line feed at its end.
+        OpenTasks()
+        Sql("UPDATE [Task] SET [Introduction] = ? WHERE [Nr] = ?", New RichTextBox With {.Text = "Cut the parts"}.Rtf, 2)
+        Dim d As frmTaskD = Global.QUARETRO.My.MyProject.Forms.frmTaskD
+        d.txt0.Text = "2"
+        d.Show()
+        Assert.Equal("Cut the parts", d.rtf0.Text.Trim())
+        d.cmd1.PerformClick()
+        Assert.Equal("Cut the parts", New RichTextBox With {.Rtf = Value("SELECT [Introduction] FROM [Task] WHERE [Nr] = ?", 2)}.Text.Trim())
     End Sub
 
     <Fact>

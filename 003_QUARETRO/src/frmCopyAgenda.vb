@@ -78,8 +78,9 @@ Public Class frmCopyAgenda
             ' Columns are rebuilt only when m_nSort is 0; otherwise just the rows are cleared.
             ' Every Finally below resets m_nSort to 0.
             If m_nSort = 0 Then
-                If grd.Columns.Count > 0 Then grd.Columns.Clear()
+                ' Rows go first: .NET drops them with the last column, Mono keeps them without cells.
                 If grd.Rows.Count > 0 Then grd.Rows.Clear()
+                If grd.Columns.Count > 0 Then grd.Columns.Clear()
 
                 LoadGridNames()
 

@@ -509,6 +509,8 @@ Partial Public Class frmTask
 
     Private Sub grd_UserAddedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles grd.UserAddedRow
         Dim sVal As String = String.Empty
+        Dim bWas As Boolean = bChanged
+        Dim nWas As Integer = nIndex
 
         Try
             ' A new row starts with Responsible taken from EmpNrMain and an entry date in
@@ -524,6 +526,11 @@ Partial Public Class frmTask
         Catch ex As Exception
 
         End Try
+        ' .NET raises this once the user types into the new row, Mono already when the new row
+        ' becomes current: the defaults alone are no edit, so a pending edit stays as it was
+        ' until the user's own edit is in.
+        bChanged = bWas Or grd.IsCurrentCellDirty
+        nIndex = If(grd.IsCurrentCellDirty, grd.CurrentRow.Index, nWas)
     End Sub
 
     Private Sub grd_ColumnWidthChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewColumnEventArgs) Handles grd.ColumnWidthChanged

@@ -582,10 +582,10 @@ Public Class frmTaskD
                     If .Item("Introduction").ToString <> "" Then
                         sStrTemp = Trim(CStr(.Item("Introduction").ToString))
                         If Len(sStrTemp) >= 3 Then
-                            ' A note is loaded as RTF only when it opens with "{" and has "}"
-                            ' third from the end. Anything else, including text shorter than three
-                            ' characters, is loaded as plain text.
-                            If sStrTemp.Substring(0, 1) = "{" And sStrTemp.Substring(sStrTemp.Length - 3, 1) = "}" Then
+                            ' A note is loaded as RTF only when it opens with "{" and ends with "}"
+                            ' before its line end (CR LF, or LF as Mono writes it). Anything else,
+                            ' including text shorter than three characters, is loaded as plain text.
+                            If sStrTemp.Substring(0, 1) = "{" And sStrTemp.TrimEnd(vbCr, vbLf).EndsWith("}") Then
                                 rtf0.Rtf = .Item("Introduction").ToString
                             Else
                                 ' frmMain.rtf is used to convert plain text: its Text is set and
@@ -602,7 +602,7 @@ Public Class frmTaskD
                     If .Item("DeliverableDescription").ToString <> "" Then
                         sStrTemp = CStr(.Item("DeliverableDescription").ToString)
                         If Len(sStrTemp) >= 3 Then
-                            If sStrTemp.Substring(0, 1) = "{" And sStrTemp.Substring(sStrTemp.Length - 3, 1) = "}" Then
+                            If sStrTemp.Substring(0, 1) = "{" And sStrTemp.TrimEnd(vbCr, vbLf).EndsWith("}") Then
                                 rtf1.Rtf = .Item("DeliverableDescription").ToString
                             Else
                                 frmMain.rtf.Text = .Item("DeliverableDescription").ToString
@@ -616,7 +616,7 @@ Public Class frmTaskD
                     If .Item("TaskDescription").ToString <> "" Then
                         sStrTemp = CStr(.Item("TaskDescription").ToString)
                         If Len(sStrTemp) >= 3 Then
-                            If sStrTemp.Substring(0, 1) = "{" And sStrTemp.Substring(sStrTemp.Length - 3, 1) = "}" Then
+                            If sStrTemp.Substring(0, 1) = "{" And sStrTemp.TrimEnd(vbCr, vbLf).EndsWith("}") Then
                                 rtf2.Rtf = .Item("TaskDescription").ToString
                             Else
                                 frmMain.rtf.Text = .Item("TaskDescription").ToString
