@@ -13,17 +13,6 @@ Public Class MeetingTests
     Inherits ProgramTest
     Implements IDisposable
 
-    Private Shared ReadOnly Property Forms As Global.QUARETRO.My.MyProject.MyForms
-        Get
-            Return Global.QUARETRO.My.MyProject.Forms
-        End Get
-    End Property
-
-    ''' <summary>Runs a form's own (private) method or handler as the user's action reaches it.</summary>
-    Private Shared Function Run(ByVal o As Object, ByVal sName As String, ParamArray args() As Object) As Object
-        Return o.GetType().GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(o, args)
-    End Function
-
     Private Shared Function AddMeeting(ByVal sTitle As String, ByVal nType As Integer, ByVal nLeader As Integer, ByVal sCode As String) As Integer
         BLLDF.ExecuteSQL(1, "INSERT INTO [Meeting] ([Title], [MeetingType], [MeetingLeader], [Code], [MeetingDate], [Documents]) VALUES (?, ?, ?, ?, '2026-03-15 00:00:00', 0)", sTitle, nType, nLeader, sCode)
         Return CInt(Rows("SELECT MAX([Nr]) AS N FROM [Meeting]").Rows(0)("N"))
@@ -63,13 +52,6 @@ Public Class MeetingTests
 
     Private Shared Function Titles(ByVal m As frmMeeting) As String
         Return String.Join(",", m.grd.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("Agenda/Title").Value)))
-    End Function
-
-    Private Shared Function Item(ByVal cbo As ComboBox, ByVal sCode As String) As Integer
-        For i As Integer = 0 To cbo.Items.Count - 1
-            If Get100Code(cbo.Items(i).ToString) = sCode Then Return i
-        Next
-        Return -1
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

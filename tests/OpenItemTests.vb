@@ -12,23 +12,6 @@ Public Class OpenItemTests
     Inherits ProgramTest
     Implements IDisposable
 
-    Private Shared Function Run(ByVal o As Object, ByVal sName As String, ParamArray args() As Object) As Object
-        Return o.GetType().GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(o, args)
-    End Function
-
-    Private Shared Function Field(ByVal o As Object, ByVal sName As String) As Object
-        Return o.GetType().GetField(sName, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
-    End Function
-
-    Private Shared Function NewNr(ByVal sTable As String) As Integer
-        Return CInt(Rows("SELECT MAX(Nr) AS N FROM [" & sTable & "]").Rows(0)("N"))
-    End Function
-
-    Private Shared Function AddEmployee(ByVal sLast As String, ByVal sFirst As String) As Integer
-        BLLDF.ExecuteSQL(1, "INSERT INTO Employees (LastName, FirstName, Email, Inactive) VALUES (?, ?, ?, 0)", sLast, sFirst, sFirst & "@example.test")
-        Return NewNr("Employees")
-    End Function
-
     Private Shared Function AddOI(ByVal sTitle As String, ByVal nResp As Integer, Optional ByVal nCategory As Integer = 0, Optional ByVal nCR As Integer = 0) As Integer
         BLLDF.ExecuteSQL(1, "INSERT INTO [Open Item] (Title, Responsible, Requestor, Category, CRNumber, OpenItem, Code, Show, Documents, EmailSent, Priority) VALUES (?, ?, ?, ?, ?, 0, '1', '0', 0, 0, 'Z')", sTitle, nResp, nResp, nCategory, nCR)
         Return NewNr("Open Item")

@@ -1,4 +1,6 @@
 Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
 Imports QUARETRO
 Imports Xunit
 
@@ -45,6 +47,39 @@ Friend Module ProgramFixture
     ''' </summary>
     Friend Function Rows(ByVal sSQL As String) As DataTable
         Return BLLDF.ExecuteDataTable(1, sSQL)
+    End Function
+
+    ''' <summary>The program's default form instances (My.Forms).</summary>
+    Friend ReadOnly Property Forms As Global.QUARETRO.My.MyProject.MyForms
+        Get
+            Return Global.QUARETRO.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Runs a form's own (private) method or handler as the user's action reaches it.</summary>
+    Friend Function Run(ByVal o As Object, ByVal sName As String, ParamArray args() As Object) As Object
+        Return o.GetType().GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(o, args)
+    End Function
+
+    Friend Function Field(ByVal o As Object, ByVal sName As String) As Object
+        Return o.GetType().GetField(sName, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
+    End Function
+
+    Friend Function NewNr(ByVal sTable As String) As Integer
+        Return CInt(Rows("SELECT MAX(Nr) AS N FROM [" & sTable & "]").Rows(0)("N"))
+    End Function
+
+    Friend Function AddEmployee(ByVal sLast As String, ByVal sFirst As String) As Integer
+        BLLDF.ExecuteSQL(1, "INSERT INTO Employees (LastName, FirstName, Email, Inactive) VALUES (?, ?, ?, 0)", sLast, sFirst, sFirst & "@example.test")
+        Return NewNr("Employees")
+    End Function
+
+    ''' <summary>The index of the combo entry whose code is sCode, or -1.</summary>
+    Friend Function Item(ByVal cbo As ComboBox, ByVal sCode As String) As Integer
+        For i As Integer = 0 To cbo.Items.Count - 1
+            If Get100Code(cbo.Items(i).ToString) = sCode Then Return i
+        Next
+        Return -1
     End Function
 End Module
 

@@ -11,12 +11,6 @@ Imports Xunit
 Public Class ProjectTests
     Inherits ProgramTest
 
-    Private Shared ReadOnly Property Forms As Global.QUARETRO.My.MyProject.MyForms
-        Get
-            Return Global.QUARETRO.My.MyProject.Forms
-        End Get
-    End Property
-
     ''' <summary>Runs a form's own (private) event handler as the user's action reaches it.</summary>
     Private Shared Sub Raise(ByVal target As Object, ByVal sHandler As String, Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing)
         Dim m As MethodInfo = target.GetType().GetMethod(sHandler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)

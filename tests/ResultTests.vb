@@ -14,23 +14,6 @@ Public Class ResultTests
     Inherits ProgramTest
     Implements IDisposable
 
-    Private Shared Function Run(ByVal o As Object, ByVal sName As String, ParamArray args() As Object) As Object
-        Return o.GetType().GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(o, args)
-    End Function
-
-    Private Shared Function Field(ByVal o As Object, ByVal sName As String) As Object
-        Return o.GetType().GetField(sName, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
-    End Function
-
-    Private Shared Function NewNr(ByVal sTable As String) As Integer
-        Return CInt(Rows("SELECT MAX(Nr) AS N FROM [" & sTable & "]").Rows(0)("N"))
-    End Function
-
-    Private Shared Function AddEmployee(ByVal sLast As String, ByVal sFirst As String) As Integer
-        BLLDF.ExecuteSQL(1, "INSERT INTO Employees (LastName, FirstName, Email, Inactive) VALUES (?, ?, ?, 0)", sLast, sFirst, sFirst & "@example.test")
-        Return NewNr("Employees")
-    End Function
-
     Private Shared Function AddResult(ByVal nResp As Integer, ByVal sTitle As String) As Integer
         BLLDF.ExecuteSQL(1, "INSERT INTO Result (Title, Responsible, Requestor, Code, Show, Documents, EmailSent, Category, Phase) VALUES (?, ?, ?, '1', '0', 0, 0, 0, 0)", sTitle, nResp, nResp)
         Return NewNr("Result")
@@ -83,13 +66,6 @@ Public Class ResultTests
     Private Shared Function Pick(ByVal res As frmResult, ByVal nRow As Integer) As frmResult
         res.grd.CurrentCell = res.grd.Item("Title", nRow)
         Return res
-    End Function
-
-    Private Shared Function Item(ByVal cbo As ComboBox, ByVal sCode As String) As Integer
-        For i As Integer = 0 To cbo.Items.Count - 1
-            If Get100Code(cbo.Items(i).ToString) = sCode Then Return i
-        Next
-        Return -1
     End Function
 
     Private Shared Sub Edit(ByVal res As frmResult, ByVal ctl As Control)

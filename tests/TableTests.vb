@@ -13,17 +13,6 @@ Imports Xunit
 Public Class TableTests
     Inherits ProgramTest
 
-    Private Shared ReadOnly Property Forms As Global.QUARETRO.My.MyProject.MyForms
-        Get
-            Return Global.QUARETRO.My.MyProject.Forms
-        End Get
-    End Property
-
-    ''' <summary>Runs a form's own (private) handler or method as the user's action reaches it.</summary>
-    Private Shared Function Run(ByVal o As Object, ByVal sName As String, ParamArray args() As Object) As Object
-        Return o.GetType().GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(o, args)
-    End Function
-
     ''' <summary>A new project with the columns that frmOpen's checks add to the project it opened.</summary>
     Private Shared Function Project() As String
         Dim sFile As String = NewProject()

@@ -16,13 +16,6 @@ Public Class TaskTests
     Inherits ProgramTest
     Implements IDisposable
 
-    ''' <summary>
-    ''' Runs a handler as the user's action reaches it.
-    ''' </summary>
-    Private Shared Function Fire(ByVal target As Object, ByVal sName As String, ParamArray args() As Object) As Object
-        Return target.GetType().GetMethod(sName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(target, args)
-    End Function
-
     Private Shared Sub Sql(ByVal sText As String, ParamArray values() As Object)
         DirectCast(BLLDF, inntactBusinessLogic.DatabaseFunctionBL).ExecuteSQL(1, sText, values)
     End Sub
@@ -61,11 +54,11 @@ Public Class TaskTests
         f.m_bFlagTask = False
         ' The nav button fills the tree and selects its first group; the tree's AfterSelect for it
         ' opens frmTask once the tree has its window, as it has on the screen.
-        Fire(f, "navcmd5_Click", f.nav5, EventArgs.Empty)
+        Run(f, "navcmd5_Click", f.nav5, EventArgs.Empty)
         CloseSections()
         Dim h As IntPtr = f.tViewTask.Handle
-        Fire(Task(), "frmTask_Load", Task(), EventArgs.Empty)
-        Fire(Task(), "frmTask_Shown", Task(), EventArgs.Empty)
+        Run(Task(), "frmTask_Load", Task(), EventArgs.Empty)
+        Run(Task(), "frmTask_Shown", Task(), EventArgs.Empty)
         Return f
     End Function
 
@@ -89,7 +82,7 @@ Public Class TaskTests
         For Each child As Form In MainForm().MdiChildren
             child.Dispose()
         Next
-        If MainForm().tViewTask.IsHandleCreated Then Fire(MainForm().tViewTask, "DestroyHandle")
+        If MainForm().tViewTask.IsHandleCreated Then Run(MainForm().tViewTask, "DestroyHandle")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -104,7 +97,7 @@ Public Class TaskTests
         Assert.Equal({"Build parts"}, GridTexts())
         Task().txtSearch1.Text = ""
         ' A click on the Description header sorts by it and keeps the sort for the employee.
-        Fire(Task(), "grd_ColumnHeaderMouseClick", Task().grd, New DataGridViewCellMouseEventArgs(2, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        Run(Task(), "grd_ColumnHeaderMouseClick", Task().grd, New DataGridViewCellMouseEventArgs(2, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
         Assert.Equal({"Build parts", "Design spec", "Test parts"}, GridTexts())
         Assert.Equal("2", Value("SELECT [SortT] FROM [Employees] WHERE [Nr] = ?", 1))
         Task().grd.Columns("Description").Width = 333
@@ -117,8 +110,8 @@ Public Class TaskTests
         ' A description typed into the empty group's details is saved as its new task.
         OpenTasks(False)
         Task().txt0.Text = "Weld frame"
-        Fire(Task(), "txt0_KeyDown", Task().txt0, New KeyEventArgs(Keys.W))
-        Fire(Task(), "SavedataOnLeave_Leave", Task().txt0, EventArgs.Empty)
+        Run(Task(), "txt0_KeyDown", Task().txt0, New KeyEventArgs(Keys.W))
+        Run(Task(), "SavedataOnLeave_Leave", Task().txt0, EventArgs.Empty)
         Assert.Equal("1", Value("SELECT [Code] FROM [Task] WHERE [Description] = ?", "Weld frame"))
         Assert.Equal({"Weld frame"}, GridTexts())
         ' Budget dates give the duration in days.
@@ -135,7 +128,7 @@ Public Class TaskTests
         ' A description typed into the grid is saved when the grid is left.
         Task().grd.CurrentCell = Task().grd("Description", 0)
         Task().grd("Description", 0).Value = "Weld the frame"
-        Fire(Task(), "grd_Leave", Task().grd, EventArgs.Empty)
+        Run(Task(), "grd_Leave", Task().grd, EventArgs.Empty)
         Assert.Equal("1", Value("SELECT [Code] FROM [Task] WHERE [Description] = ?", "Weld the frame"))
     End Sub
 
@@ -199,7 +192,7 @@ Public Class TaskTests
         Dim sFile As String = TestFolder & "\spec" & Guid.NewGuid().ToString("N") & ".txt"
         File.WriteAllText(sFile, "spec")
         Dim data As New DataObject(DataFormats.FileDrop, New String() {sFile})
-        Fire(Task(), "grd1_DragDrop", Task().grd1, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Run(Task(), "grd1_DragDrop", Task().grd1, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
         Assert.Equal("1", Value("SELECT [TypeNr] FROM [Documents] WHERE [Type] = 4 AND [Document] = ?", sFile.Substring(TestFolder.Length + 1)))
         Assert.True(CBool(Task().grd("Documents", nRow).Value))
         Assert.Equal(1, Task().grd1.RowCount)
@@ -209,8 +202,8 @@ Public Class TaskTests
     ''' frmTask's Gantt Chart button, and the chart's load as the form shows.
     ''' </summary>
     Private Shared Sub OpenGantt()
-        Fire(Task(), "cmd0_Click", Task().cmd0, EventArgs.Empty)
-        Fire(Gantt(), "frmGantt_Load", Gantt(), EventArgs.Empty)
+        Run(Task(), "cmd0_Click", Task().cmd0, EventArgs.Empty)
+        Run(Gantt(), "frmGantt_Load", Gantt(), EventArgs.Empty)
     End Sub
 
     Private Shared Function Bar(ByVal sText As String) As KS.Gantt.TaskItem
@@ -233,7 +226,7 @@ Public Class TaskTests
         Assert.Equal(#1/18/2027#, CDate(Value("SELECT [StartBudget] FROM [Task] WHERE [Nr] = ?", 3)))
         Assert.Equal("2", Value("SELECT [Predecessor] FROM [Task] WHERE [Nr] = ?", 3))
         ' An added bar becomes a task, once.
-        Fire(Gantt().Gantt1, "AddByUser", #1/25/2027#)
+        Run(Gantt().Gantt1, "AddByUser", #1/25/2027#)
         Gantt().Gantt1.AutoMoveItems()
         Assert.Equal("1", Value("SELECT COUNT(*) FROM [Task] WHERE [Description] = ?", "New task"))
         Assert.Equal(Value("SELECT [Nr] FROM [Task] WHERE [Description] = ?", "New task"), CStr(Bar("New task").GetProperty("Nr")))
@@ -267,7 +260,7 @@ Public Class TaskTests
         second.LinkPredecessors(first, Microsoft.Office.Interop.MSProject.PjTaskLinkType.pjFinishToStart)
         app.ActiveProject.SaveAs(sFile)
         Gantt().lbl.Text = sFile
-        Fire(Gantt(), "OpenMPP")
+        Run(Gantt(), "OpenMPP")
         Assert.Equal({"Order steel", "Cut steel"}, Gantt().Gantt1.Tasks.Select(Function(t) t.Text).ToArray)
         Assert.Equal(40.0, Bar("Cut steel").PercentDonePercent)
         Assert.Same(Bar("Order steel"), Bar("Cut steel").Dependencies.Single.Task)
@@ -288,12 +281,12 @@ Public Class TaskTests
                    End Function
         ' A task is taken only by the group whose text starts with "2 -".
         Dim e As DragEventArgs = Over(2)
-        Fire(f, "tViewMeet_DragOver", f.tViewTask, e)
+        Run(f, "tViewMeet_DragOver", f.tViewTask, e)
         Assert.Equal(DragDropEffects.None, e.Effect)
         e = Over(1)
-        Fire(f, "tViewMeet_DragOver", f.tViewTask, e)
+        Run(f, "tViewMeet_DragOver", f.tViewTask, e)
         Assert.Equal(DragDropEffects.Copy, e.Effect)
-        Fire(f, "tViewMeet_DragDrop", f.tViewTask, e)
+        Run(f, "tViewMeet_DragDrop", f.tViewTask, e)
         Assert.Equal("2", Value("SELECT [Code] FROM [Task] WHERE [Nr] = ?", 3))
         Assert.Equal({"Build parts", "Design spec"}, GridTexts())
     End Sub

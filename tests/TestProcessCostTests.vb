@@ -12,15 +12,6 @@ Public Class TestProcessCostTests
     Inherits ProgramTest
     Implements IDisposable
 
-    Private Shared Function Run(ByVal o As Object, ByVal sName As String, ParamArray args() As Object) As Object
-        Return o.GetType().GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(o, args)
-    End Function
-
-    Private Shared Function AddEmployee(ByVal sLast As String, ByVal sFirst As String) As Integer
-        BLLDF.ExecuteSQL(1, "INSERT INTO Employees (LastName, FirstName, Email, Inactive) VALUES (?, ?, ?, 0)", sLast, sFirst, sFirst & "@example.test")
-        Return CInt(Rows("SELECT MAX(Nr) AS N FROM Employees").Rows(0)("N"))
-    End Function
-
     Private Shared Function AddTest(ByVal nP As Integer, ByVal nT As Integer, ByVal sStatus As String) As Integer
         BLLDF.ExecuteSQL(1, "INSERT INTO TestProcess (PResponsible, TResponsible, TStatus2, Code, ResultNr) VALUES (?, ?, ?, '1', 0)", nP, nT, sStatus)
         Return CInt(Rows("SELECT MAX(Nr) AS N FROM TestProcess").Rows(0)("N"))
@@ -54,13 +45,6 @@ Public Class TestProcessCostTests
     ''' </summary>
     Private Shared Function Mine(ByVal n As Integer) As DataTable
         Return BLLDF.ExecuteDataTable(1, "SELECT * FROM TestProcess WHERE PResponsible = ? ORDER BY Nr", n)
-    End Function
-
-    Private Shared Function Item(ByVal cbo As ComboBox, ByVal sCode As String) As Integer
-        For i As Integer = 0 To cbo.Items.Count - 1
-            If Get100Code(cbo.Items(i).ToString) = sCode Then Return i
-        Next
-        Return -1
     End Function
 
     ''' <summary>
