@@ -193,6 +193,23 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
+    Public Sub Job2AnotherGroupsListTakesANewItem()
+        AddOI("Wiring", Login())
+        Dim f As frmOpenItem = OpenItems()
+        ' From the list's new row, the next group ("2", no items) chosen: frmMain's tree reloads the
+        ' open window (the hidden frmMain has no active child to take that branch itself).
+        f.grd.CurrentCell = f.grd("Title", f.grd.NewRowIndex)
+        f.nTCode = "2"
+        f.ShowData()
+        ' Its list has a new row again, and an item typed there is stored in group 2.
+        f.grd.CurrentCell = f.grd("Title", f.grd.NewRowIndex)
+        f.grd.BeginEdit(False)
+        f.grd.EditingControl.Text = "Pump check"
+        f.grd.EndEdit()
+        Assert.Equal("2", Rows("SELECT Code FROM [Open Item] WHERE Title = 'Pump check'").Rows(0)(0).ToString)
+    End Sub
+
+    <Fact>
     Public Sub Job2AnEmptiedTitleIsRefused()
         Dim nA As Integer = Login()
         Dim n1 As Integer = AddOI("Wiring", nA)

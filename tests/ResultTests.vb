@@ -155,6 +155,21 @@ Public Class ResultTests
     End Sub
 
     <Fact>
+    Public Sub Job2AnotherGroupsListTakesANewResult()
+        AddResult(Login(), "Pump leaks")
+        Dim res As frmResult = OpenResult()
+        ' From the list's new row, group "2" (no results) chosen as frmMain's tree reloads the open window.
+        res.grd.CurrentCell = res.grd.Item("Title", res.grd.NewRowIndex)
+        res.nTCode = "2"
+        res.ShowData()
+        res.grd.CurrentCell = res.grd.Item("Title", res.grd.NewRowIndex)
+        res.grd.BeginEdit(False)
+        res.grd.EditingControl.Text = "Valve sticks"
+        res.grd.EndEdit()
+        Assert.Equal("2", Rows("SELECT Code FROM Result WHERE Title = 'Valve sticks'").Rows(0)(0).ToString)
+    End Sub
+
+    <Fact>
     Public Sub Job4CreatesAnOpenItemWithCopiesOfTheDocuments()
         Dim nA As Integer = Login()
         Dim r1 As Integer = AddResult(nA, "Login fails")

@@ -47,10 +47,11 @@ Partial Public Class frmOpenItem
             If m_nSort = 0 Then
                 '**** Sort by RawIndex
                 '******Clear Grid
-                If Me.grd.Columns.Count > 0 Then Me.grd.Columns.Clear()
+                ' Rows go first: .NET drops them with the last column, Mono keeps them without cells.
                 ' Clears only when more than one row is present, so a lone remaining row is left
                 ' in place.
                 If Me.grd.Rows.Count - 1 > 0 Then Me.grd.Rows.Clear()
+                If Me.grd.Columns.Count > 0 Then Me.grd.Columns.Clear()
 
                 LoadGridNames()
                 InitializeButtons()

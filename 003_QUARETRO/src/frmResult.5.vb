@@ -138,10 +138,11 @@ Partial Public Class frmResult
             ' to 0 after each load, so the next call rebuilds the columns unless it is set again.
             If m_nSort = 0 Then
                 Me.Cursor = Cursors.WaitCursor
-                If grd.Columns.Count > 0 Then grd.Columns.Clear()
+                ' Rows go first: .NET drops them with the last column, Mono keeps them without cells.
                 ' When the grid allows adding rows, Rows.Count includes the new-row placeholder.
                 ' That is why rows are cleared only when more than one row is counted.
                 If grd.Rows.Count - 1 > 0 Then grd.Rows.Clear()
+                If grd.Columns.Count > 0 Then grd.Columns.Clear()
 
                 LoadGridNames()
                 InitializeButtons()
