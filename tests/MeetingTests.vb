@@ -118,6 +118,15 @@ Public Class MeetingTests
         m.ShowDetails(0)
         Assert.Equal("Agree on scope", m.rtf0.Text.Trim())
         Assert.Equal("Review", m.cbo3.Text.Split(" "c)(0))
+        ' A leader and a type picked with the mouse alone are saved as well.
+        Press(m.cbo2)
+        m.cbo2.SelectedIndex = Item(m.cbo2, "1")
+        Run(m, "SavedataOnLeave_Leave", m.cbo2, EventArgs.Empty)
+        Press(m.cbo3)
+        m.cbo3.SelectedIndex = Item(m.cbo3, "1")
+        Run(m, "SavedataOnLeave_Leave", m.cbo3, EventArgs.Empty)
+        r = Rows("SELECT * FROM [Meeting] WHERE [Nr] = " & nNr).Rows(0)
+        Assert.Equal({1, 1}, {CInt(r("MeetingLeader")), CInt(r("MeetingType"))})
     End Sub
 
     <Fact>

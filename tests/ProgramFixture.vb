@@ -74,6 +74,11 @@ Friend Module ProgramFixture
         Return NewNr("Employees")
     End Function
 
+    ''' <summary>A press of the mouse on a control: for a click on a combo box Mono raises MouseDown, no MouseClick.</summary>
+    Friend Sub Press(ByVal ctl As Control)
+        Run(ctl, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
+
     ''' <summary>The index of the combo entry whose code is sCode, or -1.</summary>
     Friend Function Item(ByVal cbo As ComboBox, ByVal sCode As String) As Integer
         For i As Integer = 0 To cbo.Items.Count - 1

@@ -133,6 +133,16 @@ Public Class TaskTests
     End Sub
 
     <Fact>
+    Public Sub ACategoryPickedWithTheMouseIsSaved()
+        OpenTasks()
+        Task().grd.CurrentCell = Task().grd("Description", Array.IndexOf(GridTexts(), "Test parts"))
+        Press(Task().cbo5)
+        Choose(Task().cbo5, "Build")
+        Run(Task(), "SavedataOnLeave_Leave", Task().cbo5, EventArgs.Empty)
+        Assert.Equal("2", Value("SELECT [Category] FROM [Task] WHERE [Description] = ?", "Test parts"))
+    End Sub
+
+    <Fact>
     Public Sub ATaskTypedIntoTheGridsNewRowIsAddedAndLeavesTheNewestTask()
         ' Mono raises UserAddedRow as soon as the new row is current, before anything is typed. A
         ' refused save would wait for the OK of its message (491); the timer closes it.

@@ -287,9 +287,11 @@ Public Class TestProcessCostTests
         Dim tp As frmTestProcess = OpenTestProcess()
         Dim h As IntPtr = tp.grd.Handle
         Run(tp, "AddToolStripMenuItem1_Click", Nothing, EventArgs.Empty)
+        ' The responsible picked with the mouse alone stores the new test.
+        Press(tp.cbo3)
         tp.cbo3.SelectedIndex = Item(tp.cbo3, CStr(nA))
-        Run(tp, "cbo5_MouseClick", tp.cbo3, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         Run(tp, "SavedataOnLeave_Leave", tp.cbo3, EventArgs.Empty)
+        Assert.Equal(1, Mine(nA).Rows.Count)
         tp.msk0.Text = "03/05/2024"
         Run(tp, "cbo5_MouseClick", tp.cbo3, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         Run(tp, "SavedataOnLeave_Leave", tp.msk0, EventArgs.Empty)

@@ -235,7 +235,8 @@ Partial Public Class frmMeeting
 
         End Try
     End Sub
-    Private Sub cbo5_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbo2.MouseClick, cbo3.MouseClick
+    Private Sub cbo5_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbo2.MouseClick, cbo3.MouseClick, cbo2.MouseDown, cbo3.MouseDown
+        ' (Mono raises no MouseClick on a combo box, so its MouseDown serves as well.)
         bTChange = True
     End Sub
     Public Sub SaveData1()

@@ -136,8 +136,10 @@ Partial Public Class frmTask
     End Sub
 
 
-    Private Sub cbo5_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbo2.MouseClick, cbo3.MouseClick, cbo4.MouseClick, cbo5.MouseClick, cbo6.MouseClick
+    Private Sub cbo5_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbo2.MouseClick, cbo3.MouseClick, cbo4.MouseClick, cbo5.MouseClick, cbo6.MouseClick, _
+      cbo2.MouseDown, cbo3.MouseDown, cbo4.MouseDown, cbo5.MouseDown, cbo6.MouseDown
         ' A selection made with the mouse raises no KeyDown, so the change flag is also set here.
+        ' (Mono raises no MouseClick on a combo box, so its MouseDown serves as well.)
         bTChange = True
     End Sub
 

@@ -43,8 +43,10 @@ Partial Public Class frmTestProcess
 
 
     Private Sub cbo5_MouseClick(ByVal sender As Object, _
-        ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbo4.MouseClick, cbo3.MouseClick, cbo5.MouseClick, cbo12.MouseClick, cbo11.MouseClick, cbo7.MouseClick
+        ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbo4.MouseClick, cbo3.MouseClick, cbo5.MouseClick, cbo12.MouseClick, cbo11.MouseClick, cbo7.MouseClick, _
+      cbo4.MouseDown, cbo3.MouseDown, cbo5.MouseDown, cbo12.MouseDown, cbo11.MouseDown, cbo7.MouseDown
         ' Choosing a value with the mouse raises no KeyDown, so clicks set the change flag too.
+        ' (Mono raises no MouseClick on a combo box, so its MouseDown serves as well.)
         bTChange = True
     End Sub
     Private Sub grd_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grd.ColumnHeaderMouseClick
