@@ -202,10 +202,7 @@ Public Class OpenItemTests
         f.nTCode = "2"
         f.ShowData()
         ' Its list has a new row again, and an item typed there is stored in group 2.
-        f.grd.CurrentCell = f.grd("Title", f.grd.NewRowIndex)
-        f.grd.BeginEdit(False)
-        f.grd.EditingControl.Text = "Pump check"
-        f.grd.EndEdit()
+        TypeIntoNewRow(f.grd, "Title", "Pump check")
         Assert.Equal("2", Rows("SELECT Code FROM [Open Item] WHERE Title = 'Pump check'").Rows(0)(0).ToString)
     End Sub
 

@@ -79,6 +79,14 @@ Friend Module ProgramFixture
         Run(ctl, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
     End Sub
 
+    ''' <summary>Text typed into a cell of the grid's new row, as the user types it and ends the edit.</summary>
+    Friend Sub TypeIntoNewRow(ByVal grd As DataGridView, ByVal sColumn As String, ByVal sText As String)
+        grd.CurrentCell = grd(sColumn, grd.NewRowIndex)
+        grd.BeginEdit(False)
+        grd.EditingControl.Text = sText
+        grd.EndEdit()
+    End Sub
+
     ''' <summary>The index of the combo entry whose code is sCode, or -1.</summary>
     Friend Function Item(ByVal cbo As ComboBox, ByVal sCode As String) As Integer
         For i As Integer = 0 To cbo.Items.Count - 1

@@ -19,6 +19,14 @@ Public Class ResultTests
         Return NewNr("Result")
     End Function
 
+    ''' <summary>The result "Login fails" with its document spec.txt.</summary>
+    Private Shared Function AddResultWithDocument(ByVal nResp As Integer) As Integer
+        Dim r1 As Integer = AddResult(nResp, "Login fails")
+        BLLDF.ExecuteSQL(1, "UPDATE Result SET Documents = ? WHERE Nr = ?", True, r1)
+        BLLDF.ExecuteSQL(1, "INSERT INTO Documents (Type, TypeNr, Document, DocumentPath, Comments) VALUES (3, ?, 'spec.txt', 'C:\docs\', '')", r1)
+        Return r1
+    End Function
+
     Private Shared Function AddOI(ByVal nCR As Integer, ByVal nOpenItem As Integer) As Integer
         BLLDF.ExecuteSQL(1, "INSERT INTO [Open Item] (Title, Responsible, OpenItem, CRNumber, Code, Show, Documents) VALUES ('Fix it', 1, ?, ?, '1', '0', 0)", nOpenItem, nCR)
         Return NewNr("Open Item")
@@ -162,19 +170,14 @@ Public Class ResultTests
         res.grd.CurrentCell = res.grd.Item("Title", res.grd.NewRowIndex)
         res.nTCode = "2"
         res.ShowData()
-        res.grd.CurrentCell = res.grd.Item("Title", res.grd.NewRowIndex)
-        res.grd.BeginEdit(False)
-        res.grd.EditingControl.Text = "Valve sticks"
-        res.grd.EndEdit()
+        TypeIntoNewRow(res.grd, "Title", "Valve sticks")
         Assert.Equal("2", Rows("SELECT Code FROM Result WHERE Title = 'Valve sticks'").Rows(0)(0).ToString)
     End Sub
 
     <Fact>
     Public Sub Job4CreatesAnOpenItemWithCopiesOfTheDocuments()
         Dim nA As Integer = Login()
-        Dim r1 As Integer = AddResult(nA, "Login fails")
-        BLLDF.ExecuteSQL(1, "UPDATE Result SET Documents = ? WHERE Nr = ?", True, r1)
-        BLLDF.ExecuteSQL(1, "INSERT INTO Documents (Type, TypeNr, Document, DocumentPath, Comments) VALUES (3, ?, 'spec.txt', 'C:\docs\', '')", r1)
+        Dim r1 As Integer = AddResultWithDocument(nA)
         Dim res As frmResult = Pick(OpenResult(), 0)
         Assert.False(ReturnIfCreatedOI(CStr(r1), "Result"))
         ' CreateOIs asks nothing the first time but ends in message 402, so its CreateOI is run.
@@ -202,9 +205,7 @@ Public Class ResultTests
     <Fact>
     Public Sub ASecondCreateOICopiesTheResultsDocumentsOnly()
         Dim nA As Integer = Login()
-        Dim r1 As Integer = AddResult(nA, "Login fails")
-        BLLDF.ExecuteSQL(1, "UPDATE Result SET Documents = ? WHERE Nr = ?", True, r1)
-        BLLDF.ExecuteSQL(1, "INSERT INTO Documents (Type, TypeNr, Document, DocumentPath, Comments) VALUES (3, ?, 'spec.txt', 'C:\docs\', '')", r1)
+        Dim r1 As Integer = AddResultWithDocument(nA)
         Dim res As frmResult = Pick(OpenResult(), 0)
         ' The first open item's copy has the result's number too (both are the first of their table).
         Run(res, "CreateOI", CStr(r1))
@@ -313,9 +314,7 @@ Public Class ResultTests
     <Fact>
     Public Sub ATestProcessGetsTheResultsDocumentsOnly()
         Dim nA As Integer = Login()
-        Dim r1 As Integer = AddResult(nA, "Login fails")
-        BLLDF.ExecuteSQL(1, "UPDATE Result SET Documents = ? WHERE Nr = ?", True, r1)
-        BLLDF.ExecuteSQL(1, "INSERT INTO Documents (Type, TypeNr, Document, DocumentPath, Comments) VALUES (3, ?, 'spec.txt', 'C:\docs\', '')", r1)
+        Dim r1 As Integer = AddResultWithDocument(nA)
         Dim res As frmResult = Pick(OpenResult(), 0)
         ' The open item's copy has the result's number too.
         Run(res, "CreateOI", CStr(r1))

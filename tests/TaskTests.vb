@@ -149,11 +149,7 @@ Public Class TaskTests
         Using t As New Timer With {.Interval = 500, .Enabled = True}
             AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList.ForEach(Sub(f) f.Close())
             OpenTasks()
-            Dim g As DataGridView = Task().grd
-            g.CurrentCell = g("Description", g.NewRowIndex)
-            g.BeginEdit(False)
-            g.EditingControl.Text = "Write spec"
-            g.EndEdit()
+            TypeIntoNewRow(Task().grd, "Description", "Write spec")
         End Using
         Assert.Equal("Other group", Value("SELECT [Description] FROM [Task] WHERE [Nr] = ?", 4))
         Assert.Equal("1", Value("SELECT COUNT(*) FROM [Task] WHERE [Description] = ? AND [Code] = ?", "Write spec", "1"))

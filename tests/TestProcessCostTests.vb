@@ -80,6 +80,16 @@ Public Class TestProcessCostTests
         BLLDF.ExecuteSQL(1, "INSERT INTO CostControl (Employee, PerformanceType, Rate, Effort, FixedCost, Total, ISValue, Difference, Phase, Category) VALUES (?, 1, 50, 2, 0, 100, 0, 0, ?, ?)", nEmp, nPhase, nCat)
     End Sub
 
+    ''' <summary>The cost tables and nLines lines of employee nEmp (Build, Run), shown in the cost section on Build / Run.</summary>
+    Private Shared Function OpenCostLines(ByVal nEmp As Integer, ByVal nLines As Integer) As frmCostControl
+        CostTables()
+        For i As Integer = 1 To nLines
+            AddLine(nEmp, 1, 2)
+        Next
+        SaveCTF("Cost", "True")
+        Return OpenCostControl("1 - Build", "2 - Run")
+    End Function
+
     Private Shared Sub ClickHeader(ByVal tp As frmTestProcess, ByVal nCol As Integer)
         Run(tp, "grd_ColumnHeaderMouseClick", tp.grd, New DataGridViewCellMouseEventArgs(nCol, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
     End Sub
@@ -419,10 +429,7 @@ Public Class TestProcessCostTests
     <Fact>
     Public Sub CostLineStoresTheTotalWithItsLastField()
         Dim nA As Integer = Login()
-        CostTables()
-        AddLine(nA, 1, 2)
-        SaveCTF("Cost", "True")
-        Dim cc As frmCostControl = OpenCostControl("1 - Build", "2 - Run")
+        Dim cc As frmCostControl = OpenCostLines(nA, 1)
         cc.grd.CurrentCell = cc.grd.Item(4, 0)
         cc.txt2.Text = "10"
         ' Under the keyboard Leave comes before LostFocus.
@@ -434,10 +441,7 @@ Public Class TestProcessCostTests
     <Fact>
     Public Sub CostAddAloneStoresNoLine()
         Dim nA As Integer = Login()
-        CostTables()
-        AddLine(nA, 1, 2)
-        SaveCTF("Cost", "True")
-        Dim cc As frmCostControl = OpenCostControl("1 - Build", "2 - Run")
+        Dim cc As frmCostControl = OpenCostLines(nA, 1)
         Run(cc, "AddToolStripMenuItem1_Click", Nothing, EventArgs.Empty)
         cc.grd.CurrentCell = cc.grd.Item(4, 0)
         Assert.Equal(1, Rows("SELECT * FROM CostControl").Rows.Count)
@@ -447,10 +451,7 @@ Public Class TestProcessCostTests
     Public Sub CostSecondNewLineKeepsItsValues()
         Dim nA As Integer = Login()
         Dim nB As Integer = AddEmployee("Jones", "Bob")
-        CostTables()
-        AddLine(nA, 1, 2)
-        SaveCTF("Cost", "True")
-        Dim cc As frmCostControl = OpenCostControl("1 - Build", "2 - Run")
+        Dim cc As frmCostControl = OpenCostLines(nA, 1)
         ' With its handle the grid keeps a current row through the reload, as on the screen.
         Dim h As IntPtr = cc.grd.Handle
         Run(cc, "AddToolStripMenuItem1_Click", Nothing, EventArgs.Empty)
@@ -465,10 +466,7 @@ Public Class TestProcessCostTests
     <Fact>
     Public Sub CostDifferenceAgainstTheActualOfTheRowChosen()
         Dim nA As Integer = Login()
-        CostTables()
-        AddLine(nA, 1, 2) : AddLine(nA, 1, 2)
-        SaveCTF("Cost", "True")
-        Dim cc As frmCostControl = OpenCostControl("1 - Build", "2 - Run")
+        Dim cc As frmCostControl = OpenCostLines(nA, 2)
         ' Grid row 1 is the line Nr 1: its actual, stored when row 0 is chosen again.
         For Each n As Integer In {0, 1}
             cc.grd.CurrentCell = cc.grd.Item(7, n)
