@@ -210,6 +210,22 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
+    Public Sub Job5CopyAgendaTakesTheMeetingThatIsCurrentWhenItOpens()
+        NewMeetingProject()
+        Dim nTo As Integer = AddMeeting("Follow-up", 1, 1, "1")
+        Dim nFrom As Integer = AddMeeting("Kickoff", 1, 1, "1")
+        AddItem(nFrom, "1", 0, "", "")
+        Forms.frmMeetingS.nNr = nTo
+        ' The newest meeting is listed first and is current as the dialog opens: its agenda shows.
+        Dim c As frmCopyAgenda = Forms.frmCopyAgenda
+        c.Show()
+        Assert.Equal("1 - Item 1", c.tView.Nodes(0).Text)
+        Run(c, "CopyMDetails")
+        c.Dispose()
+        Assert.Equal(1, Rows("SELECT * FROM [MDetails] WHERE [Meeting] = " & nTo).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub Job5CopyAgendaListsTheMeetingsOfTheChosenType()
         NewMeetingProject()
         AddMeeting("Kickoff", 1, 1, "1")

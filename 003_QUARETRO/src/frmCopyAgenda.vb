@@ -171,6 +171,9 @@ Public Class frmCopyAgenda
                         nRowIndex = grd.Rows.Add(strGrdvalues)
                     End With
                 Next
+                ' Mono raises SelectionChanged before the row's values are in: the current row's
+                ' meeting and agenda are read again.
+                grd_SelectionChanged(grd, EventArgs.Empty)
             End If
 
         Catch ex As Exception
