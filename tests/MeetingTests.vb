@@ -268,7 +268,7 @@ Public Class MeetingTests
         Dim nNr As Integer = AddMeeting("Kickoff", 1, 1, "1")
         Dim p As frmMeetingP = Forms.frmMeetingP
         p.nNr = nNr
-        Run(p, "frmMeetingP_Load", p, EventArgs.Empty)
+        p.Show()
         Assert.Equal(2, p.grd1.Rows.Count)
         For Each r As DataGridViewRow In p.grd1.Rows
             r.Selected = True
@@ -277,9 +277,14 @@ Public Class MeetingTests
         Assert.Equal(2, p.grd0.Rows.Count)
         Assert.Equal(0, p.grd1.Rows.Count)
 
-        ' Carl is ticked CC/absent; on closing Anna, the leader, is stored as 2.
+        ' Carl's box is ticked CC/absent with a click; on closing Anna, the leader, is stored as 2.
         Dim nCarl As Integer = p.grd0.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Nr").Value) = "2").Index
-        p.grd0.Item("CC/Absent", nCarl).Value = True
+        Dim rc As Drawing.Rectangle = p.grd0.GetCellDisplayRectangle(3, nCarl, False)
+        For Each sEvent As String In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            Run(p.grd0, sEvent, New MouseEventArgs(MouseButtons.Left, 1, rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2, 0))
+        Next
+        ' Close takes the focus from the grid, which ends the box's edit.
+        p.grd0.EndEdit()
         Run(p, "UpdateCCAbsent")
         Assert.Equal(2, CInt(Rows("SELECT [CCAbsent] FROM [Participant] WHERE [Participant] = 1").Rows(0)(0)))
         Assert.Equal(1, CInt(Rows("SELECT [CCAbsent] FROM [Participant] WHERE [Participant] = 2").Rows(0)(0)))

@@ -237,7 +237,9 @@ Public Class frmMeetingP
                 .HeaderText = sName
                 .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                 .Width = 65
-                .ReadOnly = False
+                ' Read-only: grd_CellClick toggles the box. Mono's box would toggle itself from the
+                ' cell's value after that click, and so undo it.
+                .ReadOnly = True
                 .CellTemplate.Style.BackColor = Color.Honeydew
             End With
             'Add the checkbox column to grd(0):
