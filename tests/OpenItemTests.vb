@@ -115,7 +115,8 @@ Public Class OpenItemTests
         Dim nA As Integer = Login()
         BLLDF.ExecuteSQL(1, "INSERT INTO Category (Description) VALUES ('Hardware')")
         Dim f As frmOpenItem = OpenItems()
-        ' A new row takes the filtered responsible and today as defaults; leaving the grid saves it.
+        ' A new row takes the filtered responsible and today as defaults, and the first item number 1;
+        ' leaving the grid saves it.
         ' (The hidden grid adds no row of its own: the row that typing adds, and its event.)
         Dim r As Integer = f.grd.Rows.Add()
         f.grd.CurrentCell = f.grd("Title", r)
@@ -124,7 +125,7 @@ Public Class OpenItemTests
         Run(f, "grd_Leave", f.grd, EventArgs.Empty)
         Dim nNr As Integer = CInt(f.grd("Nr", r).Value)
         Dim row As DataRow = Item(nNr)
-        Assert.Equal({"Loose cable", CStr(nA), "1", Today.ToString}, {row("Title").ToString, row("Responsible").ToString, row("Code").ToString, CDate(row("EntryDate")).ToString})
+        Assert.Equal({"Loose cable", CStr(nA), "1", Today.ToString, "1"}, {row("Title").ToString, row("Responsible").ToString, row("Code").ToString, CDate(row("EntryDate")).ToString, row("OpenItem").ToString})
         ' The details: a pick in a list counts as a change when clicked, and leaving saves them.
         f.ShowDetails(r)
         f.cbo7.SelectedIndex = f.cbo7.FindString("Hardware")

@@ -256,8 +256,7 @@ Partial Public Class frmOpenItem
 
 
             ' The OpenItem number is assigned only to new rows. It is the highest existing value
-            ' plus one, so a top value of 41 gives 42. With no rows returned, nOpenItem keeps its
-            ' default of 0.
+            ' plus one, so a top value of 41 gives 42, and the first item gets 1.
             If IsNothing(grd("Nr", nRow).Value) Then
                 'Open Item
                 nCount = nCount + 1
@@ -270,8 +269,8 @@ Partial Public Class frmOpenItem
                 dv = objTempBLL.DefaultView
                 If dv.Count <> 0 Then
                     nOpenItem = Val(dv.Item(0).Item("OpenItem").ToString.Trim)
-                    nOpenItem = nOpenItem + 1
                 End If
+                nOpenItem = nOpenItem + 1
                 arrField(nCount).Value = nOpenItem
                 arrField(nCount).Validate = False
                 arrField(nCount).bNum = False
