@@ -195,16 +195,23 @@ Public Class OpenItemTests
 
     <Fact>
     Public Sub Job2AnotherGroupsListTakesANewItem()
-        AddOI("Wiring", Login())
+        Login()
         Dim f As frmOpenItem = OpenItems()
-        ' From the list's new row, the next group ("2", no items) chosen: frmMain's tree reloads the
-        ' open window (the hidden frmMain has no active child to take that branch itself).
-        f.grd.CurrentCell = f.grd("Title", f.grd.NewRowIndex)
+        ' The only item of group 1 typed in, then deleted with the grid's context menu (Yes).
+        TypeIntoNewRow(f.grd, "Title", "Pump")
+        f.grd.CurrentCell = f.grd("Title", 0)
+        AnswerYes(Sub() Run(f, "DeleteToolStripMenuItem1_Click", Nothing, EventArgs.Empty))
+        ' The next group ("2", no items) chosen: frmMain's tree reloads the open window (the hidden
+        ' frmMain has no active child to take that branch itself).
         f.nTCode = "2"
         f.ShowData()
         ' Its list has a new row again, and an item typed there is stored in group 2.
         TypeIntoNewRow(f.grd, "Title", "Pump check")
-        Assert.Equal("2", Rows("SELECT Code FROM [Open Item] WHERE Title = 'Pump check'").Rows(0)(0).ToString)
+        ' From that list's new row, group 1 again: its list takes a new item too.
+        f.nTCode = "1"
+        f.ShowData()
+        TypeIntoNewRow(f.grd, "Title", "Valve test")
+        Assert.Equal("Pump check:2,Valve test:1", String.Join(",", Rows("SELECT Title || ':' || Code FROM [Open Item] ORDER BY Nr").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString)))
     End Sub
 
     <Fact>

@@ -87,6 +87,15 @@ Friend Module ProgramFixture
         grd.EndEdit()
     End Sub
 
+    ''' <summary>A user's action whose message box (MsgBox) is answered Yes.</summary>
+    Friend Sub AnswerYes(ByVal action As Action)
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList.ForEach(Sub(f) f.DialogResult = DialogResult.Yes)
+            t.Start()
+            action()
+        End Using
+    End Sub
+
     ''' <summary>The index of the combo entry whose code is sCode, or -1.</summary>
     Friend Function Item(ByVal cbo As ComboBox, ByVal sCode As String) As Integer
         For i As Integer = 0 To cbo.Items.Count - 1

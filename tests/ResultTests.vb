@@ -164,14 +164,21 @@ Public Class ResultTests
 
     <Fact>
     Public Sub Job2AnotherGroupsListTakesANewResult()
-        AddResult(Login(), "Pump leaks")
+        Login()
         Dim res As frmResult = OpenResult()
-        ' From the list's new row, group "2" (no results) chosen as frmMain's tree reloads the open window.
-        res.grd.CurrentCell = res.grd.Item("Title", res.grd.NewRowIndex)
+        ' The only result of group 1 typed in, then deleted as the toolbar's Delete does (Yes).
+        TypeIntoNewRow(res.grd, "Title", "Pump leaks")
+        Pick(res, 0)
+        AnswerYes(Sub() res.DeleteData(res.grd.CurrentRow.Index))
+        ' Group "2" (no results) chosen as frmMain's tree reloads the open window.
         res.nTCode = "2"
         res.ShowData()
         TypeIntoNewRow(res.grd, "Title", "Valve sticks")
-        Assert.Equal("2", Rows("SELECT Code FROM Result WHERE Title = 'Valve sticks'").Rows(0)(0).ToString)
+        ' From that list's new row, group 1 again: its list takes a new result too.
+        res.nTCode = "1"
+        res.ShowData()
+        TypeIntoNewRow(res.grd, "Title", "Seal worn")
+        Assert.Equal("Valve sticks:2,Seal worn:1", String.Join(",", Rows("SELECT Title || ':' || Code FROM Result ORDER BY Nr").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString)))
     End Sub
 
     <Fact>

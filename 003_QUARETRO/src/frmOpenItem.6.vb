@@ -48,9 +48,8 @@ Partial Public Class frmOpenItem
                 '**** Sort by RawIndex
                 '******Clear Grid
                 ' Rows go first: .NET drops them with the last column, Mono keeps them without cells.
-                ' Clears only when more than one row is present, so a lone remaining row is left
-                ' in place.
-                If Me.grd.Rows.Count - 1 > 0 Then Me.grd.Rows.Clear()
+                ' A lone new row is cleared too: Mono does not make it again once its columns go.
+                If Me.grd.Rows.Count > 0 Then Me.grd.Rows.Clear()
                 If Me.grd.Columns.Count > 0 Then Me.grd.Columns.Clear()
 
                 LoadGridNames()

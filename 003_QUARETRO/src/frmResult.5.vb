@@ -139,9 +139,8 @@ Partial Public Class frmResult
             If m_nSort = 0 Then
                 Me.Cursor = Cursors.WaitCursor
                 ' Rows go first: .NET drops them with the last column, Mono keeps them without cells.
-                ' When the grid allows adding rows, Rows.Count includes the new-row placeholder.
-                ' That is why rows are cleared only when more than one row is counted.
-                If grd.Rows.Count - 1 > 0 Then grd.Rows.Clear()
+                ' A lone new row is cleared too: Mono does not make it again once its columns go.
+                If grd.Rows.Count > 0 Then grd.Rows.Clear()
                 If grd.Columns.Count > 0 Then grd.Columns.Clear()
 
                 LoadGridNames()
