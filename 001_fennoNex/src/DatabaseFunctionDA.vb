@@ -114,7 +114,9 @@ Public Class DatabaseFunctionDA
 
             Next i
             sql = sql & ") ON [PRIMARY] "
+            Err.Clear()
             DB.ExecuteSQL(sql)
+            If Err.Number <> 0 Then Return False
 
             nIndex = -1
             nIndex = UBound(WhatTable.Indexes)
@@ -139,7 +141,9 @@ Public Class DatabaseFunctionDA
                     Next nIndex
                     sql = sql & ") ON [PRIMARY] "
 
+                    Err.Clear()
                     DB.ExecuteSQL(sql)
+                    If Err.Number <> 0 Then Return False
                 Next i
             End If
 
@@ -179,7 +183,9 @@ Public Class DatabaseFunctionDA
                 End Select
             Next i
             sql = sql & ")"
+            Err.Clear()
             DB.ExecuteSQL(sql)
+            If Err.Number <> 0 Then Return False
             nIndex = -1
             nIndex = UBound(WhatTable.Indexes)
             If nIndex >= 0 Then
@@ -205,7 +211,9 @@ Public Class DatabaseFunctionDA
                     sql = sql & ") "
                     If WhatTable.Indexes(i).PrimaryKey = True Then sql = sql & "WITH PRIMARY "
 
+                    Err.Clear()
                     DB.ExecuteSQL(sql)
+                    If Err.Number <> 0 Then Return False
                 Next i
             End If
         End If
