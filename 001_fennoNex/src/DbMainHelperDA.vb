@@ -41,6 +41,7 @@ Public Class DbMainHelperDA
             oProviderFactory = System.Data.Common.DbProviderFactories.GetFactory(GetFactoryByProvider(_factory))
             ' The new connection is created closed and without a connection string. The string is
             ' applied on the next call, while the connection is still closed.
+            If Con IsNot Nothing Then Con.Dispose()
             Con = oProviderFactory.CreateConnection()
             End Set
     End Property
@@ -357,7 +358,10 @@ Public Class DbMainHelperDA
             ' accepted, so they read as Unchanged afterwards.
             m_da.Update(oTable)
             m_da.SelectCommand.CommandText = "SELECT @@IDENTITY"
+            Dim oID As Object = m_da.SelectCommand.ExecuteScalar()
+            If oID IsNot Nothing AndAlso Not IsDBNull(oID) Then lngMaxID = CLng(oID)
             m_tran.Commit()
+            Return True
         Catch odbc As DbException
             If m_tran IsNot Nothing Then m_tran.Rollback()
             Throw New Exception("DB Exception ", odbc)
