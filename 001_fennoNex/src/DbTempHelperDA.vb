@@ -33,6 +33,7 @@ Public Class DbTempHelperDA
             ' member is called. Each provider's invariant name must be registered with
             ' DbProviderFactories, or GetFactory throws.
             oProviderFactory = System.Data.Common.DbProviderFactories.GetFactory(GetFactoryByProvider(_factory))
+            If Con IsNot Nothing Then Con.Dispose()
             Con = oProviderFactory.CreateConnection
         End Set
         Get
@@ -267,12 +268,6 @@ Public Class DbTempHelperDA
             ' connection.
             dr = cmd.ExecuteReader()
             cmd.Parameters.Clear()
-            If Not (IsNothing(cmdParms)) Then
-                Dim parm As System.Data.Common.DbParameter
-                For Each parm In cmdParms
-                    cmd.Parameters.Add(parm)
-                Next
-            End If
             Return dr
         Catch sqlEx As System.Data.Common.DbException
             Throw New Exception("SQL Exception ", sqlEx)
@@ -360,7 +355,12 @@ Public Class DbTempHelperDA
             ' pending, even though the database kept none of them.
             da.Update(oTable)
             da.SelectCommand.CommandText = "SELECT @@IDENTITY"
+            Dim oID As Object = da.SelectCommand.ExecuteScalar()
+            If oID IsNot Nothing AndAlso Not IsDBNull(oID) Then
+                lngMaxID = CLng(oID)
+            End If
             oTrans.Commit()
+            Return True
         Catch sqlEx As System.Data.Common.DbException
             If oTrans IsNot Nothing Then oTrans.Rollback()
             Throw New Exception("DB Exception ", sqlEx)
