@@ -134,16 +134,17 @@ Public Class InitVars
 
     'get yeear info of system
     Private Function fnGetYearInfo() As String
-        ' Only the text after the first space is checked: "MMMM yyyy" gives "YYYY", no space
-        ' means the whole pattern is checked, and an empty remainder also gives "YYYY".
+        ' The whole pattern is checked for "yyyy": "MMMM yyyy" or "yyyy. MMMM" gives "YYYY",
+        ' and an empty remainder after the first space also gives "YYYY".
         Dim sYearInfo As String = New System.Globalization.CultureInfo(System.Globalization.CultureInfo.CurrentCulture.ToString, False).DateTimeFormat.YearMonthPattern
         Dim nStartCharPos As Integer = InStr(1, sYearInfo, " ")
         Dim Output As String = String.Empty
         Try
+            Dim sFullPattern As String = sYearInfo
             sYearInfo = sYearInfo.Substring(nStartCharPos, (Len(sYearInfo) - nStartCharPos)).Trim
             Output = "YYYY"
             If Len(sYearInfo) > 0 Then
-                If InStr(sYearInfo, "yyyy") = 0 Then
+                If InStr(sFullPattern, "yyyy") = 0 Then
                     Output = "YY"
                 End If
             End If
