@@ -30,14 +30,20 @@ Partial Module modReportFunctions
         Try
             sSQL = "SELECT * FROM CTF WHERE ((Code = '" & sLine1 & "') OR (Code = '" & sLine2 & "') OR (Code = '" & sLine3 & "') OR (Code = '" & sLine4 & "')) "
             oDV = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
-            ' Rows are mapped to the four lines by position, not by their Code value. If one to
-            ' three rows match, Item(1) to Item(3) throws, and the handler below shows message 45
-            ' and ends the function.
+            ' Rows are mapped to the four lines by their Code value. A line whose code has no
+            ' matching row is left empty.
             If oDV.Count > 0 Then
-                sLine1 = oDV.Item(0)("Text").ToString
-                sLine2 = oDV.Item(1)("Text").ToString
-                sLine3 = oDV.Item(2)("Text").ToString
-                sLine4 = oDV.Item(3)("Text").ToString
+                Dim sCodes() As String = {sLine1, sLine2, sLine3, sLine4}
+                Dim sTexts() As String = {String.Empty, String.Empty, String.Empty, String.Empty}
+                For Each oRow As DataRowView In oDV
+                    For i As Integer = 0 To 3
+                        If String.Equals(oRow("Code").ToString.Trim, sCodes(i), StringComparison.OrdinalIgnoreCase) Then sTexts(i) = oRow("Text").ToString
+                    Next
+                Next
+                sLine1 = sTexts(0)
+                sLine2 = sTexts(1)
+                sLine3 = sTexts(2)
+                sLine4 = sTexts(3)
             Else
                 sLine1 = String.Empty
                 sLine2 = String.Empty
@@ -102,6 +108,8 @@ Partial Module modReportFunctions
         Catch ex As Exception
             ' Any failure while filling these texts ends the function before any data is loaded.
             MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            ocryRpt.Close()
+            ocryRpt.Dispose()
             Exit Function
         End Try
 
@@ -147,6 +155,8 @@ Partial Module modReportFunctions
             Next
         Catch ex As Exception
             MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            ocryRpt.Close()
+            ocryRpt.Dispose()
             Exit Function
         End Try
 
@@ -191,6 +201,10 @@ Partial Module modReportFunctions
             oDTbl.TableName = "MDetails"
             oDsMeeting.Merge(oDTbl, True, MissingSchemaAction.Add)
         Catch ex As Exception
+            MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            ocryRpt.Close()
+            ocryRpt.Dispose()
+            Exit Function
         Finally
             oDTbl = Nothing
         End Try
@@ -267,6 +281,8 @@ Partial Module modReportFunctions
                     ocryRpt.ExportToDisk(ExportFormatType.PortableDocFormat, sFilePath)
                 Catch ex As Exception
                     MsgBox("Please wait a few seconds till your first mail be sent.", MsgBoxStyle.Information, "Meeting")
+                    ocryRpt.Close()
+                    ocryRpt.Dispose()
                     ocryRpt = Nothing
                     Return False
                 End Try
@@ -286,9 +302,13 @@ Partial Module modReportFunctions
             End If
         Catch ex As Exception
             MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            ocryRpt.Close()
+            ocryRpt.Dispose()
             Exit Function
         End Try
 
+        ocryRpt.Close()
+        ocryRpt.Dispose()
         ocryRpt = Nothing
         Return True
     End Function

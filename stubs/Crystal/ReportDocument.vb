@@ -56,6 +56,15 @@ Namespace CrystalDecisions.CrystalReports.Engine
             _tables = {dataTable.Copy()}
         End Sub
 
+        ' The report lets go of the data it was handed; the stand-in holds nothing else to release.
+        Public Sub Close()
+            _tables = {}
+        End Sub
+
+        Public Sub Dispose()
+            Close()
+        End Sub
+
         ' Whatever the format asked for, the file holds the report as plain text.
         Public Sub ExportToDisk(ByVal formatType As CrystalDecisions.Shared.ExportFormatType, ByVal fileName As String)
             IO.File.WriteAllText(fileName, ReportText())
