@@ -68,7 +68,7 @@ Public Class frmActivities
     End Sub
 
     Public Sub SaveData()
-        Dim bError As Boolean, bMostSevere As Boolean
+        Dim bError As Boolean, bMostSevere As Boolean, bSaved As Boolean
         Dim sRequestVal As String = String.Empty
         Dim lC As Integer
         Dim sString As String = String.Empty
@@ -101,7 +101,7 @@ Public Class frmActivities
         arrField(lC).Validate = False
         arrField(lC).bNum = False
         arrField(lC).Label = lbl2
-        arrField(lC).Textbox = txt0
+        arrField(lC).Textbox = txt4
         lC = lC + 1
 
         ReDim Preserve arrField(lC)
@@ -110,7 +110,7 @@ Public Class frmActivities
         arrField(lC).Validate = False
         arrField(lC).bNum = False
         arrField(lC).Label = lbl2
-        arrField(lC).Textbox = txt0
+        arrField(lC).Textbox = txt1
         lC = lC + 1
 
         ReDim Preserve arrField(lC)
@@ -119,7 +119,7 @@ Public Class frmActivities
         arrField(lC).Validate = False
         arrField(lC).bNum = False
         arrField(lC).Label = lbl2
-        arrField(lC).Textbox = txt0
+        arrField(lC).Textbox = txt6
         lC = lC + 1
 
         ReDim Preserve arrField(lC)
@@ -128,7 +128,7 @@ Public Class frmActivities
         arrField(lC).Validate = False
         arrField(lC).bNum = False
         arrField(lC).Label = lbl2
-        arrField(lC).Textbox = txt0
+        arrField(lC).Textbox = txt3
         lC = lC + 1
 
         ReDim Preserve arrField(lC)
@@ -137,7 +137,7 @@ Public Class frmActivities
         arrField(lC).Validate = False
         arrField(lC).bNum = False
         arrField(lC).Label = lbl2
-        arrField(lC).Textbox = txt0
+        arrField(lC).Textbox = txt5
         lC = lC + 1
 
         ReDim Preserve arrField(lC)
@@ -146,7 +146,7 @@ Public Class frmActivities
         arrField(lC).Validate = False
         arrField(lC).bNum = False
         arrField(lC).Label = lbl2
-        arrField(lC).Textbox = txt0
+        arrField(lC).Textbox = txt2
         lC = lC + 1
 
         ReDim Preserve arrField(lC)
@@ -163,6 +163,7 @@ Public Class frmActivities
         ' Each date value is a ready SQL fragment. Access gets a #MM/dd/yyyy# literal, and SQL2000
         ' gets CONVERT(DATETIME,'...') in g_sDateFormat.
         If msk0.Text <> sBLMSK Then
+            sString = "NULL"
             If g_nDatabaseType = enm_nDatabaseType.ACCESS Then
                 sString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), "MM\/dd\/yyyy") & "#"
             ElseIf g_nDatabaseType = enm_nDatabaseType.SQL2000 Then
@@ -181,6 +182,7 @@ Public Class frmActivities
         ReDim Preserve arrField(lC)
         arrField(lC).Name = "EndDateTarget"
         If msk1.Text <> sBLMSK Then
+            sString = "NULL"
             If g_nDatabaseType = enm_nDatabaseType.ACCESS Then
                 sString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), "MM\/dd\/yyyy") & "#"
             ElseIf g_nDatabaseType = enm_nDatabaseType.SQL2000 Then
@@ -199,6 +201,7 @@ Public Class frmActivities
         ReDim Preserve arrField(lC)
         arrField(lC).Name = "StartDateIS"
         If msk2.Text <> sBLMSK Then
+            sString = "NULL"
             If g_nDatabaseType = enm_nDatabaseType.ACCESS Then
                 sString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), "MM\/dd\/yyyy") & "#"
             ElseIf g_nDatabaseType = enm_nDatabaseType.SQL2000 Then
@@ -217,6 +220,7 @@ Public Class frmActivities
         ReDim Preserve arrField(lC)
         arrField(lC).Name = "EndDateIS"
         If msk3.Text <> sBLMSK Then
+            sString = "NULL"
             If g_nDatabaseType = enm_nDatabaseType.ACCESS Then
                 sString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), "MM\/dd\/yyyy") & "#"
             ElseIf g_nDatabaseType = enm_nDatabaseType.SQL2000 Then
@@ -256,7 +260,9 @@ Public Class frmActivities
             sSource = sSource & "WHERE (([" & m_sTable & "].[Nr]=" & Val(Trim(lblRefNr.Tag)) & ")) "
             ' On failure, each field's Err tells what went wrong. Any nonzero value marks the
             ' field's label red, and 2 adds message 191 to message 192.
-            If BLLDF.UpdateDataWithValidation(1, arrField, m_sTable, arrWhere, sSource) Then
+            Err.Clear()
+            bSaved = BLLDF.UpdateDataWithValidation(1, arrField, m_sTable, arrWhere, sSource)
+            If bSaved And Err.Number = 0 Then
                 sMessage = ShowMessage(385)
                 MsgBox(sMessage, MsgBoxStyle.Information, Me.Text)
                 Me.Close()
@@ -265,6 +271,8 @@ Public Class frmActivities
                 For lC = 0 To UBound(arrField)
                     ' Reset every label first so only the errors from this attempt stay red.
                     arrField(lC).Label.ForeColor = System.Drawing.Color.Black
+                Next
+                For lC = 0 To UBound(arrField)
                     If arrField(lC).Err Then
                         If arrField(lC).Err = 2 Then bMostSevere = True
                         arrField(lC).Label.ForeColor = System.Drawing.Color.Red
@@ -283,11 +291,16 @@ Public Class frmActivities
                         sMessage = ShowMessage(192)
                     End If
                     MsgBox(sMessage, MsgBoxStyle.Exclamation, Me.Text)
+                ElseIf Err.Number <> 0 Then
+                    MsgBox(Err.Description, MsgBoxStyle.Exclamation, Me.Text)
                 End If
             End If
         Else
-            BLLDF.AddData(1, arrField, m_sTable)
-            Me.Close()
+            If BLLDF.AddData(1, arrField, m_sTable) Then
+                Me.Close()
+            Else
+                MsgBox(Err.Description, MsgBoxStyle.Exclamation, Me.Text)
+            End If
         End If
 
         ' Both arrays are emptied so the next SaveData starts from nothing.
