@@ -15,6 +15,8 @@ Public Class frmAddRoot
         Try
             AddLeiferumfangDel(True)
         Catch ex As Exception
+            Me.DialogResult = Windows.Forms.DialogResult.None
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub AddLeiferumfangDel(ByVal bAdd As Boolean)
@@ -27,7 +29,7 @@ Public Class frmAddRoot
         Dim sMeeting As String = String.Empty
         Dim sSystem As String = String.Empty
 
-        On Error Resume Next
+        On Error GoTo 0
 
         ' The new number is ReturnTopCode's value plus one, e.g. "41" gives "42", and is used for
         ' both Code and System.
@@ -86,7 +88,7 @@ Public Class frmAddRoot
         arrField(nField).Textbox = Nothing
 
         nField = 0
-        BLLDF.AddData(1, arrField, m_sTable)
+        If Not BLLDF.AddData(1, arrField, m_sTable) Then Throw New Exception(Err.Description)
 
         ' arrField and arrWhere are shared, so they are cleared here and later calls do not reuse
         ' these fields.
