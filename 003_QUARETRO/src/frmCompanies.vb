@@ -21,7 +21,7 @@ Public Class frmCompanies
         Dim sFilename As String
 
 
-        On Error Resume Next
+        On Error GoTo LoadErr
         ' Server mode opens connection 2 on master for the sysdatabases check; file mode needs the
         ' catalog folder to resolve relative paths.
         If g_nDatabaseType = 1 Then
@@ -57,7 +57,11 @@ Public Class frmCompanies
                     sNewStr = F.GetFilename(sError)
                     ' The last four characters are dropped, e.g. "Firm.mdb" gives "Firm", the
                     ' database name looked up on the server.
-                    sFilename = sNewStr.Substring(0, (sNewStr.Length - 4))
+                    If Len(sNewStr) >= 4 Then
+                        sFilename = sNewStr.Substring(0, (sNewStr.Length - 4))
+                    Else
+                        sFilename = ""
+                    End If
 
                     sResult = "SELECT [Name] FROM dbo.sysdatabases "
                     ' Single quotes are doubled so the name stays inside the SQL literal.
@@ -71,8 +75,12 @@ Public Class frmCompanies
                     End If
                 End If
             Next
-            lst.SelectedIndex = 0
+            If lst.Items.Count > 0 Then lst.SelectedIndex = 0
         End If
+        objCol = Nothing
+        Exit Sub
+LoadErr:
+        MsgBox(Err.Description)
         objCol = Nothing
     End Sub
 
