@@ -28,6 +28,9 @@ Partial Public Class frmCostControl
             bChanged = False
             bLoading = False
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            bChanged = False
+            bLoading = False
         End Try
     End Sub
 End Class
