@@ -82,6 +82,7 @@ Partial Public Class frmCostControl
             ShowData1()
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             Me.Cursor = Cursors.Default
             If grd.RowCount = 1 Then
@@ -284,7 +285,7 @@ Partial Public Class frmCostControl
                             grd.Rows(e.RowIndex).Selected = True
                             grd.SelectedCells(4).Selected = True
 
-                            nr = grd.Item("Nr", grd.CurrentRow.Index).Value
+                            nr = grd.Item("Nr", e.RowIndex).Value
                             ' A row without a number has not been saved yet, so Delete is shown
                             ' but disabled for it. Add stays available.
                             If nr <> 0 Then
@@ -334,11 +335,13 @@ Partial Public Class frmCostControl
 
         bNew = False
         Dim sError As String = String.Empty
+        Dim bFailed As Boolean = False
+        Dim bWasLoading As Boolean = bLoading
         ' Mono raises this while rows are cleared, before they go and with no current row; .NET once
         ' they are gone.
         If IsNothing(grd.CurrentRow) Then Exit Sub
         Try
-            ' bLoading is True for the whole handler and is cleared in Finally.
+            ' bLoading is True for the whole handler and is set back to its earlier value in Finally.
             bLoading = True
             ' Runs only when the row that was left, nIndex, was edited. A negative nIndex means no
             ' pending row.
@@ -393,12 +396,13 @@ Partial Public Class frmCostControl
 
 
         Catch ex As Exception
-
+            bFailed = True
+            If Not Disposing Then MsgBox(ex.Message)
         Finally
             ' Details are refreshed only when the grid has more than one row.
             If grd.RowCount > 1 Then
 
-                ' The row selected above raised this handler again, which cleared bLoading.
+                ' bLoading stays True while the details are loaded.
                 bLoading = True
                 Call ClearDetails()
                 If bRight Then
@@ -413,7 +417,7 @@ Partial Public Class frmCostControl
                 cbo1.DropDownStyle = ComboBoxStyle.DropDownList
                 cbo2.DropDownStyle = ComboBoxStyle.DropDownList
                 cbo3.DropDownStyle = ComboBoxStyle.DropDownList
-                bChanged = False
+                If Not bFailed Then bChanged = False
             End If
             If grd.Rows.Count > 1 Then
                 ' The main form's buttons follow whether the current row has a Nr. cmd10 is
@@ -440,7 +444,7 @@ Partial Public Class frmCostControl
                 Call DisableMainKeys()
             End If
             grd.Focus()
-            bLoading = False
+            bLoading = bWasLoading
         End Try
     End Sub
 
