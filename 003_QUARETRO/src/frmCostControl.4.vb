@@ -4,8 +4,8 @@ Partial Public Class frmCostControl
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Loads the database row whose Nr matches grid row nWhat into the edit fields. The empty Catch
-    ''' swallows any failure, so fields read before the failing step keep their new values and the
+    ''' Loads the database row whose Nr matches grid row nWhat into the edit fields. The Catch
+    ''' shows any failure, but fields read before the failing step keep their new values and the
     ''' rest keep their old ones.
     ''' </summary>
     Public Sub ShowDetails(ByVal nWhat As Integer)
@@ -124,7 +124,7 @@ Partial Public Class frmCostControl
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         Finally
 
         End Try
@@ -349,10 +349,12 @@ Partial Public Class frmCostControl
                 Else
                     bFoundEmpty = False
 
+                    ' All labels are reset to black before any is checked, which clears marks
+                    ' left by an earlier attempt.
                     For nI = 0 To UBound(arrField)
-                        ' Each label is reset to black before it is checked, which clears marks
-                        ' left by an earlier attempt.
                         arrField(nI).Label.ForeColor = Color.Black
+                    Next
+                    For nI = 0 To UBound(arrField)
                         If arrField(nI).Err <> 0 Then
                             ' Err 2 adds message 191 after message 192.
                             If arrField(nI).Err = 2 Then
