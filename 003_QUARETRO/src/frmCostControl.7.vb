@@ -95,7 +95,9 @@ Partial Public Class frmCostControl
         Dim sHour As String = String.Empty
         Try
 
-            If Me.grd.Item(3, grd.CurrentRow.Index).Value.ToString <> "" Then sTotComp = Me.grd.Item(3, grd.CurrentRow.Index).Value.ToString
+            ' A row with neither a rate nor a fixed cost is left as it is.
+            If IsNothing(Me.grd.Item(3, grd.CurrentRow.Index).Value) AndAlso IsNothing(Me.grd.Item(5, grd.CurrentRow.Index).Value) Then Exit Sub
+            If Not IsNothing(Me.grd.Item(3, grd.CurrentRow.Index).Value) AndAlso Me.grd.Item(3, grd.CurrentRow.Index).Value.ToString <> "" Then sTotComp = Me.grd.Item(3, grd.CurrentRow.Index).Value.ToString
             If Not IsNothing(Me.grd.Item(4, grd.CurrentRow.Index).Value) Then
                 nRate = CDbl(Me.grd.Item(4, grd.CurrentRow.Index).Value.ToString)
                 ' Rounds the cell and the text box to two decimals, for example 1234.5 becomes
