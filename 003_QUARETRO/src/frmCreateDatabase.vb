@@ -62,8 +62,9 @@ End Sub
 
     Private Sub lkp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lkp0.Click
         Try
-            folder.ShowDialog()
-            txt0.Text = folder.SelectedPath
+            If folder.ShowDialog() = DialogResult.OK Then
+                txt0.Text = folder.SelectedPath
+            End If
             folder.Dispose()
 
         Catch ex As Exception
@@ -111,8 +112,7 @@ End Sub
 
         Try
             If e.KeyCode = Keys.F4 Then
-                folder.ShowDialog()
-                txt0.Text = folder.SelectedPath
+                If folder.ShowDialog() = DialogResult.OK Then txt0.Text = folder.SelectedPath
                 folder.Dispose()
             End If
         Catch ex As Exception
