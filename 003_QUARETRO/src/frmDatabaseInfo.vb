@@ -111,11 +111,14 @@ Public Class frmDatabaseInfo
 
             ' One row is read only to learn the first column's name, which the counting query then
             ' selects.
+            dvView = Nothing
+            strField = ""
             strSQL = "SELECT TOP 1 * "
             strSQL = strSQL & "FROM [" & strTable & "] "
             dvView = BLLDF.ExecuteDataTable(1, strSQL).DefaultView
             strField = dvView.Table.Columns(0).ColumnName
 
+            dvView = Nothing
             strSQL = "SELECT [" & strTable & "].[" & strField & "] "
             strSQL = strSQL & "FROM [" & strTable & "] "
             dvView = BLLDF.ExecuteDataTable(1, strSQL).DefaultView
@@ -127,7 +130,7 @@ Public Class frmDatabaseInfo
             ' one per pass.
             grd0.Rows.Add()
             grd0.Rows(i).Cells(0).Value = strTable
-            grd0.Rows(i).Cells(1).Value = nCount
+            If Not dvView Is Nothing Then grd0.Rows(i).Cells(1).Value = nCount
         Next
 
     End Sub
