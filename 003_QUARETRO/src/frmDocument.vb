@@ -259,10 +259,9 @@ Public Class frmDocument
                         nIndex = grd.Rows.Add(sRow)
 
                         sFile = .Item(nRow)("Document").ToString
-                        ' Document values shorter than four characters make Substring throw. The
-                        ' Catch then ends loading, so the remaining rows and the text boxes are
-                        ' left unfilled.
-                        sFile = sFile.Substring(sFile.Length - 4, 4)
+                        ' Document values shorter than four characters are kept whole and fall
+                        ' back to icon 0.
+                        If sFile.Length >= 4 Then sFile = sFile.Substring(sFile.Length - 4, 4)
 
                         ' The icon comes from the last four characters, upper-cased. "report.doc"
                         ' gives ".DOC" and icon 1. "report.docx" gives "DOCX", which matches no
@@ -672,11 +671,13 @@ Public Class frmDocument
         sUploadFolder = g_sAppPath & "Documents"
         sDestinationFile = sDirDown & "\" & sFilename
         sCopyFile = sUploadFolder & "\" & sFilename
+        If Not File.Exists(sCopyFile) Then sCopyFile = grd.Item("Path", grd.CurrentRow.Index).Value.ToString & sFilename
 
         Try
 
-            ' The source is always looked for under the app's Documents folder by the current
-            ' row's name. Message 386 follows any copy attempt, and 24 follows a missing source.
+            ' The source is looked for under the app's Documents folder by the current row's
+            ' name, then at the row's stored path. Message 386 follows any copy attempt, and 24
+            ' follows a missing source.
             If Not sCopyFile = "" And File.Exists(sCopyFile) Then
 
                 If Not Directory.Exists(sDirDown) Then
@@ -753,6 +754,7 @@ Public Class frmDocument
 
                         If dvData.Count <> 0 Then
                             txt1.Text = dvData(0)("Text").ToString
+                            If txt1.Text.Length = 0 Then txt1.Text = g_sAppPath & "Documents\"
                         Else
                             txt1.Text = g_sAppPath & "Documents\"
                         End If
