@@ -26,8 +26,10 @@ Public Class frmEmailSettings
             sValue = txt4.Text.Trim
             bResult = SaveCTF("GTo", sValue)
 
-            sValue = txt8.Text.Trim
-            bResult = SaveCTF("GUser", sValue)
+            If chk0.Checked Then
+                sValue = txt8.Text.Trim
+                bResult = SaveCTF("GUser", sValue)
+            End If
 
             sValue = txt7.Text.Trim
             bResult = SaveCTF("GPort", sValue)
@@ -60,7 +62,8 @@ Public Class frmEmailSettings
             bResult = SaveCTF("MSet", sValue)
 
         Catch ex As Exception
-            'do nothing
+            'report the error to the user
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         Finally
             Me.Close()
         End Try
