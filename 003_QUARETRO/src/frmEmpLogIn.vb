@@ -87,11 +87,16 @@ Public Class frmEmpLogIn
                 Exit Function
             End If
 
+        Else
+            txt0.Focus()
+            frmMain.bLogIn = False
+            Exit Function
         End If
 
         Return True
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, g_sAppTitle)
             frmMain.bLogIn = False
             Return False
         End Try
