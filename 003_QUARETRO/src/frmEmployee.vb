@@ -588,8 +588,8 @@ Public Class frmEmployee
     End Sub
 
     ''' <summary>
-    ''' Widths saved under "GrdWidthEmpOIs" are applied by index to both grd and grd1. The scroll
-    ''' position is captured before and restored afterwards.
+    ''' Widths saved under "GrdWidthEmpOIs" are applied by index to grd, and to grd1 only when it
+    ''' has the same column count. The scroll position is captured before and restored afterwards.
     ''' </summary>
     Private Sub SetGrdWidth()
         Dim nFirstDispColInd As Double
@@ -613,7 +613,7 @@ Public Class frmEmployee
                 sColOrderArray = sColOrder.Split(";"c)
                 For i = 0 To grd.ColumnCount - 1
                     grd.Columns(i).Width = sColOrderArray(i)
-                    grd1.Columns(i).Width = sColOrderArray(i)
+                    If grd1.ColumnCount = grd.ColumnCount Then grd1.Columns(i).Width = sColOrderArray(i)
                 Next
 
                 grd.FirstDisplayedScrollingColumnIndex = 1
@@ -1404,7 +1404,7 @@ Public Class frmEmployee
                     ' Project is set by matching OpenItem numbers taken from the linked database,
                     ' so the update depends on those numbers being copied unchanged by the INSERT
                     ' above.
-                    sSql = "Update TempOpenItem IN '" & Replace(sCatalog, "'", "''") & "' SET Project = '" & Replace(m_sProject, "'", "''") & "' WHERE ([TempOpenItem].[OpenItem]=" & Val(n) & ") "
+                    sSql = "Update TempOpenItem IN '" & Replace(sCatalog, "'", "''") & "' SET Project = '" & Replace(m_sProject, "'", "''") & "' WHERE ([TempOpenItem].[OpenItem]=" & Val(n) & ") AND ([TempOpenItem].[Project] IS NULL) "
                     BLLDF.executesql(1, sSql)
                 Next i
             End If
@@ -1432,7 +1432,7 @@ Public Class frmEmployee
             If dv.Count > 0 Then
                 For i = 0 To dv.Count - 1
                     n = CInt(dv.Item(i).Item("Nr"))
-                    sSql = "Update TempResult IN '" & Replace(sCatalog, "'", "''") & "' SET Project = '" & Replace(m_sProject, "'", "''") & "' WHERE ([TempResult].[Nr]=" & Val(n) & ") "
+                    sSql = "Update TempResult IN '" & Replace(sCatalog, "'", "''") & "' SET Project = '" & Replace(m_sProject, "'", "''") & "' WHERE ([TempResult].[Nr]=" & Val(n) & ") AND ([TempResult].[Project] IS NULL) "
                     BLLDF.executesql(1, sSql)
                 Next i
             End If
@@ -1456,7 +1456,7 @@ Public Class frmEmployee
                 For i = 0 To dv.Count - 1
                     n = CInt(dv.Item(i).Item("Nr"))
                     ' Update Project in Cost Control
-                    sSql = "Update TempCostControl IN '" & Replace(sCatalog, "'", "''") & "' SET Project = '" & Replace(m_sProject, "'", "''") & "' WHERE ([TempCostControl].[Nr]=" & Val(n) & ") "
+                    sSql = "Update TempCostControl IN '" & Replace(sCatalog, "'", "''") & "' SET Project = '" & Replace(m_sProject, "'", "''") & "' WHERE ([TempCostControl].[Nr]=" & Val(n) & ") AND ([TempCostControl].[Project] IS NULL) "
                     BLLDF.executesql(1, sSql)
                     ' Update Cost Type (Description in Local List)
                     m = CInt(dv.Item(i).Item("PerformanceType"))
@@ -1467,7 +1467,7 @@ Public Class frmEmployee
                     End If
                     ' When the lookup finds no row, sInitial keeps the description from the
                     ' previous entry, or stays empty for the first one.
-                    sSql = "Update TempCostControl IN '" & Replace(sCatalog, "'", "''") & "' SET Description = '" & Replace(sInitial, "'", "''") & "' WHERE ([TempCostControl].[Nr]=" & Val(n) & ") "
+                    sSql = "Update TempCostControl IN '" & Replace(sCatalog, "'", "''") & "' SET Description = '" & Replace(sInitial, "'", "''") & "' WHERE ([TempCostControl].[Nr]=" & Val(n) & ") AND ([TempCostControl].[Description] IS NULL) "
                     BLLDF.executesql(1, sSql)
                 Next i
             End If
