@@ -119,8 +119,8 @@ Partial Public Class frmMain
                 sTable = m_sTableT
             Case 5
                 tView = tViewTP
-                sSQL = CreateSQL1(m_sTableR)
-                sTable = m_sTableR
+                sSQL = CreateSQL1(m_sTableTP)
+                sTable = m_sTableTP
             Case 6
                 sVal = GetCTF("Cost", "")
                 If sVal = "True" Then
