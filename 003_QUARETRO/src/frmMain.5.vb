@@ -228,7 +228,7 @@ Partial Public Class frmMain
 
     End Sub
     ''' <summary>
-    ''' Sets Code for one record. Errors are swallowed, so the caller gets no sign of failure.
+    ''' Sets Code for one record. Errors are passed on to the caller.
     ''' </summary>
     Private Sub UpdateCode(ByVal sTable As String, ByVal sNr As String, ByVal sCode As String)
         Dim sSql As String = String.Empty
@@ -242,6 +242,7 @@ Partial Public Class frmMain
             sSql = sSql & "WHERE (([" & sTable & "].[Nr] = " & Val(sNr) & ")) "
             BLLDF.ExecuteSQL(1, sSql)
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Private Sub tViewMeet_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles tViewMeet.DragDrop, tViewOI.DragDrop, tViewTask.DragDrop, tViewResult.DragDrop, tViewTP.DragDrop
@@ -280,6 +281,7 @@ Partial Public Class frmMain
                 bShowcombo = False ' om comboboxn te tömma
                 ' The page keeps showing the selected group, so the moved row is taken out of its
                 ' grid. No reload is needed.
+                If sStatus <> modMiscFunction01.GetCode(tv.SelectedNode.Text.ToString) Then
                 Select Case sSplit(1).ToString.Trim
                     Case "frmTask"
                         frmTask.nTCode = modMiscFunction01.GetCode(tv.SelectedNode.Text.ToString)
@@ -300,6 +302,7 @@ Partial Public Class frmMain
                         frmTestProcess.nTCode = modMiscFunction01.GetCode(tv.SelectedNode.Text.ToString)
                         frmTestProcess.grd.Rows.Remove(frmTestProcess.grd.CurrentRow)
                 End Select
+                End If
 
             End If
         Catch ex As Exception
