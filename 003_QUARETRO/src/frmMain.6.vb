@@ -119,7 +119,7 @@ Partial Public Class frmMain
 
         intI = Nothing
         ' Errors are skipped line by line, so a failed step leaves its variables at their earlier
-        ' values: nCurrSelected stays 0 and sngIdNr stays 0.
+        ' values: nCurrSelected stays -1 and sngIdNr stays 0.
         On Error Resume Next
         Select Case lblNum.Text
             Case 1
@@ -141,18 +141,18 @@ Partial Public Class frmMain
                 tView = tViewCC
                 strTableName = m_sTableCC
         End Select
-        ' The node's Index is its position among its siblings, yet it is used as a row position in
-        ' m_dvTemp here and below, so the tree's node order must match the row order of m_dvTemp.
-        nCurrSelected = tView.SelectedNode.Index
+        ' Only a selected node with a code is deleted, always by its record number.
+        nCurrSelected = -1
         sCOde = tView.SelectedNode.Text.ToString
         sCOde = GetCode(sCOde)
         If sCOde <> "" Then
             sngIdNr = Val(ReturnNr(sCOde, strTableName))
+            nCurrSelected = 0
         End If
         If nCurrSelected >= 0 Then
             ' DefaultButton2 makes No the default, so pressing Enter does not delete.
             If MsgBox(ShowMessage(56), MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, (Me.Text)) = MsgBoxResult.Yes Then
-                nNode = CStr(m_dvTemp.Item(nCurrSelected).Item("Nr").ToString)
+                nNode = CStr(sngIdNr)
                 If IsItOkayToEnter(strTableName, nNode) = True Then
                     DelgrdCountOI()
                     ' arrWhere is cleared and rebuilt with exactly one element, so no condition
@@ -164,10 +164,14 @@ Partial Public Class frmMain
                     ' Value carries both the operator and the operand, so Nr 17 gives the
                     ' condition Nr = 17.
                     arrWhere(intI).Value = " = " & sngIdNr
-                    ' The database row is removed first, then the same row is dropped from
-                    ' m_dvTemp, and only then is the tree rebuilt from it.
+                    ' The database row is removed first, and then the tree is rebuilt.
+                    Err.Clear()
                     BLLDF.DeleteData(1, strTableName, arrWhere)
-                    m_dvTemp.Delete(nCurrSelected)
+                    If Err.Number <> 0 Then
+                        MsgBox(Err.Description, MsgBoxStyle.Critical, (Me.Text))
+                        lblnOpen = ExitOpenForms(strTableName, nNode)
+                        Exit Sub
+                    End If
                     Select Case lblNum.Text
                         Case 1
                             ShowData(1)
@@ -212,34 +216,38 @@ Partial Public Class frmMain
         Select Case lblNum.Text
             Case 1
                 table = tViewMeet
-                ' This requires a selected node in the active view, because this handler has no
-                ' error handling.
+                If table.SelectedNode Is Nothing Then Exit Sub
                 sCOde = table.SelectedNode.Text.ToString
                 sCOde = GetCode(sCOde)
                 ' From here on sCOde holds the kind returned for the code, not the code itself.
                 sCOde = ReturnKind(sCOde, m_sTableM)
             Case 2
                 table = tViewOI
+                If table.SelectedNode Is Nothing Then Exit Sub
                 sCOde = table.SelectedNode.Text.ToString
                 sCOde = GetCode(sCOde)
                 sCOde = ReturnKind(sCOde, m_sTableO)
             Case 3
                 table = tViewResult
+                If table.SelectedNode Is Nothing Then Exit Sub
                 sCOde = table.SelectedNode.Text.ToString
                 sCOde = GetCode(sCOde)
                 sCOde = ReturnKind(sCOde, m_sTableR)
             Case 4
                 table = tViewTask
+                If table.SelectedNode Is Nothing Then Exit Sub
                 sCOde = table.SelectedNode.Text.ToString
                 sCOde = GetCode(sCOde)
                 sCOde = ReturnKind(sCOde, m_sTableT)
             Case 5
                 table = tViewTP
+                If table.SelectedNode Is Nothing Then Exit Sub
                 sCOde = table.SelectedNode.Text.ToString
                 sCOde = GetCode(sCOde)
                 sCOde = ReturnKind(sCOde, m_sTableTP)
             Case 6
                 table = tViewCC
+                If table.SelectedNode Is Nothing Then Exit Sub
                 sCOde = table.SelectedNode.Text.ToString
                 sCOde = GetCode(sCOde)
                 sCOde = ReturnKind(sCOde, m_sTableCC)
