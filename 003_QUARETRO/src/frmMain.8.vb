@@ -63,7 +63,6 @@ Partial Public Class frmMain
                                 ' adds only the points not yet converted, matched by the agenda Nr
                                 ' that is stored in MeetingDNr.
                                 If ReturnIfExists(.Item("Nr").ToString, "Open Item") = False Then
-                                    bCheck = True
                                     ' arrField is not declared here and is shared with
                                     ' BLLDF.AddData. It is cleared before each row so fields from
                                     ' the previous insert do not carry over.
@@ -168,6 +167,7 @@ Partial Public Class frmMain
                                     ' An empty due date on the agenda point is stored as NULL
                                     ' instead of being parsed.
                                     If .Item("TDueDate").ToString <> "" Then
+                                        sDateNow = "NULL"
                                         If g_nDatabaseType = DatabaseType.Access Then
                                             sDateNow = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(.Item("TDueDate").ToString)))), "MM\/dd\/yyyy") & "#"
                                         ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
@@ -252,7 +252,9 @@ Partial Public Class frmMain
 
                                     ' arrWhere is cleared as well so that a later call does not
                                     ' inherit a where list.
+                                    Err.Clear()
                                     BLLDF.AddData(TransactionType.INSERT, arrField, "Open Item")
+                                    If Err.Number = 0 Then bCheck = True
                                     Erase arrField
                                     Erase arrWhere
                                 End If
