@@ -198,7 +198,14 @@ Partial Public Class frmMeeting
                     End If
                 End If
             Else
-                sSQL = "SELECT Meeting.Nr, Meeting.MeetingLeader, Meeting.MeetingType, Meeting.Title, Meeting.Initials, Meeting.MeetingDate, Meeting.Documents FROM [" & m_sTable & "] INNER JOIN MainMeeting ON Meeting.Code = MainMeeting.Code "
+                sSQL = "SELECT Meeting.Nr, Meeting.MeetingLeader, Meeting.MeetingType, Meeting.Title, Meeting.Initials, Meeting.MeetingDate, Meeting.Documents "
+                If m_nSort = 4 Then
+                    sSQL = sSQL & "FROM ([" & m_sTable & "] INNER JOIN MainMeeting ON Meeting.Code = MainMeeting.Code) LEFT JOIN Employees ON [" & m_sTable & "].MeetingLeader = Employees.Nr "
+                ElseIf m_nSort = 2 Or m_nSort = 5 Then
+                    sSQL = sSQL & "FROM ([" & m_sTable & "] INNER JOIN MainMeeting ON Meeting.Code = MainMeeting.Code) LEFT JOIN [Meeting Type] ON [" & m_sTable & "].MeetingType = [Meeting Type].Nr "
+                Else
+                    sSQL = sSQL & "FROM [" & m_sTable & "] INNER JOIN MainMeeting ON Meeting.Code = MainMeeting.Code "
+                End If
             End If
 
             ' Single quotes are doubled so the code can sit inside the quoted SQL literals below.
