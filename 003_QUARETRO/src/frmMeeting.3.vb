@@ -408,14 +408,18 @@ Partial Public Class frmMeeting
                             ' The leader number is turned into combo text and back again. The
                             ' number is then checked against Employees with Inactive = 0, and the
                             ' leader is blanked if no row is found.
-                            MeetingLeader = Get4Combo(.Item(i).Item("MeetingLeader").ToString, 1)
-                            aid = CInt(Get100Code(MeetingLeader))
-                            sEMPnr = "SELECT * FROM Employees WHERE (Employees.Nr = " & aid & _
-                             ") AND (Employees.Inactive = 0)"
-                            DvEMP = modServiceDeclares.BLLDF.ExecuteDataTable(1, sEMPnr).DefaultView
-                            If DvEMP.Count = 0 Then
+                            Try
+                                MeetingLeader = Get4Combo(.Item(i).Item("MeetingLeader").ToString, 1)
+                                aid = CInt(Get100Code(MeetingLeader))
+                                sEMPnr = "SELECT * FROM Employees WHERE (Employees.Nr = " & aid & _
+                                 ") AND (Employees.Inactive = 0)"
+                                DvEMP = modServiceDeclares.BLLDF.ExecuteDataTable(1, sEMPnr).DefaultView
+                                If DvEMP.Count = 0 Then
+                                    MeetingLeader = ""
+                                End If
+                            Catch exLeader As Exception
                                 MeetingLeader = ""
-                            End If
+                            End Try
                         Else
                             MeetingLeader = ""
                         End If
