@@ -102,9 +102,9 @@ Partial Public Class frmMeeting
         Catch ex As Exception
 
         Finally
-            ' Clearing bChanged here means a later SaveDataRow does nothing until another cell
-            ' value changes.
-            bChanged = False
+            ' bChanged is cleared only when the details form was opened, so a later SaveDataRow
+            ' does nothing until another cell value changes.
+            If Not bFlagE Then bChanged = False
         End Try
 
     End Sub
@@ -197,7 +197,8 @@ Partial Public Class frmMeeting
                 Else
                     ' A right-click on the header with a single row offers only Add. Any other
                     ' header right-click hides all three items.
-                    If eventArgs.RowIndex = 0 And (grd.RowCount = 1) Then
+                    If eventArgs.RowIndex = -1 And (grd.RowCount = 1) Then
+                        AddToolStripMenuItem1.Visible = True
                         AddToolStripMenuItem1.Enabled = True
                         DeleteToolStripMenuItem1.Enabled = False
                         CopyMeetingToolStripMenuItem1.Enabled = False
@@ -263,8 +264,8 @@ Partial Public Class frmMeeting
 
     ''' <summary>
     ''' Writes one grid row to m_sTable only when bChanged is set. A row with a non-empty Nr is
-    ''' updated, and any other row is inserted. Exceptions are swallowed, so a failed conversion
-    ''' drops the whole save without any message.
+    ''' updated, and any other row is inserted. An exception, such as a failed conversion, drops
+    ''' the whole save and its message is shown.
     ''' </summary>
     Private Sub SaveDataRow(ByVal nRow As Integer)
 
@@ -291,8 +292,8 @@ Partial Public Class frmMeeting
                 nIndex = 0
                 ReDim Preserve arrField(nIndex)
                 arrField(nIndex).Name = "Title"
-                ' A row without a title is rejected with a message before any database call.
-                If Not IsNothing(grd("Agenda/Title", nRow).Value) Then
+                ' A row with a missing or blank title is rejected with a message before any database call.
+                If Not IsNothing(grd("Agenda/Title", nRow).Value) AndAlso Trim(grd("Agenda/Title", nRow).Value.ToString) <> "" Then
                     arrField(nIndex).Value = "'" & F.CheckForQuote(Trim(grd("Agenda/Title", nRow).Value.ToString)) & "'"
                 Else
                     MsgBox(ShowMessage(491), MsgBoxStyle.Information, ShowMessage(390))
@@ -449,6 +450,7 @@ Partial Public Class frmMeeting
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
 
     End Sub
