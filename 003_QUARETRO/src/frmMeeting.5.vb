@@ -139,7 +139,7 @@ Partial Public Class frmMeeting
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' The Finally block refreshes the detail pane and the main-form buttons even if saving
             ' threw an error.
@@ -277,6 +277,7 @@ Partial Public Class frmMeeting
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
