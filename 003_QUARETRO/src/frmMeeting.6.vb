@@ -6,8 +6,8 @@ Partial Public Class frmMeeting
 
     ''' <summary>
     ''' Builds one field list per column, then updates the row when the grid row has a Nr and
-    ''' inserts otherwise. bShow only controls the success message. Any exception ends the save with
-    ''' no message.
+    ''' inserts otherwise. bShow only controls the success message. Any exception ends the save and
+    ''' shows its message.
     ''' </summary>
     Public Sub SaveData(ByVal bShow As Boolean)
         Dim bGO As Boolean
@@ -283,7 +283,7 @@ Partial Public Class frmMeeting
             arrWhere = Nothing
             MeetingLeaderPChange(sLeader, grd.Item("Nr", nRow).Value)
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Text)
 
         End Try
     End Sub
@@ -301,8 +301,8 @@ Partial Public Class frmMeeting
 
     ''' <summary>
     ''' Deletes the meeting and then its details, participants and documents. Each table is checked
-    ''' with IsItOkayToEnter on its own, so a child delete still runs when the meeting's own check
-    ''' fails.
+    ''' with IsItOkayToEnter on its own, and the child deletes run only after the meeting itself was
+    ''' deleted.
     ''' </summary>
     Public Sub DeleteData(ByVal nRow As Integer)
         Dim nC As Integer
@@ -325,8 +325,8 @@ Partial Public Class frmMeeting
                         arrWhere(nC).Value = " = " & CStr(nOrganisationNumber)
                         'perform the delete
                         BLLDF.DeleteData(1, m_sTable, arrWhere)
-                        ' This removes the current row, not necessarily row nRow.
-                        grd.Rows.Remove(grd.CurrentRow)
+                        ' This removes row nRow, which is not necessarily the current row.
+                        grd.Rows.RemoveAt(nRow)
                         ' The count includes the new-row line. Max keeps the selection at row 0
                         ' when the first row was deleted.
                         If grd.Rows.Count() - 1 > 0 Then
@@ -337,7 +337,6 @@ Partial Public Class frmMeeting
                         End If
 
                         blnGo = ExitOpenForms(m_sTable, sRecordName)
-                    End If
                     If IsItOkayToEnter("MDetails", sRecordName) = True Then
                         arrWhere = Nothing
                         nC = 0
@@ -346,7 +345,7 @@ Partial Public Class frmMeeting
                         arrWhere(nC).Value = " = " & CStr(nOrganisationNumber)
                         'perform the delete
                         BLLDF.DeleteData(1, "MDetails", arrWhere)
-                        blnGo = ExitOpenForms(m_sTable, sRecordName)
+                        blnGo = ExitOpenForms("MDetails", sRecordName)
                     End If
                     If IsItOkayToEnter("Participant", sRecordName) = True Then
                         arrWhere = Nothing
@@ -372,7 +371,8 @@ Partial Public Class frmMeeting
                         arrWhere(nC).Value = " =" & 1
                         'perform the delete
                         BLLDF.DeleteData(1, "Documents", arrWhere)
-                        blnGo = ExitOpenForms(m_sTable, sRecordName)
+                        blnGo = ExitOpenForms("Documents", sRecordName)
+                    End If
                     End If
                 End If
             Else
@@ -388,6 +388,7 @@ Partial Public Class frmMeeting
                 frmMain.CopyMeeting.Enabled = False
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Text)
         Finally
             ' Runs on every exit path, including a declined confirmation or an exception.
             blnGo = ExitOpenForms(m_sTable, sRecordName)
