@@ -73,7 +73,7 @@ Partial Public Class frmMeeting
             nCount = m_iTempMt
             If nCount > 0 Then
                 If grd.Rows.Count - 1 > 0 Then
-                    If nCount <= grd.RowCount Then
+                    If nCount < grd.RowCount Then
                         grd.Rows(nCount).Selected = True
                         grd.SelectedCells(2).Selected = True
                     End If
@@ -118,8 +118,6 @@ Partial Public Class frmMeeting
                 frmMeetingS.Dock = 5
                 frmMeetingS.Show()
                 frmMeetingS.Activate()
-                frmMeetingS.ShowDialog()
-                frmMeetingS.Dispose()
                 frmMain.mnu1_1.Enabled = False
             End If
             bChanged = False
@@ -613,8 +611,8 @@ Partial Public Class frmMeeting
                 nrb = aWord(1)
                 nrb = Get4Combo(nrb, 2)
                 grd("Meeting Type", grd.CurrentRow.Index).Value = nrb
+                cbo3.Text = nrb
             End If
-            cbo3.Text = nrb
         Catch ex As Exception
 
         End Try
