@@ -78,7 +78,7 @@ Partial Public Class frmMeeting
 
   Private Sub ToolStripMenuPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuPaste.Click
     Try
-      Me.rtf0.Rtf &= Clipboard.GetText()
+      Me.rtf0.SelectedText = Clipboard.GetText()
     Catch ex As Exception
 
     End Try
@@ -144,15 +144,14 @@ Partial Public Class frmMeeting
       arrField(idx).Textbox = Nothing
 
       idx = 0
-      ' Any failure here is swallowed, so no participant row is written and the caller gets no
-      ' signal.
+      ' Any failure here is passed on to the caller.
       BLLDF.AddData(1, arrField, "Participant")
       ' Both shared arrays are cleared so the next caller does not inherit these fields.
       arrField = Nothing
       arrWhere = Nothing
 
     Catch e As Exception
-
+      Throw
     End Try
 
   End Sub
@@ -260,8 +259,8 @@ Partial Public Class frmMeeting
 #End Region
 
   ''' <summary>
-  ''' Returns the Nr of the first row only, or 0 when the query returns no rows. On an exception the
-  ''' function also ends with 0, so callers cannot tell "no meeting" from a failed query.
+  ''' Returns the Nr of the first row only, or 0 when the query returns no rows. An exception is
+  ''' passed on to the caller.
   ''' </summary>
   Private Function GetMeetingNr(ByVal sSQL As String) As Integer
     Dim dtData As DataView
@@ -276,7 +275,7 @@ Partial Public Class frmMeeting
       End If
 
     Catch e As Exception
-
+      Throw
     End Try
 
   End Function
