@@ -26,6 +26,8 @@ Public Class frmMeetingI
                     bRet = ShowMeetingI(False, nNr, False)
                     Me.Cursor = Cursors.Default
                 Catch ex As Exception
+                    Me.Cursor = Cursors.Default
+                    MsgBox("Error encountered." & vbNewLine & ex.ToString, MsgBoxStyle.Information, Me.Text)
                 End Try
             Case "cmd3"
                 Try
@@ -34,6 +36,8 @@ Public Class frmMeetingI
                     bRet = ShowMeetingI(True, nNr, False)
                     Me.Cursor = Cursors.Default
                 Catch ex As Exception
+                    Me.Cursor = Cursors.Default
+                    MsgBox("Error encountered." & vbNewLine & ex.ToString, MsgBoxStyle.Information, Me.Text)
                 End Try
             Case "cmd4"
                 Try
@@ -42,6 +46,8 @@ Public Class frmMeetingI
                     bRet = ShowMeetingI(True, nNr, True)
                     Me.Cursor = Cursors.Default
                 Catch ex As Exception
+                    Me.Cursor = Cursors.Default
+                    MsgBox("Error encountered." & vbNewLine & ex.ToString, MsgBoxStyle.Information, Me.Text)
                 End Try
                 ' bRet stays False when saving or building the report throws, and then no mail is
                 ' sent.
@@ -124,6 +130,9 @@ Public Class frmMeetingI
                             Next
                             arrPath(dv1.Count) = g_sAppPath & "Invitation.pdf"
                         End With
+                    Else
+                        ReDim arrPath(0)
+                        arrPath(0) = g_sAppPath & "Invitation.pdf"
                     End If
                 Else
                     ReDim arrPath(0)
@@ -224,7 +233,13 @@ Public Class frmMeetingI
                 End If
             End If
         Else
+            Err.Clear()
             BLLDF.AddData(1, arrField, m_sTable)
+            If Err.Number <> 0 Then
+                MsgBox("Error encountered." & vbNewLine & Err.Description, MsgBoxStyle.Information, Me.Text)
+                Erase arrField, arrWhere
+                Exit Sub
+            End If
             ' The newly added row is taken to be the one with the highest Nr in the table.
             sSQL = "SELECT TOP 1 [Invitation].Nr FROM [Invitation] ORDER BY [Invitation].Nr DESC;"
             Dim sWhereClause As String = String.Empty
@@ -305,8 +320,10 @@ Public Class frmMeetingI
                 txt0.Tag = ""
             End If
         Catch ex As Exception
-            ' After a load failure, the next save inserts a new row.
-            txt0.Tag = ""
+            ' After a load failure, an invitation Nr already read is kept; otherwise the next save
+            ' inserts a new row.
+            MsgBox("Error encountered." & vbNewLine & ex.ToString, MsgBoxStyle.Information, Me.Text)
+            If txt0.Tag Is Nothing Then txt0.Tag = ""
         Finally
         End Try
     End Sub
