@@ -400,9 +400,9 @@ ExitTrap:
                     arrField(nRow).Label = Nothing
                     arrField(nRow).Textbox = Nothing
                     nRow = 0
-                    ' The record is stored before the row moves, so if AddData throws, the row
+                    ' The record is stored before the row moves, so if AddData fails, the row
                     ' stays in grd1 and the remaining selected rows are skipped.
-                    BLLDF.AddData(1, arrField, m_sTable)
+                    If Not BLLDF.AddData(1, arrField, m_sTable) Then Throw New Exception(Err.Description)
 
                     'Adding grid data into the other grid:
                     arrRowData = New String() {grd1.Item(0, grdRow.Index).Value.ToString, _
@@ -421,6 +421,7 @@ ExitTrap:
             ' Add is disabled once no employee is left to move.
             If grd1.Rows.Count = 0 Then cmd2.Enabled = False
         Catch exc As Exception
+            MsgBox(exc.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
     Private Sub grd_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles grd0.CellClick
@@ -659,7 +660,10 @@ ExitTrap:
                     BLLDF.UpdateDataWithValidation(1, arrField, m_sTable, arrWhere, sSQL)
                 Next nJ
             End If
+        Catch exc As ArgumentOutOfRangeException
         Catch exc As Exception
+            MsgBox(exc.Message, MsgBoxStyle.Exclamation)
+            Throw
         End Try
     End Sub
 End Class
