@@ -143,6 +143,9 @@ Public Class frmMeetingProtocol
                 Next i
                 aFiles(dv1.Count) = g_sAppPath & "Protocol.pdf"
               End With
+            Else
+              ReDim aFiles(0)
+              aFiles(0) = g_sAppPath & "Protocol.pdf"
             End If
           Else
             ' Without the Documents flag, Protocol.pdf is the only attachment.
