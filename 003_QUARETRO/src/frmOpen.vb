@@ -638,7 +638,7 @@ Public Class frmOpen
                                 sSql &= "Requestor, Priority, [Code], Documents, Expenditure, Cost) " & "IN '" & sNewDb & "' "
                                 sSql &= "SELECT EntryDate, Deadline, DateDone, Title, Responsible, "
                                 sSql &= "Requestor, Priority, [Code], Documents, Expenditure, Cost FROM RESULT "
-                                sSql &= "WHERE [Code] Like '4*'"
+                                sSql &= "WHERE [Code] Like '4%'"
                                 BLLDF.ExecuteSQL(1, sSql)
 
                                 sSql = "INSERT INTO MainResult (Nr, Code, Description, System, Kind, [Group], SubGroup) " & "IN '" & sNewDb & "' "
