@@ -45,9 +45,8 @@ Partial Public Class frmOpenItem
                         ' example " = 42" for Nr 42.
                         arrWhere(nCol).Value = " = " & nCRId
                         BLLDF.DeleteData(1, m_sTable, arrWhere)
-                        ' This removes the current row rather than row nRow, so nRow must be the
-                        ' current row's index.
-                        grd.Rows.Remove(grd.CurrentRow)                 'delete row from grd
+                        ' This removes row nRow, the row the delete was raised for.
+                        grd.Rows.RemoveAt(nRow)                         'delete row from grd
                         ' After the removal the row that followed now has index nRow. It becomes
                         ' the selection, and the fifth selected cell is then selected, so at least
                         ' five columns are needed.
@@ -57,10 +56,9 @@ Partial Public Class frmOpenItem
                             If nRow = grd.RowCount - 1 Then ClearDetails() 'Case: very last record deleted
                         End If
                         bFree = ExitOpenForms(m_sTable, sSearch)
-                    End If
 
-                    ' Attached documents are deleted with their own IsItOkayToEnter check, even
-                    ' when the item itself was not deleted. Type 2 marks documents that belong to
+                    ' Attached documents are deleted with their own IsItOkayToEnter check, only
+                    ' when the item itself was deleted. Type 2 marks documents that belong to
                     ' open items, and TypeNr holds the item's Nr.
                     If IsItOkayToEnter("Documents", sSearch) Then
                         Erase arrWhere
@@ -73,7 +71,8 @@ Partial Public Class frmOpenItem
                         arrWhere(nCol).Name = "Type" 'nCol 1
                         arrWhere(nCol).Value = " =2"
                         BLLDF.DeleteData(1, "Documents", arrWhere)
-                        bFree = ExitOpenForms(m_sTable, sSearch)
+                        bFree = ExitOpenForms("Documents", sSearch)
+                    End If
                     End If
                 End If
             Else
