@@ -194,9 +194,9 @@ Partial Public Class frmOpenItem
             End If
             If e.KeyCode = Keys.Down Then
                 If grd.RowCount > 0 Then
-                    ' m_nRow tracks the current row by keys; Down stops at RowCount and Up stops
-                    ' at 0.
-                    If m_nRow <> grd.RowCount Then
+                    ' m_nRow tracks the current row by keys; Down stops at the last row and Up
+                    ' stops at 0.
+                    If m_nRow < grd.RowCount - 1 Then
                         m_nRow = m_nRow + 1
                     End If
                 End If
