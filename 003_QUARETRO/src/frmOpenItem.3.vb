@@ -7,7 +7,7 @@ Partial Public Class frmOpenItem
 
     ''' <summary>
     ''' Fills all filter combos, preselects an employee and the default sort, then sets the main
-    ''' window buttons. Any exception ends loading silently.
+    ''' window buttons. Any exception ends loading and is reported.
     ''' </summary>
     Private Sub frmOpenItem_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -147,6 +147,8 @@ Partial Public Class frmOpenItem
             frmMain.cbo0.Enabled = True
 
         Catch ex As Exception
+            bLoading = False
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -267,14 +269,15 @@ Partial Public Class frmOpenItem
 
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
 
     ''' <summary>
     ''' Builds the SELECT for the filtered open items: columns by bFlag, the scope from nTCode, one
-    ''' AND per set filter combo, then ORDER BY from the SortOI setting. An exception is swallowed,
-    ''' and the text built so far is returned.
+    ''' AND per set filter combo, then ORDER BY from the SortOI setting. An exception is passed
+    ''' on to the caller.
     ''' </summary>
     Private Function CreateSQLPrint(ByVal bFlag As Boolean) As String
 
@@ -507,6 +510,7 @@ Partial Public Class frmOpenItem
             End Select
 
         Catch ex As Exception
+            Throw
         Finally
             m_nSort = 0
         End Try
