@@ -40,11 +40,12 @@ Partial Public Class frmOpenItem
                 If nRow > 0 And nRow < 11 Then m_nSort = CShort(nRow) Else m_nSort = 0
 
                 If bFlag = True Then
-                    sSQL = "SELECT * FROM [" & m_sTable & "] "
+                    sSQL = "SELECT [" & m_sTable & "].* FROM [" & m_sTable & "] "
+                    If sEmpNumOI.Length = 0 And sNumOI.Length = 0 And sTPNum.Length = 0 Then sSQL = sSQL & "INNER JOIN MainOI ON [" & m_sTable & "].Code = MainOI.Code "
                 Else
                     sSQL = "SELECT [" & m_sTable & "].Nr, [" & m_sTable & "].Responsible, [" & m_sTable & "].RefNr, [" & m_sTable & "].Title, [" & m_sTable & "].Initials, [" & m_sTable & "].EntryDate, [" & m_sTable & "].DueDate, "
                     sSQL = sSQL & "[" & m_sTable & "].DateDone, [" & m_sTable & "].Documents, [" & m_sTable & "].OpenItem, [" & m_sTable & "].Status"
-                    If m_nSort = 5 Then
+                    If m_nSort = 5 And sEmpNumOI.Length = 0 Then
                         ' This parenthesis pairs with the one closed after the MainOI join, so the
                         ' Employees join needed by the responsible sort nests around it.
                         sSQL = sSQL & " FROM ([" & m_sTable & "] "
@@ -55,10 +56,12 @@ Partial Public Class frmOpenItem
                     ' filter reads only the item table.
                     If sEmpNumOI.Length = 0 Then
                         If m_nSort = 5 Then
-                            sSQL = sSQL & "INNER JOIN MainOI ON [Open Item].Code = MainOI.Code) LEFT JOIN Employees ON [Open Item].Responsible = Employees.Nr "
+                            sSQL = sSQL & "INNER JOIN MainOI ON [" & m_sTable & "].Code = MainOI.Code) LEFT JOIN Employees ON [" & m_sTable & "].Responsible = Employees.Nr "
                         Else
                             sSQL = sSQL & "INNER JOIN MainOI ON [" & m_sTable & "].Code = MainOI.Code "
                         End If
+                    ElseIf m_nSort = 5 Then
+                        sSQL = sSQL & "LEFT JOIN Employees ON [" & m_sTable & "].Responsible = Employees.Nr "
                     End If
                 End If
 
@@ -66,7 +69,7 @@ Partial Public Class frmOpenItem
                 ' number, meeting, plan number, then code. Every later condition relies on it and
                 ' starts with AND.
                 If sEmpNumOI.Length <> 0 Then
-                    ' A non-numeric value throws here, and the catch returns the SQL built so far.
+                    ' A non-numeric value throws here, and the exception goes to the caller.
                     myEmployee = CLng(sEmpNumOI)
                     sSQL = sSQL & "WHERE ([" & m_sTable & "].OpenItem = " & myEmployee & ") "
                 Else
@@ -140,7 +143,7 @@ Partial Public Class frmOpenItem
                 End If
                 If (Trim(cbo16.Text.ToString()) <> "") And cbo16.SelectedIndex <> 0 Then
                     sTemp = Get100Code(Trim(cbo16.Text.ToString()))
-                    If (sTemp <> "" Or sTemp <> "Z") Then sSQL = sSQL & "AND ([" & m_sTable & "].Priority = '" & sTemp.Replace("'", "''") & "') "
+                    If (sTemp <> "" And sTemp <> "Z") Then sSQL = sSQL & "AND ([" & m_sTable & "].Priority = '" & sTemp.Replace("'", "''") & "') "
                 End If
                 If bSearch = True Then
                     ' nTemp is reused for the search length. Its meeting value has already been
@@ -194,6 +197,7 @@ Partial Public Class frmOpenItem
                         sSQL = sSQL & "ORDER By [" & m_sTable & "].Code, [" & m_sTable & "].Nr desc;"
                 End Select
             Catch ex As Exception
+                Throw
             Finally
                 ' The sort is cleared after every build and is read again from the setting on the
                 ' next call.
