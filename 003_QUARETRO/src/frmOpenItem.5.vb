@@ -14,8 +14,8 @@ Partial Public Class frmOpenItem
 
 
     ''' <summary>
-    ''' Builds the list query. bFlag True selects every column with no join; otherwise a fixed
-    ''' column list is joined to MainOI. nTemp is the meeting number used when sNumOI is set. If any
+    ''' Builds the list query. bFlag True selects every column of the table; otherwise a fixed
+    ''' column list is used. Both take the same joins. nTemp is the meeting number used when sNumOI is set. If any
     ''' step throws, the text built up to that point is returned.
     ''' </summary>
     Private Function CreateSQL2(ByVal bFlag As Boolean, ByVal nTemp As Integer) As String
@@ -43,33 +43,35 @@ Partial Public Class frmOpenItem
             End If
 
             If bFlag = True Then
-                sSql = "SELECT * FROM [" & m_sTable & "] "
+                sSql = "SELECT [" & m_sTable & "].* "
             Else
                 sSql = "SELECT [" & m_sTable & "].Nr, [" & m_sTable & "].Responsible, [" & m_sTable & "].RefNr, " & _
                 "[" & m_sTable & "].Title, [" & m_sTable & "].Initials, [" & m_sTable & "].EntryDate, [" & m_sTable & "].DueDate, "
                 sSql = sSql & "[" & m_sTable & "].DateDone, [" & m_sTable & "].Documents, [" & m_sTable & "].OpenItem, " & _
                 "[" & m_sTable & "].Status"
-                ' Sort 5 orders by Employees columns, so it needs a second join. This opening
-                ' parenthesis wraps the MainOI join so the Employees join can nest around it; the
-                ' parenthesis closes in the join text below.
-                If m_nSort = 5 Then
-                    sSql = sSql & " FROM ([" & m_sTable & "] "
-                Else
-                    sSql = sSql & " FROM [" & m_sTable & "] "
-                End If
-                
-                ' The MainOI join is added only when sEmpNumOI is empty. That covers the nTCode
-                ' branches, which filter on MainOI columns.
-                If sEmpNumOI.Length = 0 Then
-                    If m_nSort = 5 Then
-                        sSql = sSql & "INNER JOIN MainOI ON [Open Item].Code = MainOI.Code) LEFT JOIN Employees ON [Open Item].Responsible = Employees.Nr "
-                    Else
-                        sSql = sSql & "INNER JOIN MainOI ON [" & m_sTable & "].Code = MainOI.Code "
-                    End If
-                End If
-
-
             End If
+            ' Sort 5 orders by Employees columns, so it needs a second join. This opening
+            ' parenthesis wraps the MainOI join so the Employees join can nest around it; the
+            ' parenthesis closes in the join text below.
+            If m_nSort = 5 Then
+                sSql = sSql & " FROM ([" & m_sTable & "] "
+            Else
+                sSql = sSql & " FROM [" & m_sTable & "] "
+            End If
+                
+            ' The MainOI join is added only when sEmpNumOI is empty. That covers the nTCode
+            ' branches, which filter on MainOI columns.
+            If sEmpNumOI.Length = 0 Then
+                If m_nSort = 5 Then
+                    sSql = sSql & "INNER JOIN MainOI ON [Open Item].Code = MainOI.Code) LEFT JOIN Employees ON [Open Item].Responsible = Employees.Nr "
+                Else
+                    sSql = sSql & "INNER JOIN MainOI ON [" & m_sTable & "].Code = MainOI.Code "
+                End If
+            ElseIf m_nSort = 5 Then
+                sSql = sSql & "LEFT JOIN Employees ON [" & m_sTable & "].Responsible = Employees.Nr) "
+            End If
+
+
 
             ' Only one WHERE is ever written, chosen in this order: sEmpNumOI, sNumOI, sTPNum,
             ' then nTCode. Every later filter starts with AND and relies on it. CLng throws on
