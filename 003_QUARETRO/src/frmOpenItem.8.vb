@@ -93,8 +93,8 @@ Partial Public Class frmOpenItem
                 If Not bSaved Then
                     grd.Rows.Item(nIndex).Selected = True
                     ' Index 4 assumes at least five selected cells. FullRowSelect set above
-                    ' selects the whole row. With fewer cells this throws, and the empty Catch
-                    ' goes on to the Finally block.
+                    ' selects the whole row. With fewer cells this throws, and the Catch
+                    ' reports the error before the Finally block runs.
                     grd.SelectedCells.Item(4).Selected = True
                 End If
 
@@ -113,6 +113,7 @@ Partial Public Class frmOpenItem
                 nIndex = -1
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
             ' The Finally block always runs, so the details and main window buttons refresh even
             ' when the save step failed.
@@ -161,7 +162,7 @@ Partial Public Class frmOpenItem
                     If grd.Rows.Count > 1 Then
                         ' A row without Nr is unsaved. Only cbo0, cmd22 and cmd9 stay usable for
                         ' it.
-                        If Not IsNothing(grd("Nr", nCurRow).Value) Then
+                        If Not IsNothing(grd("Nr", nCurRow).Value) AndAlso Not IsDBNull(grd("Nr", nCurRow).Value) Then
                             frmMain.cmd6.Enabled = True
                             frmMain.cbo0.Enabled = True
                             frmMain.cmd22.Enabled = True
@@ -242,8 +243,8 @@ Partial Public Class frmOpenItem
 
         Try
             grp2.Enabled = True
-            ' bLoading stays True while the fields are filled. It is set back to False only after
-            ' all of them have loaded.
+            ' bLoading stays True while the fields are filled. It is set back to False once
+            ' all of them have loaded or an error stops the filling.
             bLoading = True
 
             sSql = "SELECT * FROM [" & m_sTable & "] "
@@ -325,9 +326,8 @@ Partial Public Class frmOpenItem
                     End If
                     rtf0.ContextMenuStrip = MenuStrip1
                 End If
-                ' EmailSent must read "True", "False" or a number. Anything else throws, and the
-                ' attachment grid below is then not loaded.
-                chk1.Checked = CType(dvRow("EmailSent").ToString, Boolean)
+                ' EmailSent must read "True", "False" or a number; a null value leaves the box unticked.
+                chk1.Checked = dvRow("EmailSent").ToString <> "" AndAlso CType(dvRow("EmailSent").ToString, Boolean)
                 txt3.Text = ""
                 txt4.Text = ""
                 ShowAttachmentGrid(grd1, 2, Val(grd("Nr", nWhat).Value.ToString))
@@ -341,6 +341,8 @@ Partial Public Class frmOpenItem
             End If
             bLoading = False
         Catch ex As Exception
+            bLoading = False
+            MessageBox.Show(ex.Message)
         Finally
 
         End Try
