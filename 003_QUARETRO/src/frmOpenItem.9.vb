@@ -89,7 +89,7 @@ Partial Public Class frmOpenItem
                 If cbo14.Text <> "" And cbo14.SelectedIndex <> 0 Then
                     ' The text must contain a run of 100 spaces with the number after it. Without
                     ' it, index 1 does not exist and the exception ends the save through the Catch
-                    ' below, with no message.
+                    ' below, which shows the error.
                     sInitials = Split(cbo14.Text, Space(100))
                     vInitials = sInitials(1).ToString
                 Else
@@ -520,6 +520,7 @@ Partial Public Class frmOpenItem
             bChanged = False
 
         Catch objException As Exception
+            MsgBox(objException.Message, MsgBoxStyle.Critical, MyBase.Text)
         Finally
             ' Both arrays are shared, so they are cleared on every exit, including the early title
             ' check and exceptions.
