@@ -81,9 +81,12 @@ Partial Public Class frmOpenItem
         SQL = "SELECT [" & m_sTable & "].Nr, [" & m_sTable & "].Responsible, " _
                            & "[" & m_sTable & "].RefNr, [" & m_sTable & "].Title, " _
                            & "[" & m_sTable & "].Initials, [" & m_sTable & "].EntryDate, [" & m_sTable & "].DueDate, "
-        SQL &= "[" & m_sTable & "].DateDone, [" & m_sTable & "].Documents, [" & m_sTable & "].OpenItem " _
-                   & "FROM [" & m_sTable & "] " _
-                   & "INNER JOIN MainOI ON [" & m_sTable & "].Code = MainOI.Code "
+        SQL &= "[" & m_sTable & "].DateDone, [" & m_sTable & "].Documents, [" & m_sTable & "].OpenItem "
+        If m_nSort = 5 Then
+          SQL &= "FROM ([" & m_sTable & "] INNER JOIN MainOI ON [" & m_sTable & "].Code = MainOI.Code) LEFT JOIN Employees ON [" & m_sTable & "].Responsible = Employees.Nr "
+        Else
+          SQL &= "FROM [" & m_sTable & "] INNER JOIN MainOI ON [" & m_sTable & "].Code = MainOI.Code "
+        End If
       End If
 
       ' Quotes are doubled so a code containing an apostrophe stays inside its literal.
