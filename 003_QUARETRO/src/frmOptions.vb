@@ -327,7 +327,7 @@ Public Class frmOptions
         Dim sTmp As String = String.Empty
         Dim bOK As Boolean = False
 
-        On Error Resume Next
+        Try
         sTmp = Trim(grd.Item("New Definition", 0).Value.ToString)
         bOK = SaveCTF("Study", sTmp)
         sTmp = Trim(grd.Item("New Definition", 1).Value.ToString)
@@ -338,6 +338,8 @@ Public Class frmOptions
         bOK = SaveCTF("Test", sTmp)
         sTmp = Trim(grd.Item("New Definition", 4).Value.ToString)
         bOK = SaveCTF("Sent", sTmp)
+        Catch ex As Exception
+        End Try
     End Sub
     Private Sub GrdRowChange()
         Dim intR As Integer = 0
@@ -465,13 +467,13 @@ Public Class frmOptions
             sText = txt10.Text.Trim
             bOK = SaveCTF("GTo", sText)
 
-            sText = txt8.Text.Trim
-            bOK = SaveCTF("GUser", sText)
             sText = txt7.Text.Trim
             bOK = SaveCTF("GPort", sText)
 
             If chk6.Checked = True Then
                 bOK = SaveCTF("NPSet", "True")
+                sText = txt8.Text.Trim
+                bOK = SaveCTF("GUser", sText)
                 sText = txt5.Text.Trim
                 bOK = SaveCTF("GPass", sText)
             Else
