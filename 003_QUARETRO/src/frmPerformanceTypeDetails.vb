@@ -196,18 +196,22 @@ Public Class frmPerformanceTypeDetails
         Else
             ' The refreshed grid's last row is selected as the newly added one.
             bOK = BLLDF.AddData(1, arrField, m_sTable)
-            frmTables.ShowPerformanceT()
+            If bOK Then
+                frmTables.ShowPerformanceT()
 
-            If frmTables.m_dvTemp.Count = 1 Then
-                frmTables.grd.Rows(0).Selected = True
+                If frmTables.m_dvTemp.Count = 1 Then
+                    frmTables.grd.Rows(0).Selected = True
+                Else
+                    frmTables.grd.ClearSelection()
+                    frmTables.grd.Rows(frmTables.grd.RowCount - 1).Selected = True
+                End If
+                ' Clearing the form also clears Nr, so the next save adds another row. ClearData fires
+                ' TextChanged, which enables Save, so Save must be disabled after it.
+                ClearData()
+                cmd1.Enabled = False
             Else
-                frmTables.grd.ClearSelection()
-                frmTables.grd.Rows(frmTables.grd.RowCount - 1).Selected = True
+                MsgBox(ShowMessage(192), MsgBoxStyle.Exclamation, Text)
             End If
-            ' Clearing the form also clears Nr, so the next save adds another row. ClearData fires
-            ' TextChanged, which enables Save, so Save must be disabled after it.
-            ClearData()
-            cmd1.Enabled = False
         End If
 
         ' Both arrays are emptied once the save attempt is finished.
@@ -250,6 +254,8 @@ Public Class frmPerformanceTypeDetails
             txt0.Text = ""
             txt1.Text = ""
             txt2.Text = ""
+            txt3.Text = ""
+            txt4.Text = ""
             txt5.Text = ""
             txt6.Text = ""
             chk0.Checked = False
@@ -296,6 +302,8 @@ Public Class frmPerformanceTypeDetails
         txt0.Text = obj.Item("Nr").ToString
         txt1.Text = obj.Item("Code").ToString
         txt2.Text = obj.Item("Description").ToString
+        txt3.Text = obj.Item("Income").ToString
+        txt4.Text = obj.Item("VatCode").ToString
         txt5.Text = obj.Item("Unit").ToString
         txt6.Text = obj.Item("AmountPerUnit").ToString
         ' Expense values other than "0" or "1" leave the box as ClearData set it (unchecked).
