@@ -40,7 +40,7 @@ Partial Public Class frmResult
                         arrWhere(nCol).Name = "Nr"
                         arrWhere(nCol).Value = " = " & nNr1
                         BLLDF.DeleteData(1, m_sTable, arrWhere)
-                        grd.Rows.Remove(grd.CurrentRow)
+                        grd.Rows.RemoveAt(nRow)
                         If grd.Rows.Count - 1 > 0 Then
                             ' After the removal, nRow points at the row that moved up into the
                             ' gap. Details are cleared when that is the last row.
@@ -51,9 +51,8 @@ Partial Public Class frmResult
                             End If
                         End If
                         bClosed = ExitOpenForms(m_sTable, sCDM)
-                    End If
-                    ' This gate is checked on its own, not inside the record gate above, so
-                    ' documents are deleted whenever this check passes.
+                    ' This gate is checked inside the record gate above, so documents are
+                    ' deleted only when the record itself was deleted and this check passes.
                     If (IsItOkayToEnter("Documents", sCDM) = True) Then
                         Erase arrWhere
                         nCol = 0
@@ -67,7 +66,8 @@ Partial Public Class frmResult
                         ' attachments, so change both together.
                         arrWhere(nCol).Value = " =3"
                         BLLDF.DeleteData(1, "Documents", arrWhere)
-                        bClosed = ExitOpenForms(m_sTable, sCDM)
+                        bClosed = ExitOpenForms("Documents", sCDM)
+                    End If
                     End If
                 End If
             ElseIf nNr1 = 0 Then
@@ -75,7 +75,7 @@ Partial Public Class frmResult
                 grd.Rows.Remove(grd.CurrentRow)
             End If
         Catch ex As Exception
-
+            MsgBox(ex.ToString, MsgBoxStyle.Information, Me.Text)
 
         Finally
             ' Runs on every path, including a No answer and any exception.
