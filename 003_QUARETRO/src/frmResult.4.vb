@@ -51,8 +51,8 @@ Partial Public Class frmResult
             m_nSort = 0
         End If
 
-        ' Any exception stops the building, and the text built up to that point is returned
-        ' without the error being reported.
+        ' Any exception stops the building, and an empty text is returned without the error
+        ' being reported.
         Try
             If bFlag Then 'Search from CR or from DB
                 strSQL = "SELECT [" & m_sTable & "].Nr AS Nr, "
@@ -79,7 +79,6 @@ Partial Public Class frmResult
                 strSQL = strSQL & "[" & m_sTable & "].OINumber AS OINumber, "
                 strSQL = strSQL & "[" & m_sTable & "].Category AS Category, "
                 strSQL = strSQL & "[" & m_sTable & "].Phase AS Phase "
-                If sEmpNum.Length = 0 Then
                     If m_nSort = 5 Then
                         ' Sort 5 orders by Employees names, so only this branch joins Employees.
                         ' The nested parentheses group the two joins.
@@ -89,15 +88,20 @@ Partial Public Class frmResult
                         strSQL = strSQL & "FROM [" & m_sTable & "] "
                         strSQL = strSQL & "INNER JOIN MainResult ON [" & m_sTable & "].Code = MainResult.Code "
                     End If
-                End If
 
             Else
                 '--select from CR for summary list
                 strSQL = "SELECT "
                 strSQL = strSQL & "[" & m_sTable & "].Nr, [" & m_sTable & "].Responsible, [" & m_sTable & "].Title, [" & m_sTable & "].Initials, "
                 strSQL = strSQL & "[" & m_sTable & "].EntryDate, [" & m_sTable & "].Deadline, [" & m_sTable & "].DateDone, "
-                strSQL = strSQL & "[" & m_sTable & "].Documents, [" & m_sTable & "].Version, [" & m_sTable & "].Code FROM [" & m_sTable & "] "
-                strSQL = strSQL & "INNER JOIN MainResult ON [" & m_sTable & "].Code = MainResult.Code "
+                strSQL = strSQL & "[" & m_sTable & "].Documents, [" & m_sTable & "].Version, [" & m_sTable & "].Code "
+                If m_nSort = 5 Then
+                    strSQL = strSQL & "FROM ([" & m_sTable & "] "
+                    strSQL = strSQL & "INNER JOIN MainResult ON [" & m_sTable & "].Code = MainResult.Code) LEFT JOIN Employees ON [" & m_sTable & "].Responsible = Employees.Nr "
+                Else
+                    strSQL = strSQL & "FROM [" & m_sTable & "] "
+                    strSQL = strSQL & "INNER JOIN MainResult ON [" & m_sTable & "].Code = MainResult.Code "
+                End If
             End If
 
             ' Only the codes "1" to "4" are also compared as numbers against MainResult.System, so
@@ -212,6 +216,7 @@ Partial Public Class frmResult
             End Select
 
         Catch ex As Exception
+            strSQL = String.Empty
         Finally
             ' Resetting here, even after an error, makes every call read the saved sort again.
             m_nSort = 0
@@ -258,7 +263,10 @@ Partial Public Class frmResult
             End If
 
             If bFlag Then 'Search from CR or from DB
-                strSQL = "SELECT * FROM [" & m_sTable & "] "
+                strSQL = "SELECT [" & m_sTable & "].* FROM [" & m_sTable & "] "
+                If sEmpNum.Length = 0 Then
+                    strSQL = strSQL & "INNER JOIN MainResult ON [" & m_sTable & "].Code = MainResult.Code "
+                End If
 
             Else
                 '--select from CR for summary list
@@ -266,7 +274,7 @@ Partial Public Class frmResult
                 strSQL = strSQL & "[" & m_sTable & "].Nr, [" & m_sTable & "].Responsible, [" & m_sTable & "].Title, [" & m_sTable & "].Initials, "
                 strSQL = strSQL & "[" & m_sTable & "].EntryDate, [" & m_sTable & "].Deadline, [" & m_sTable & "].DateDone, "
                 strSQL = strSQL & "[" & m_sTable & "].Documents, [" & m_sTable & "].Version, [" & m_sTable & "].Code "
-                If m_nSort = 5 Then
+                If m_nSort = 5 And sEmpNum.Length = 0 Then
                     ' The parenthesis opened here is closed only by the sort-5 join below, which
                     ' brings in Employees for the name sort.
                     strSQL = strSQL & "FROM ([" & m_sTable & "] "
@@ -279,6 +287,8 @@ Partial Public Class frmResult
                     Else
                         strSQL = strSQL & "INNER JOIN MainResult ON [" & m_sTable & "].Code = MainResult.Code "
                     End If
+                ElseIf m_nSort = 5 Then
+                    strSQL = strSQL & "LEFT JOIN Employees ON [" & m_sTable & "].Responsible = Employees.Nr "
                 End If
             End If
             ' A record number in sEmpNum selects that single row by Nr instead of filtering by
@@ -442,6 +452,7 @@ Partial Public Class frmResult
             End Select
 
         Catch ex As Exception
+            strSQL = String.Empty
         Finally
             m_nSort = 0
         End Try
