@@ -247,8 +247,10 @@ Partial Public Class frmResult
         Dim sOI As String
         Dim sVer As String = String.Empty
         Dim values As String()
+        Dim sErr As String = String.Empty
 
-        ' Any exception ends the loop silently, and rows added before it stay in the grid.
+        ' An exception in one record skips only that record, and the later records still load.
+        ' The last such message is shown after the loop.
         Try
             sSQL1 = CreateSQL(False)
 
@@ -256,7 +258,8 @@ Partial Public Class frmResult
             If ds.Count <> 0 Then
                 EnabledGrp()
                 For nix = 0 To ds.Count - 1
-                    bemail = ds(nix).Item("Documents")
+                    Try
+                    bemail = Not IsDBNull(ds(nix).Item("Documents")) AndAlso CBool(ds(nix).Item("Documents"))
 
                     nCRNum = ds(nix).Item("Nr")
 
@@ -281,15 +284,15 @@ Partial Public Class frmResult
                     nCRNum = ds(nix).Item("Nr").ToString
 
                     sOI = ShowOINum(nCRNum)
-                    ' A non-numeric order number makes CInt throw. The Catch then ends the load,
-                    ' and no later records are added.
+                    ' A non-numeric order number makes CInt throw. That record is then skipped,
+                    ' and the later records are still added.
                     If sOI.Length > 0 Then saveOINumber(nCRNum, CInt(sOI))
 
                     ds1 = Nothing
                     sSQL1 = "SELECT Nr, EmailSent FROM Result WHERE Nr = " & nCRNum & ""
                     ds1 = BLLDF.ExecuteDataTable(1, sSQL1).DefaultView
                     If ds1.Count > 0 Then
-                        bSent = ds1(0).Item("EmailSent")
+                        bSent = Not IsDBNull(ds1(0).Item("EmailSent")) AndAlso CBool(ds1(0).Item("EmailSent"))
                     End If
 
                     If ds(nix).Item("EntryDate").ToString <> "" Then
@@ -373,7 +376,12 @@ Partial Public Class frmResult
 
                         bLoading = False
                     End If
+                    Catch ex As Exception
+                        bLoading = False
+                        sErr = ex.Message
+                    End Try
                 Next nix
+                If sErr <> "" Then MessageBox.Show(sErr)
                 ' Mono raises SelectionChanged while a row is added, before its values are in: the
                 ' current row's details and the main window's buttons are shown once the rows are in.
                 grd_SelectionChanged(grd, Nothing)
@@ -390,6 +398,7 @@ Partial Public Class frmResult
                 cmd4.Enabled = False
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
             m_nSort = 0
         End Try
