@@ -12,6 +12,8 @@ Partial Public Class frmResult
 
 #Region "Variables"
 
+    Private m_bRowSaved As Boolean
+
 #End Region
 
 #Region "Final Savings - Private Methods"
@@ -30,6 +32,7 @@ Partial Public Class frmResult
 
         Try
 
+            m_bRowSaved = False
             ' arrField is shared outside this method and is cleared so fields from an earlier save
             ' do not carry over.
             Erase arrField
@@ -37,9 +40,9 @@ Partial Public Class frmResult
 
             ReDim Preserve arrField(nFld)
             arrField(nFld).Name = "Title"
-            ' Title is required. A Nothing cell shows a message and returns before any insert or
-            ' update.
-            If Not IsNothing(grd.Item("Title", nRow).Value) Then
+            ' Title is required. A Nothing or blank cell shows a message and returns before any
+            ' insert or update.
+            If Not IsNothing(grd.Item("Title", nRow).Value) AndAlso Trim(grd.Item("Title", nRow).Value.ToString) <> "" Then
                 arrField(nFld).Value = "'" & F.CheckForQuote(Trim(grd.Item("Title", nRow).Value.ToString)) & "'"
             Else
                 MsgBox(ShowMessage(491), MsgBoxStyle.Information, ShowMessage(392))
@@ -283,10 +286,10 @@ Partial Public Class frmResult
                         End If
                     End If
                 Else
-                    BLLDF.AddData(1, arrField, m_sTable)
+                    m_bRowSaved = BLLDF.AddData(1, arrField, m_sTable)
                 End If
             Else
-                BLLDF.AddData(1, arrField, m_sTable)
+                m_bRowSaved = BLLDF.AddData(1, arrField, m_sTable)
             End If
 
             ' Both arrays are cleared after the save so the next call starts empty.
@@ -294,6 +297,9 @@ Partial Public Class frmResult
             Erase arrWhere
 
         Catch ex As Exception
+            Erase arrField
+            Erase arrWhere
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
 
     End Sub
@@ -347,7 +353,7 @@ Partial Public Class frmResult
 
                 ' The fetched Nr is written into the grid so a later save of this row updates
                 ' instead of inserting again.
-                If bAddNew Then
+                If bAddNew AndAlso Not bLoading AndAlso m_bRowSaved Then
                     sCmd = CreateSQLTop(m_sTable)
                     ds = BLLDF.ExecuteDataTable(1, sCmd)
                     dr = ds.DefaultView
@@ -362,7 +368,9 @@ Partial Public Class frmResult
             End If
 
         Catch ex As Exception
-
+            bChanged = False
+            nIndex = -1
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
 
         Finally
             ' This block sits in Finally so buttons and details are refreshed even when saving
@@ -405,7 +413,7 @@ Partial Public Class frmResult
                     If grd.Rows.Count - 1 > 0 Then
                         ' A row without Nr is unsaved, so actions on saved items are disabled.
                         ' cmd22 is left as it was.
-                        If Not IsNothing(grd.Item("Nr", nRow).Value) Then
+                        If Not IsNothing(grd.Item("Nr", nRow).Value) AndAlso Not grd.Item("Nr", nRow).Value.ToString() = "" Then
                             frmMain.cmd6.Enabled = True
                             frmMain.cbo0.Enabled = True
                             frmMain.cmd22.Enabled = True
