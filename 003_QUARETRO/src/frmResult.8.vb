@@ -95,9 +95,12 @@ Partial Public Class frmResult
                     rtf0.ContextMenuStrip = MenuStrip1
                 End If
 
-                ' The string is converted to Boolean. A null value gives "", which throws, and the
-                ' Catch then stops the rest of the loading.
-                chk1.Checked = row.Item("EmailSent").ToString()
+                ' The string is converted to Boolean. A null or empty value leaves the box unticked.
+                If row.Item("EmailSent").ToString() <> "" Then
+                    chk1.Checked = row.Item("EmailSent").ToString()
+                Else
+                    chk1.Checked = False
+                End If
 
 
                 ' A stored value of exactly "0" is shown as a blank box. The cost fields below do
