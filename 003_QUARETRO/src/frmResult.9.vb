@@ -18,7 +18,7 @@ Partial Public Class frmResult
         Dim sValue As String = String.Empty
         Dim sCode As String = String.Empty
 
-        ' Any runtime error moves on to the next statement, so later steps still run if one fails.
+        ' Any runtime error moves on to the next statement, but an unreadable date or requestor entry ends the save with a message.
         ' If there is no current row, nRowIndex keeps 0.
         On Error Resume Next
         nRowIndex = grd.CurrentRow.Index
@@ -124,8 +124,14 @@ Partial Public Class frmResult
             If bNew Then
                 If cbo0.Text <> "" And cbo0.SelectedIndex <> 0 Then
                     ' The number is the part of the cbo0 entry after a run of 100 spaces.
+                    Err.Clear()
                     explode = Split(cbo0.Text, Space(100))
                     sCode = explode(1).ToString
+                    If Err.Number <> 0 Then
+                        MsgBox(Err.Description, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, Me.Text)
+                        cbo0.Focus()
+                        Exit Sub
+                    End If
                 Else
                     sCode = frmMain.EmpMainNr
                 End If
@@ -159,7 +165,7 @@ Partial Public Class frmResult
         ' A row without Nr takes Responsible from cbo1. A stored row takes it from cbo4, or 0 when
         ' index 0 is chosen.
         If IsNothing(grd("Nr", nRowIndex).Value) Then
-            If Not IsNothing(cbo1.Text) Then
+            If Trim(cbo1.Text) <> "" Then
                 sCode = Get100Code(Trim(cbo1.Text))
                 arrField(ubField).Value = Val(Trim(sCode))
             Else
@@ -230,10 +236,16 @@ Partial Public Class frmResult
         Else
             ' Text equal to sBLMSK means the mask is empty, which is stored as NULL.
             If msk0.Text <> sBLMSK Then
+                Err.Clear()
                 If g_nDatabaseType = 0 Then
                     sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), "MM\/dd\/yyyy") & "#"
                 ElseIf g_nDatabaseType = 1 Then
                     sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), g_sDateFormat) & "')"
+                End If
+                If Err.Number <> 0 Then
+                    MsgBox(Err.Description, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, Me.Text)
+                    msk0.Focus()
+                    Exit Sub
                 End If
                 arrField(ubField).Value = sValue
             Else
@@ -250,10 +262,16 @@ Partial Public Class frmResult
         ReDim Preserve arrField(ubField)
         arrField(ubField).Name = "Deadline"
         If msk1.Text <> sBLMSK Then
+            Err.Clear()
             If g_nDatabaseType = 0 Then
                 sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), "MM\/dd\/yyyy") & "#"
             ElseIf g_nDatabaseType = 1 Then
                 sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), g_sDateFormat) & "')"
+            End If
+            If Err.Number <> 0 Then
+                MsgBox(Err.Description, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, Me.Text)
+                msk1.Focus()
+                Exit Sub
             End If
             arrField(ubField).Value = sValue
         Else
@@ -269,10 +287,16 @@ Partial Public Class frmResult
         ReDim Preserve arrField(ubField)
         arrField(ubField).Name = "DateDone"
         If msk2.Text <> sBLMSK Then
+            Err.Clear()
             If g_nDatabaseType = 0 Then
                 sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), "MM\/dd\/yyyy") & "#"
             ElseIf g_nDatabaseType = 1 Then
                 sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), g_sDateFormat) & "')"
+            End If
+            If Err.Number <> 0 Then
+                MsgBox(Err.Description, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, Me.Text)
+                msk2.Focus()
+                Exit Sub
             End If
             arrField(ubField).Value = sValue
         Else
@@ -483,6 +507,8 @@ Partial Public Class frmResult
                     ' marks only the current failures. Focus goes to the first failing field only.
                     For ubField = 0 To UBound(arrField)
                         arrField(ubField).Label.ForeColor = Color.Black
+                    Next ubField
+                    For ubField = 0 To UBound(arrField)
                         If arrField(ubField).Err <> 0 Then
                             ' Err 2 adds the extra ShowMessage(191) text to the warning.
                             If arrField(ubField).Err = 2 Then
