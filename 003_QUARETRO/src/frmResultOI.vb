@@ -223,10 +223,10 @@ Public Class frmResultOI
                         arrWhere(iInd).Value = " = " & iNr
                         BLLDF.DeleteData(1, m_sTable, arrWhere)
                         grd.Rows.Remove(row)
-                        ' The row above the removed one is selected only when two or more rows
-                        ' remain.
+                        ' The row above the removed one (or the new first row) is selected only
+                        ' when two or more rows remain.
                         If grd.Rows.Count - 1 > 0 Then
-                            grd.Rows(ind - 1).Selected = True
+                            grd.Rows(Math.Max(ind - 1, 0)).Selected = True
                         End If
                         bFound = ExitOpenForms(m_sTable, token)
                     End If
