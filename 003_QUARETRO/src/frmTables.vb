@@ -751,8 +751,7 @@ Public Class frmTables
         End Try
     End Sub
     Private Sub grd_CellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grd.CellMouseDown
-        ' Saved for every mouse button, and -1 for a header. grd_SelectionChanged and
-        ' grd_MouseDown read it.
+        ' Saved for every mouse button, and -1 for a header. grd_SelectionChanged reads it.
         m_nRowIndx = e.RowIndex
         If e.Button = Windows.Forms.MouseButtons.Right Then
             If Not (e.RowIndex = -1) And grd.RowCount > 0 Then
@@ -962,9 +961,10 @@ Public Class frmTables
                 Case 6
                     Call ShowDefinitionList(bPreview, sSQL)
             End Select
-            Me.Cursor = Cursors.Default
         Catch ex As Exception
 
+        Finally
+            Me.Cursor = Cursors.Default
         End Try
     End Sub
     Private Sub ShowToolStripMenuItemss()
@@ -978,8 +978,8 @@ Public Class frmTables
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 If Not grd.RowCount = 0 Then
-                    nRow = m_nRowIndx
-                    If Not IsNothing(nRow) Then
+                    nRow = grd.HitTest(e.X, e.Y).RowIndex
+                    If nRow >= 0 Then
                         AddToolStripMenuItem1.Enabled = True
                         EditToolStripMenuItem1.Enabled = True
                         DeleteToolStripMenuItem1.Enabled = True
@@ -1028,6 +1028,8 @@ Public Class frmTables
                     frmTablesStatus.ShowDialog()
                     frmTablesStatus.Dispose()
                 Case 7 'pt
+                    frmPerformanceTypeDetails.m_sText = ShowMessage(489)
+                    frmPerformanceTypeDetails.m_sBtnNameEdit = m_BtnName
                     frmPerformanceTypeDetails.nWhat = nWhat
                     frmPerformanceTypeDetails.bAdd = True
                     frmPerformanceTypeDetails.txt2.Enabled = True
