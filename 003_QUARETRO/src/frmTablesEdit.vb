@@ -66,7 +66,7 @@ Public Class frmTablesEdit
     Dim nCount As Integer
     Dim nRow As Integer
 
-    On Error Resume Next
+    On Error GoTo ErrHandler
 
     ' Keep the grid row index before ShowData rebuilds the parent grid.
     nRow = m_nRow
@@ -147,7 +147,7 @@ Public Class frmTablesEdit
 
       End If
     Else
-      BLLDF.AddData(1, arrField, m_sTable)
+      If Not BLLDF.AddData(1, arrField, m_sTable) Then GoTo ErrHandler
 
       frmTables.ShowData()
       If frmTables.m_dvTemp.Count = 1 Then
@@ -164,6 +164,11 @@ Public Class frmTablesEdit
       txt1.Text = ""
       cmd1.Enabled = False
     End If
+    Erase arrField
+    Erase arrWhere
+    Exit Sub
+ErrHandler:
+    MsgBox(Err.Description, vbExclamation, Me.Text)
     Erase arrField
     Erase arrWhere
   End Sub
@@ -244,7 +249,8 @@ Public Class frmTablesEdit
         txt1.Text = dvTemp.Item(0).Item("Description").ToString
       End If
     Catch ex As Exception
-
+      MsgBox(ex.Message, vbExclamation, Me.Text)
+      txt1.Enabled = False
     End Try
   End Sub
 
