@@ -23,9 +23,8 @@ Public Class frmTablesEmp
         Dim bErrors As Boolean
         Dim result As Boolean
 
-        ' With On Error Resume Next, a failing statement is skipped and the save goes on. Nothing
-        ' here reports the error.
-        On Error Resume Next
+        ' A failing statement ends the save and its error is reported.
+        On Error GoTo SaveError
         nSaveRow = m_nRow
 
         '-----------------------------
@@ -225,7 +224,7 @@ Public Class frmTablesEmp
 
             End If
         Else
-            BLLDF.AddData(1, arrField, m_sTable)
+            If Not BLLDF.AddData(1, arrField, m_sTable) Then GoTo SaveError
 
 
             frmTables.ShowDataEmp()
@@ -249,7 +248,11 @@ Public Class frmTablesEmp
         End If
 
         ' Clearing txt0 here means a following save inserts a new record.
-        ClearForm()
+        If txt0.Text = "" Then ClearForm()
+        Exit Sub
+
+SaveError:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, Me.Text)
 
     End Sub
 
@@ -445,13 +448,14 @@ Public Class frmTablesEmp
                     ValidateTxt1 = False
                     txt1.Focus()
                 End If
-                If IsNothing(sTemp) Or sTemp = "" Then
+                If (IsNothing(sTemp) Or sTemp = "") And ValidateTxt1 Then
                     MsgBox(ShowMessage(446), MsgBoxStyle.Exclamation, Me.Text)
                     ValidateTxt1 = False
                     txt1.Focus()
                 End If
             Else
-                'Same initials as before
+                'Same initials as before, so they cannot be a duplicate
+                bflagTxt0 = False
                 If bflagTxt0 Then
                     MsgBox(ShowMessage(447), MsgBoxStyle.Exclamation, Me.Text)
                     txt1.Text = m_sTemp1
@@ -784,10 +788,10 @@ Public Class frmTablesEmp
             arrField(nTemp).Label = lbl1
             arrField(nTemp).Textbox = txt0
 
-            BLLDF.AddData(1, arrField, "ProjectLink")
+            If Not BLLDF.AddData(1, arrField, "ProjectLink") Then MsgBox(Err.Description, MsgBoxStyle.Exclamation, Me.Text)
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
     End Sub
     Private Sub UpdateLink()
@@ -881,6 +885,7 @@ Public Class frmTablesEmp
 
     Public Sub DeleteLink(ByVal nRow As Integer)
         Dim bContinue As Boolean
+        Dim bLocked As Boolean = False
 
         Dim sData As String = String.Empty
         Dim nCtr As Short = 0
@@ -895,6 +900,7 @@ Public Class frmTablesEmp
                 If MsgBox(ShowMessage(56), MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.YesNo, Me.Text) = MsgBoxResult.Yes Then
                     sData = nNr.ToString
                     bContinue = IsItOkayToEnter("ProjectLink", sData)
+                    bLocked = bContinue
                     If bContinue Then
                         Erase arrWhere
                         nCtr = 0
@@ -904,19 +910,19 @@ Public Class frmTablesEmp
 
                         BLLDF.DeleteData(1, "ProjectLink", arrWhere)
 
-                        ' This removes the current row, which can differ from row nRow taken from
-                        ' the last mouse-down.
-                        grd0.Rows.Remove(grd0.CurrentRow)
+                        ' This removes row nRow, whose link was just deleted.
+                        grd0.Rows.RemoveAt(nRow)
 
                         If grd0.Rows.Count - 1 > 0 Then
-                            ' With rows left, the row above the deleted one is selected. This
-                            ' needs nRow >= 1.
-                            grd0.Rows(nRow - 1).Selected = True
+                            ' With rows left, the row above the deleted one is selected, or the
+                            ' first row when the first row was deleted.
+                            grd0.Rows(Math.Max(nRow - 1, 0)).Selected = True
                             grd0.SelectedCells(1).Selected = True
 
                         End If
 
                         bContinue = ExitOpenForms("ProjectLink", sData)
+                        bLocked = False
 
                     End If
                 End If
@@ -928,7 +934,7 @@ Public Class frmTablesEmp
 
         Finally
             ' Runs on every path, including a declined confirmation and an exception.
-            bContinue = ExitOpenForms(m_sTable, sData)
+            If bLocked Then bContinue = ExitOpenForms("ProjectLink", sData)
         End Try
 
     End Sub
