@@ -96,6 +96,8 @@ Public Class frmTablesStatus
                 ' the first failing field.
                 For i = 0 To UBound(arrField)
                     arrField(i).Label.ForeColor = Color.Black
+                Next i
+                For i = 0 To UBound(arrField)
                     If arrField(i).Err Then
                         ' An Err value of 2 appends message 191 to message 192.
                         If arrField(i).Err = 2 Then m_bcheckquote = True
@@ -115,7 +117,13 @@ Public Class frmTablesStatus
                 End If
             End If
         Else
+            Err.Clear()
             BLLDF.AddData(1, arrField, m_sTable)
+            If Err.Number <> 0 Then
+                MsgBox(Err.Description, MsgBoxStyle.Exclamation, Me.Text)
+                Erase arrField
+                Exit Sub
+            End If
             frmTables.ShowDataStatus()
 
             If frmTables.m_dvTemp.Count = 1 Then
