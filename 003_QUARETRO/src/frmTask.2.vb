@@ -135,8 +135,15 @@ Partial Public Class frmTask
             Else
                 sSQL = "SELECT [" & m_sTable & "].Nr, [" & m_sTable & "].Responsible, [" & m_sTable & "].Description, [" & m_sTable & "].Initials, "
                 sSQL = sSQL & "[" & m_sTable & "].EntryDate, [" & m_sTable & "].Deadline, [" & _
-                m_sTable & "].ActualEndDate, [" & m_sTable & "].Documents FROM [" & m_sTable & "] "
-                sSQL = sSQL & " INNER JOIN MainTask ON [" & m_sTable & "].Code = MainTask.Code "
+                m_sTable & "].ActualEndDate, [" & m_sTable & "].Documents FROM "
+                If m_nSort = 3 Then
+                    sSQL = sSQL & "([" & m_sTable & "] "
+                    sSQL = sSQL & " INNER JOIN MainTask ON [" & m_sTable & "].Code = MainTask.Code) " & _
+                    "LEFT JOIN Employees ON [" & m_sTable & "].Responsible = Employees.Nr "
+                Else
+                    sSQL = sSQL & "[" & m_sTable & "] "
+                    sSQL = sSQL & " INNER JOIN MainTask ON [" & m_sTable & "].Code = MainTask.Code "
+                End If
             End If
             ' Codes "1" to "4" are also tried as a system number and compared as a number with
             ' MainTask.System. These literals hold no quote, so they need no escaping.
