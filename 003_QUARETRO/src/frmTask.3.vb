@@ -188,6 +188,7 @@ Partial Public Class frmTask
                     sSQL = sSQL & "ORDER By [" & m_sTable & "].Code, [" & m_sTable & "].Nr desc;"
             End Select
         Catch ex As Exception
+            Throw
         Finally
             ' This resets on every exit, so each build starts again from the stored sort setting.
             m_nSort = 0
@@ -377,6 +378,7 @@ Partial Public Class frmTask
             '21/02/2003
             grd.ContextMenuStrip = MenuStrip
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         Finally
             Me.Cursor = Cursors.Default
             ' m_nSort is reset so the next call rebuilds the columns again.
@@ -500,6 +502,7 @@ Partial Public Class frmTask
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         Finally
             ' m_nSort is reset here as well, so a nonzero sort never carries over past one load.
             m_nSort = 0
