@@ -181,6 +181,8 @@ lkp1.Click, lkp2.Click, lkp3.Click, lkp4.Click, lkp5.Click, lkp6.Click, lkp7.Cli
         Catch ex As Exception
         End Try
     End Sub
+    Private m_bRowSaved As Boolean
+
     Private Sub SaveDataRow(ByVal nRow As Integer)
         Dim I As Integer
         Dim SQLEntryDate As String = String.Empty
@@ -191,6 +193,7 @@ lkp1.Click, lkp2.Click, lkp3.Click, lkp4.Click, lkp5.Click, lkp6.Click, lkp7.Cli
         Dim bErrFound As Boolean
         Dim bNoSave As Boolean
         Try
+            m_bRowSaved = False
             ' Clearing first drops entries left by the previous call, because the array is grown
             ' with ReDim Preserve.
             arrField = Nothing
@@ -198,7 +201,7 @@ lkp1.Click, lkp2.Click, lkp3.Click, lkp4.Click, lkp5.Click, lkp6.Click, lkp7.Cli
             ReDim Preserve arrField(I)
             arrField(I).Name = "Description"
             ' Description is required. Without it the row is not saved and the user is told why.
-            If Not IsNothing(Me.grd.Item("Description", nRow).Value) Then
+            If Not IsNothing(Me.grd.Item("Description", nRow).Value) AndAlso Not IsDBNull(Me.grd.Item("Description", nRow).Value) AndAlso Trim(Me.grd.Item("Description", nRow).Value.ToString) <> "" Then
                 arrField(I).Value = "'" & F.CheckForQuote(Trim(Me.grd.Item("Description", nRow).Value.ToString)) & "'"
             Else
                 MsgBox(ShowMessage(491), MsgBoxStyle.Information, ShowMessage(401))
@@ -213,7 +216,7 @@ lkp1.Click, lkp2.Click, lkp3.Click, lkp4.Click, lkp5.Click, lkp6.Click, lkp7.Cli
             ReDim Preserve arrField(I)
             arrField(I).Name = "Responsible"
             If Not IsNothing(Me.grd.Item("InitialsNr", nRow).Value) Then
-                ' CInt fails on a non-numeric value and the catch below ends the save silently. A
+                ' CInt fails on a non-numeric value and the catch below ends the save with a message. A
                 ' missing value stores 0.
                 arrField(I).Value = CInt(F.CheckForQuote(Trim(Me.grd.Item("InitialsNr", nRow).Value.ToString)))
             Else
@@ -344,10 +347,10 @@ lkp1.Click, lkp2.Click, lkp3.Click, lkp4.Click, lkp5.Click, lkp6.Click, lkp7.Cli
                     Else
                     End If
                 Else
-                    BLLDF.AddData(1, arrField, m_sTable)
+                    m_bRowSaved = BLLDF.AddData(1, arrField, m_sTable)
                 End If
             Else
-                BLLDF.AddData(1, arrField, m_sTable)
+                m_bRowSaved = BLLDF.AddData(1, arrField, m_sTable)
             End If
 
             ' Both arrays are cleared so the next save starts empty.
@@ -355,6 +358,7 @@ lkp1.Click, lkp2.Click, lkp3.Click, lkp4.Click, lkp5.Click, lkp6.Click, lkp7.Cli
             arrWhere = Nothing
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
     End Sub
 
