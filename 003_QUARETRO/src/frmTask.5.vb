@@ -37,14 +37,14 @@ Partial Public Class frmTask
                     bInsert = True
                 End If
 
-                ' While bLoading is set the row is not saved, but the insert lookup below still
-                ' runs.
+                ' While bLoading is set the row is not saved, and the insert lookup below is
+                ' skipped.
                 If Not bLoading Then
                     '*** Make sure new row is recognized.
                     SaveDataRow(nIndex)
                 End If
 
-                If bInsert Then
+                If bInsert AndAlso Not bLoading AndAlso m_bRowSaved Then
                     sSQL = CreateSQLTop(m_sTable)
                     aRows = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
 
@@ -135,9 +135,10 @@ Partial Public Class frmTask
                 If grd.RowCount > 0 Then
 
                     Dim nRow As Integer
-                    ' The row above the current one becomes selected, and making its Responsible
-                    ' cell current keeps CurrentRow in step.
+                    ' The row above the current one (or the first row) becomes selected, and making
+                    ' its Responsible cell current keeps CurrentRow in step.
                     nRow = grd.CurrentRow.Index - 1
+                    If nRow < 0 Then nRow = 0
                     grd.Rows(nRow).Selected = True
                     grd.CurrentCell = grd.Item("Responsible", nRow)
                     bSel = False
@@ -248,37 +249,40 @@ Partial Public Class frmTask
                     '*** End Budget
                     If (.Item("EndBudget").ToString <> "") Then
                         msk7.Text = Format(CDate(.Item("EndBudget").ToString()), g_sDateFormat)
-                        ' The day count needs msk4 to hold a parsable date already; if it does
-                        ' not, CDate throws, the catch ends the method, and every field after this
-                        ' one stays blank.
-                        dStart = CDate(msk4.Text)
-                        dEnd = CDate(msk7.Text)
-                        ' DateDiff counts day boundaries from start to end, so the 1st to the 15th
-                        ' of a month gives 14, and an end before the start gives a negative count.
-                        ' Int16 overflows beyond 32767 days.
-                        nDays = DateDiff(DateInterval.Day, dStart, dEnd)
-                        Call mskUpdate(dStart.ToString(), dEnd.ToString(), 9)
+                        ' The day count is taken only when a start budget date is stored.
+                        If (.Item("StartBudget").ToString <> "") Then
+                            dStart = CDate(msk4.Text)
+                            dEnd = CDate(msk7.Text)
+                            ' DateDiff counts day boundaries from start to end, so the 1st to the 15th
+                            ' of a month gives 14, and an end before the start gives a negative count.
+                            ' Int16 overflows beyond 32767 days.
+                            nDays = DateDiff(DateInterval.Day, dStart, dEnd)
+                            Call mskUpdate(dStart.ToString(), dEnd.ToString(), 9)
+                        End If
                     End If
 
                     '*** End Actual
                     If (.Item("EndActual").ToString <> "") Then
                         msk8.Text = Format(CDate(.Item("EndActual").ToString()), g_sDateFormat)
-                        dStart = CDate(msk5.Text)
-                        dEnd = CDate(msk8.Text)
-                        nDays = DateDiff(DateInterval.Day, dStart, dEnd)
-                        ' The count follows msk5, so StartActual must be filled for this to
-                        ' succeed.
-                        txt10.Text = nDays
+                        ' The day count is taken only when a start actual date is stored.
+                        If (.Item("StartActual").ToString <> "") Then
+                            dStart = CDate(msk5.Text)
+                            dEnd = CDate(msk8.Text)
+                            nDays = DateDiff(DateInterval.Day, dStart, dEnd)
+                            txt10.Text = nDays
+                        End If
                     End If
 
                     '*** End Rev
                     If (.Item("EndRev").ToString <> "") Then
                         msk9.Text = Format(CDate(.Item("EndRev").ToString()), g_sDateFormat)
-                        ' The count follows msk6, so StartRev must be filled for this to succeed.
-                        dStart = CDate(msk6.Text)
-                        dEnd = CDate(msk9.Text)
-                        nDays = DateDiff(DateInterval.Day, dStart, dEnd)
-                        txt11.Text = nDays
+                        ' The day count is taken only when a start rev date is stored.
+                        If (.Item("StartRev").ToString <> "") Then
+                            dStart = CDate(msk6.Text)
+                            dEnd = CDate(msk9.Text)
+                            nDays = DateDiff(DateInterval.Day, dStart, dEnd)
+                            txt11.Text = nDays
+                        End If
                     End If
 
                     '*** Man hours IS
