@@ -11,8 +11,8 @@ Partial Public Class frmTask
     ''' an SQL fragment: quoted text, a bare number, the word NULL, or a date expression. It then
     ''' updates the row whose Nr sits in the current grid row, or adds a new row when that Nr is
     ''' missing or empty. bShow only controls the success message after an update. Any exception
-    ''' ends the method through the empty Catch with no message, and nothing after the failing line
-    ''' runs.
+    ''' ends the method through the Catch, which shows its message and clears both arrays, and
+    ''' nothing after the failing line runs.
     ''' </summary>
     Public Sub SaveData(ByVal bShow As Boolean)
         Dim sError As String
@@ -606,6 +606,9 @@ Partial Public Class frmTask
             Erase arrField
             Erase arrWhere
         Catch ex As Exception
+            Erase arrField
+            Erase arrWhere
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
         '**
         Exit Sub
