@@ -42,7 +42,7 @@ Partial Public Class frmTask
                         arrWhere(nCount).Value = " = " & nTheKey
                         BLLDF.DeleteData(1, m_sTable, arrWhere)
                         'update grid
-                        grd.Rows.Remove(grd.CurrentRow)
+                        grd.Rows.Remove(grd.Rows(nRow))
                         ' After the removal, the row now at nRow is reselected only if at least
                         ' two rows remain.
                         If (grd.Rows.Count - 1) > 0 Then
@@ -55,7 +55,6 @@ Partial Public Class frmTask
                         End If
 
                         bAns = ExitOpenForms(m_sTable, sCode)
-                    End If
                     'Delete also the documents related to this record type
                     If IsItOkayToEnter("Documents", sCode) = True Then
                         arrWhere = Nothing
@@ -70,7 +69,8 @@ Partial Public Class frmTask
                         ' attachment query in TaskSendEmail uses.
                         arrWhere(nCount).Value = " =4"
                         BLLDF.DeleteData(1, "Documents", arrWhere)
-                        bAns = ExitOpenForms(m_sTable, sCode)
+                        bAns = ExitOpenForms("Documents", sCode)
+                    End If
                     End If
                 End If
             ElseIf nTheKey = 0 Then
@@ -78,8 +78,9 @@ Partial Public Class frmTask
                 grd.Rows.Remove(grd.CurrentRow)
             End If
         Catch ex As Exception
+            MsgBox(ex.ToString, MsgBoxStyle.Information, Me.Text)
         Finally
-            ' This runs on every path, including a No answer and a swallowed exception.
+            ' This runs on every path, including a No answer and a reported exception.
             bAns = ExitOpenForms(m_sTable, sCode)
         End Try
     End Sub
@@ -318,7 +319,7 @@ Partial Public Class frmTask
                 m_bFlagRght2 = False
             End If
         Catch ex As Exception
-            ' This is the only handler here that reports errors instead of swallowing them.
+            ' Like DeleteData, this handler reports errors instead of swallowing them.
             MsgBox(ex.ToString, MsgBoxStyle.Information, Me.Text)
         End Try
     End Sub
