@@ -203,9 +203,9 @@ Partial Public Class frmTask
             End If
             If e.KeyCode = Keys.Down Then
                 If grd.RowCount > 0 Then
-                    ' m_nRow follows the arrow keys between 0 and RowCount, so that F4 can address
+                    ' m_nRow follows the arrow keys between 0 and RowCount - 1, so that F4 can address
                     ' the cell at m_nCol and m_nRow.
-                    If Not m_nRow = grd.RowCount Then
+                    If m_nRow < grd.RowCount - 1 Then
                         m_nRow = m_nRow + 1
                     End If
                 End If
@@ -386,6 +386,7 @@ Partial Public Class frmTask
             If e.Data.GetDataPresent(DataFormats.FileDrop) = True Then
                 Dim files() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
                 For Each file As String In files
+                    Try
                     s_sFileName = F.GetFilename(file)
                     nFNLen = s_sFileName.Length
                     sPath = g_sAppPath & "Documents\"
@@ -409,6 +410,9 @@ Partial Public Class frmTask
                             CopyFilesDoc(sPath, s_sFileName)
                         End If
                     End If
+                    Catch exFile As Exception
+                        MsgBox(exFile.Message, MsgBoxStyle.Exclamation, s_sFileName)
+                    End Try
                 Next
 
             End If
@@ -489,13 +493,13 @@ Partial Public Class frmTask
                         msk0.Text = ""
                         ' Cases 5, 7 and 9 fill msk0, msk1 and msk3. For msk3, chk0 follows
                         ' whether the field ended up with text.
-                        msk0.Text = Format(CDate(g_sDateFromTool), "")
+                        msk0.Text = Format(CDate(g_sDateFromTool), g_sDateFormat)
                     Case 7
                         msk1.Text = ""
-                        msk1.Text = Format(CDate(g_sDateFromTool), "")
+                        msk1.Text = Format(CDate(g_sDateFromTool), g_sDateFormat)
                     Case 9
                         msk3.Text = ""
-                        msk3.Text = Format(CDate(g_sDateFromTool), "")
+                        msk3.Text = Format(CDate(g_sDateFromTool), g_sDateFormat)
                         If msk3.Text = "" Then
                             chk0.Checked = False
                         Else
