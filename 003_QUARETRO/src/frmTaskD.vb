@@ -138,8 +138,8 @@ Public Class frmTaskD
     ''' <summary>
     ''' Builds one arrField entry per column. Each Value is already SQL literal text: quoted
     ''' strings, numbers from Val, date literals for the current database type, or NULL. Any
-    ''' exception, such as a date Date.Parse cannot read, is swallowed by the final Catch, so
-    ''' nothing is saved and no message appears.
+    ''' exception, such as a date Date.Parse cannot read, is caught by the final Catch, so
+    ''' nothing is saved and its message is shown.
     ''' </summary>
     Public Sub SaveData()
         Dim sDate01 As String = String.Empty
@@ -485,6 +485,7 @@ Public Class frmTaskD
             arrField = Nothing
             arrWhere = Nothing
         Catch exp As Exception
+            MsgBox(exp.Message, MsgBoxStyle.Exclamation, Text)
         End Try
     End Sub
 
@@ -661,6 +662,8 @@ Public Class frmTaskD
                 End With
             End If
         Catch exp As Exception
+            MsgBox(exp.Message, MsgBoxStyle.Exclamation, Text)
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         End Try
     End Sub
     ''' <summary>
