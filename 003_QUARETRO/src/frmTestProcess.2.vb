@@ -193,17 +193,18 @@ Partial Public Class frmTestProcess
                             Else
                                 s1 = profile.ReadProfileString(Me.Name, "grd_col" & jj + 1, g_sFrmLngFile)
                             End If
+                            If jj >= 4 And jj <> 17 Then mm = jj + 1S Else mm = jj
 
                             ' The last text column takes both its key (grd_col21) and its fallback
                             ' caption from entry 21, while its Name still comes from entry 17.
                             If Not jj = 17 Then
-                                If s1 = "" Then s1 = arrGrdCol(jj).ColumnName
+                                If s1 = "" Then s1 = arrGrdCol(mm).ColumnName
                             Else
                                 s1 = profile.ReadProfileString(Me.Name, "grd_col" & 21, g_sFrmLngFile)
                                 If s1 = "" Then s1 = arrGrdCol(21).ColumnName
                             End If
 
-                            .Name = arrGrdCol(jj).ColumnName
+                            .Name = arrGrdCol(mm).ColumnName
                             .HeaderText = s1
                             .HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                             .DefaultCellStyle.Format = arrGrdCol(jj).ColumnFormat
@@ -288,7 +289,7 @@ Partial Public Class frmTestProcess
     ''' <summary>
     ''' Prepares the reusable combo, button and checkbox columns before ShowData adds them. Captions
     ''' use key grd_col&lt;N&gt; with arrGrdCol(N).ColumnName as fallback, where N is the table
-    ''' index. An error ends setup silently and leaves the later columns unconfigured.
+    ''' index. An error ends setup, is shown to the user, and leaves the later columns unconfigured.
     ''' </summary>
     Private Sub InitializeButtons()
         Dim s As String
@@ -431,6 +432,7 @@ Partial Public Class frmTestProcess
                 .CellTemplate.Style.BackColor = Color.Honeydew
             End With
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
