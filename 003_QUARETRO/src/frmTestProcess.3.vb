@@ -34,7 +34,7 @@ Partial Public Class frmTestProcess
             ' Set for every button press, whether or not a value was actually changed.
             bTChange = True
         Catch exp As Exception
-
+            MessageBox.Show(exp.Message)
         End Try
     End Sub
 
@@ -104,6 +104,7 @@ Partial Public Class frmTestProcess
                 ShowDetails(Val(grd.CurrentRow.Index))
             End If
         Catch exp As Exception
+            MessageBox.Show(exp.Message)
         End Try
     End Sub
 
