@@ -20,7 +20,7 @@ Partial Public Class frmTestProcess
         Dim sSQL As String
         Dim sField As String = String.Empty
         Dim sValue As String = String.Empty
-        ' Any exception ends the save with no message and nothing written. Causes include a
+        ' Any exception ends the save with its message shown and nothing written. Causes include a
         ' responsible cell without its id part, an unparseable date, or a database error.
         Try
             ' Local Declarations
@@ -263,6 +263,7 @@ Partial Public Class frmTestProcess
             Erase arrField
             Erase arrWhere
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, Text)
         End Try
     End Sub
 #End Region
