@@ -64,6 +64,7 @@ Partial Public Class frmTestProcess
         Catch ex As Exception
             ' Exit Sub still runs the Finally block, so the details and buttons are refreshed even
             ' when the save fails.
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             Exit Sub
         Finally
 
@@ -136,6 +137,7 @@ Partial Public Class frmTestProcess
                 If grd.RowCount > 0 Then
                     ' Moves the selection one row up, for example from row 5 to row 4. Row 0 is
                     ' never selected this way, since nA must be above 0.
+                    bSel = False
                     nA = grd.CurrentRow.Index - 1
                     If nA > 0 Then
                         grd.Rows(nA).Selected = True
@@ -149,8 +151,7 @@ Partial Public Class frmTestProcess
     End Sub
     ''' <summary>
     ''' Loads the stored record whose Nr is in grid row nWhat into the detail panels. An exception
-    ''' at any step ends the loading silently, so any fields not reached yet keep their previous
-    ''' content.
+    ''' at any step ends the loading, empties the detail fields and shows the error message.
     ''' </summary>
     Public Sub ShowDetails(ByVal nWhat As Integer)
         Dim sData As String = String.Empty
@@ -191,26 +192,38 @@ Partial Public Class frmTestProcess
                         If .Item("PResponsible").ToString <> "" And .Item("PResponsible").ToString <> "0" Then
                             sData = Get4Combo(.Item("PResponsible".ToString), 1)
                             cbo3.Text = sData
+                        Else
+                            cbo3.SelectedIndex = -1
                         End If
                         If .Item("TResponsible").ToString <> "" And .Item("TResponsible").ToString <> "0" Then
                             sData = Get4Combo(.Item("TResponsible".ToString), 1)
                             cbo4.Text = sData
+                        Else
+                            cbo4.SelectedIndex = -1
                         End If
                         If .Item("Version").ToString <> "" Then
                             sData = Get4Combo(.Item("Version".ToString), 11)
                             cbo7.Text = sData
+                        Else
+                            cbo7.SelectedIndex = -1
                         End If
                         If .Item("Category").ToString <> "" And .Item("Category").ToString <> "0" Then
                             sData = Get4Combo(.Item("Category").ToString, 3)
                             cbo11.Text = sData
+                        Else
+                            cbo11.SelectedIndex = -1
                         End If
                         If .Item("Phase").ToString <> "" And .Item("Phase").ToString <> "0" Then
                             sData = Get4Combo(.Item("Phase").ToString, 4)
                             cbo12.Text = sData
+                        Else
+                            cbo12.SelectedIndex = -1
                         End If
                         If .Item("TStatus2").ToString <> "" Then
                             sData = Get4Combo(.Item("TStatus2").ToString, 13)
                             cbo5.Text = sData
+                        Else
+                            cbo5.SelectedIndex = -1
                         End If
 
                         If .Item("PDueDate").ToString <> "" Then
@@ -218,15 +231,23 @@ Partial Public Class frmTestProcess
                             ' g_sDateFormat. Text that cannot be parsed throws and stops the
                             ' remaining fields from loading.
                             msk0.Text = Format(CDate(.Item("PDueDate").ToString), g_sDateFormat)
+                        Else
+                            msk0.Text = ""
                         End If
                         If .Item("PDateDone").ToString <> "" Then
                             msk1.Text = Format(CDate(.Item("PDateDone").ToString), g_sDateFormat)
+                        Else
+                            msk1.Text = ""
                         End If
                         If .Item("TDueDate").ToString <> "" Then
                             msk2.Text = Format(CDate(.Item("TDueDate").ToString), g_sDateFormat)
+                        Else
+                            msk2.Text = ""
                         End If
                         If .Item("TDateDone").ToString <> "" Then
                             msk3.Text = Format(CDate(.Item("TDateDone").ToString), g_sDateFormat)
+                        Else
+                            msk3.Text = ""
                         End If
 
                         If .Item("PMemo").ToString <> "" Then
@@ -251,6 +272,8 @@ Partial Public Class frmTestProcess
                                 rtf0.Rtf = frmMain.rtf.Rtf
                             End If
                             rtf0.ContextMenuStrip = MenuStrip1
+                        Else
+                            rtf0.Text = ""
                         End If
                         If .Item("TMemo").ToString <> "" Then
                             rText2 = .Item("TMemo").ToString
@@ -267,7 +290,9 @@ Partial Public Class frmTestProcess
                                 frmMain.rtf.Text = .Item("TMemo").ToString
                                 rtf1.Rtf = frmMain.rtf.Rtf
                             End If
-                            rtf0.ContextMenuStrip = MenuStrip1
+                            rtf1.ContextMenuStrip = MenuStrip1
+                        Else
+                            rtf1.Text = ""
                         End If
 
                         ' txt3 and txt4 are emptied on every load of a record.
@@ -286,6 +311,8 @@ Partial Public Class frmTestProcess
                     frmMain.cmd12.Enabled = False
                 End If
         Catch ex As Exception
+            ClearDetails()
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         Finally
         End Try
     End Sub
