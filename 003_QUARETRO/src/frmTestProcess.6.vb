@@ -288,6 +288,7 @@ Partial Public Class frmTestProcess
                             sStr = Get100Code(Trim(cbo3.Text))
                             If sStr <> "" Then grd("PResponsibleNr", Ind).Value = Trim(sStr) Else grd("PResponsibleNr", Ind).Value = ""
                         Else
+                            grd("PResponsible", Ind).Value = ""
                             grd("PResponsibleNr", Ind).Value = ""
                         End If
 
@@ -296,6 +297,7 @@ Partial Public Class frmTestProcess
                             sStr = Get100Code(Trim(cbo4.Text))
                             If sStr <> "" Then grd("TResponsibleNr", Ind).Value = Trim(sStr) Else grd("TResponsibleNr", Ind).Value = ""
                         Else
+                            grd("TResponsible", Ind).Value = ""
                             grd("TResponsibleNr", Ind).Value = ""
                         End If
 
@@ -346,6 +348,7 @@ Partial Public Class frmTestProcess
                 BLLDF.AddData(1, arrField, m_sTable)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Text)
         Finally
             ' Runs even after an exception, so the next call starts with empty arrays.
             arrField = Nothing
