@@ -42,7 +42,7 @@ Partial Public Class frmTestProcess
                             arrWhere(nCount).Name = "Nr"
                             arrWhere(nCount).Value = " = " & nCode
                             BLLDF.DeleteData(1, m_sTable, arrWhere)
-                            .Rows.Remove(.CurrentRow)
+                            .Rows.Remove(.Rows(nRow))
                             ' Rows.Count - 1 is used as the number of data rows, leaving out the
                             ' grid's last row. After the delete, the row that moved into index
                             ' nRow is selected.
@@ -61,14 +61,13 @@ Partial Public Class frmTestProcess
                                 Me.cmd4.Enabled = False
                             End If
                             bIsOkT = ExitOpenForms(m_sTable, sMSg)
-                        End If
                         'delete documents links
                         bIsOkT = IsItOkayToEnter("Documents", sMSg)
                         If bIsOkT = True Then
                             Erase arrWhere
                             nCount = 0
-                            ' The linked documents are deleted whether or not the record delete
-                            ' above went ahead. They are matched by TypeNr equal to the record
+                            ' The linked documents are deleted only when the record lock above
+                            ' was taken. They are matched by TypeNr equal to the record
                             ' number and Type 5.
                             ReDim Preserve arrWhere(nCount)
                             arrWhere(nCount).Name = "TypeNr"
@@ -80,7 +79,8 @@ Partial Public Class frmTestProcess
                             ' attachments. Both places must change together.
                             arrWhere(nCount).Value = " =5"
                             BLLDF.DeleteData(1, "Documents", arrWhere)
-                            bIsOkT = ExitOpenForms(m_sTable, sMSg)
+                            bIsOkT = ExitOpenForms("Documents", sMSg)
+                        End If
                         End If
                     End If
                 ElseIf nCode = 0 Then
@@ -89,7 +89,7 @@ Partial Public Class frmTestProcess
                 End If
             End With
         Catch ex As Exception
-
+            MsgBox(ex.ToString, MsgBoxStyle.Information, Me.Text)
         Finally
             ' This runs on every exit, including exceptions and a No answer. In those cases sMSg
             ' is still empty or holds the record number.
@@ -201,7 +201,7 @@ Partial Public Class frmTestProcess
                             OrElse e.ColumnIndex = Me.grd.Columns("gB1").Index Or e.RowIndex < 0 _
                             OrElse e.ColumnIndex = Me.grd.Columns("gB2").Index Or e.RowIndex < 0 _
                             OrElse e.ColumnIndex = Me.grd.Columns("gB3").Index
-                            If m_nRow > 0 Then
+                            If m_nRow >= 0 Then
                                 Me.grd.Rows.Item(e.RowIndex).Selected = True
                                 Me.grd.SelectedCells(4).Selected = True
                                 If Me.grd.RowCount > 0 Then
