@@ -187,10 +187,10 @@ Partial Public Class frmTestProcess
 
             If bChanged Then
                 ' Selecting the next row and then the current one again moves the selection before
-                ' the details reload. On the last row the next index does not exist, and the Catch
-                ' skips ShowDetails.
+                ' the details reload. On the last row the next index does not exist, so only the
+                ' current row is selected.
                 nTemp = grd.CurrentRow.Index
-                grd.Rows(nTemp + 1).Selected = True
+                If nTemp + 1 < grd.Rows.Count Then grd.Rows(nTemp + 1).Selected = True
                 grd.Rows(nTemp).Selected = True
                 ShowDetails(nTemp)
             Else
