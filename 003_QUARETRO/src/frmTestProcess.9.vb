@@ -240,6 +240,7 @@ Partial Public Class frmTestProcess
         Dim nIndex As Integer = 0
 
         ' This needs a current row. Unlike the other handlers, it has no Try.
+        If grd.CurrentRow Is Nothing Then Exit Sub
         nIndex = grd.CurrentRow.Index
         DeleteData(nIndex)
 
@@ -271,13 +272,13 @@ Partial Public Class frmTestProcess
             Select Case nTemp
                 Case 7
                     msk0.Text = ""
-                    msk0.Text = Format(CDate(g_sDateFromTool), "")
+                    msk0.Text = Format(CDate(g_sDateFromTool), g_sDateFormat)
                 Case 9
                     msk1.Text = ""
-                    msk1.Text = Format(CDate(g_sDateFromTool), "")
+                    msk1.Text = Format(CDate(g_sDateFromTool), g_sDateFormat)
                 Case 11
                     msk2.Text = ""
-                    msk2.Text = Format(CDate(g_sDateFromTool), "")
+                    msk2.Text = Format(CDate(g_sDateFromTool), g_sDateFormat)
             End Select
         End If
     End Sub
@@ -389,6 +390,7 @@ Partial Public Class frmTestProcess
             grd.SelectedCells(4).Selected = True
 
         Catch ex As Exception
+            MsgBox(ex.Message, vbExclamation, Text)
         Finally
             ' The cursor is reset even when an earlier step throws.
             Me.Cursor = Cursors.Default
