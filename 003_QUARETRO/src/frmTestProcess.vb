@@ -85,7 +85,7 @@ Partial Public Class frmTestProcess
             rtf0.ContextMenuStrip = MenuStrip1
             rtf1.ContextMenuStrip = MenuStrip1
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -153,27 +153,27 @@ Partial Public Class frmTestProcess
             ' When bFlag is set, every column of the table is selected; otherwise a fixed column
             ' list is used.
             If bFlag Then
-                sSQL = "SELECT * FROM [" & m_sTable & "] "
+                sSQL = "SELECT [" & m_sTable & "].* "
             Else
                 sSQL = "SELECT [" & m_sTable & "].Nr, [" & m_sTable & "].PResponsible, [" & m_sTable & "].PDueDate, [" & m_sTable & "].PDateDone, "
                 sSQL &= "[" & m_sTable & "].PExpenditure, [" & m_sTable & "].PMemo, [" & m_sTable & "].TResponsible, [" & m_sTable & "].TDueDate, "
                 sSQL &= "[" & m_sTable & "].TDateDone, [" & m_sTable & "].TExpenditure, [" & m_sTable & "].TMemo, [" & m_sTable & "].TStatus2 "
-                ' The opening parenthesis is written only for sorts 4 and 9, because only they add
-                ' a second join, and it must pair with the one closed after the MainResult join.
-                If m_nSort = 4 Or m_nSort = 9 Then     'Responsible or TResponsible
-                    sSQL &= "FROM ([" & m_sTable & "] "
-                Else
-                    sSQL &= "FROM [" & m_sTable & "] "
-                End If
-                If m_nSort = 4 Then     'Responsible
-                    ' The Employees join exists only to order by name; LEFT JOIN keeps tasks with
-                    ' no responsible person.
-                    sSQL &= "INNER JOIN MainResult ON [TestProcess].Code = MainResult.Code) LEFT JOIN Employees ON [Testprocess].PResponsible = Employees.Nr "
-                ElseIf m_nSort = 9 Then 'TResponsible
-                    sSQL &= "INNER JOIN MainResult ON [TestProcess].Code = MainResult.Code) LEFT JOIN Employees ON [Testprocess].TResponsible = Employees.Nr "
-                Else
-                    sSQL &= "INNER JOIN MainResult ON [" & m_sTable & "].Code = MainResult.Code "
-                End If
+            End If
+            ' The opening parenthesis is written only for sorts 4 and 9, because only they add
+            ' a second join, and it must pair with the one closed after the MainResult join.
+            If m_nSort = 4 Or m_nSort = 9 Then     'Responsible or TResponsible
+                sSQL &= "FROM ([" & m_sTable & "] "
+            Else
+                sSQL &= "FROM [" & m_sTable & "] "
+            End If
+            If m_nSort = 4 Then     'Responsible
+                ' The Employees join exists only to order by name; LEFT JOIN keeps tasks with
+                ' no responsible person.
+                sSQL &= "INNER JOIN MainResult ON [TestProcess].Code = MainResult.Code) LEFT JOIN Employees ON [Testprocess].PResponsible = Employees.Nr "
+            ElseIf m_nSort = 9 Then 'TResponsible
+                sSQL &= "INNER JOIN MainResult ON [TestProcess].Code = MainResult.Code) LEFT JOIN Employees ON [Testprocess].TResponsible = Employees.Nr "
+            Else
+                sSQL &= "INNER JOIN MainResult ON [" & m_sTable & "].Code = MainResult.Code "
             End If
 
             ' Quotes are doubled because the code is placed inside string literals below.
@@ -317,9 +317,10 @@ Partial Public Class frmTestProcess
                     sSQL &= "ORDER By [" & m_sTable & "].Code, [" & m_sTable & "].Nr desc;"
             End Select
         Catch ex As Exception
+            Throw
         Finally
-            ' The Finally block always resets m_nSort to 0 and returns whatever SQL was built, so
-            ' an exception part way through yields a partial statement rather than an error.
+            ' The Finally block always resets m_nSort to 0 and returns whatever SQL was built; an
+            ' exception part way through is passed on to the caller.
             m_nSort = 0 : CreateSQL = sSQL
         End Try
     End Function
