@@ -19,6 +19,7 @@ Public Class frmTestProcessD
     Public sVersion As String
     Public sCat As String
     Public sPhase As String
+    Private m_bSaveFailed As Boolean
     
     Private Sub frmTestProcessD_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ShowLabels(Me)
@@ -40,18 +41,19 @@ Public Class frmTestProcessD
 
     Private Sub cmd1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd1.Click
         SaveData()
-        Me.Close()
+        If Not m_bSaveFailed Then Me.Close()
     End Sub
 
     ''' <summary>
     ''' Builds arrField from the controls and inserts one TestProcess row. An exception anywhere
-    ''' stops the save with no message.
+    ''' stops the save, shows its message and keeps the form open.
     ''' </summary>
     Sub SaveData()
         Dim lCounter As Integer
         Dim sTemp As String
         Dim sDate As String = String.Empty
         sTemp = String.Empty
+        m_bSaveFailed = False
 
         Try
             ' arrField is shared, so it is cleared first to drop entries left by an earlier build.
@@ -126,8 +128,8 @@ Public Class frmTestProcessD
                 ' separator differs.
                 If g_nDatabaseType = 0 Then
                     ' Date.Parse reads the text in the current culture. Text it cannot parse
-                    ' throws, the Catch below swallows it, no row is written and cmd1 still closes
-                    ' the form.
+                    ' throws, the Catch below shows the error, no row is written and the form
+                    ' stays open.
                     sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), "MM\/dd\/yyyy") & "#"
                 ElseIf g_nDatabaseType = 1 Then
                     sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), g_sDateFormat) & "')"
@@ -306,7 +308,9 @@ Public Class frmTestProcessD
             End If
             Exit Sub
 
-        Catch
+        Catch ex As Exception
+            m_bSaveFailed = True
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         Finally
             ' The shared arrays are cleared whether or not the insert succeeded, so no later
             ' caller sees this form's fields.
@@ -455,6 +459,7 @@ Public Class frmTestProcessD
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
