@@ -27,6 +27,7 @@ Public Class frmUserLogIn
                         "WHERE (([MLB002].[UserName]='" & Replace(sName, "'", "''") & "'))"
         End If
         dvUser = BLLDF.ExecuteDataTable(2, sWhere).DefaultView
+        If dvUser Is Nothing Then Exit Function
         If dvUser.Count <= 0 Then
             ' An empty Tag reads as 0. Unknown names are counted here, apart from wrong passwords,
             ' and the third one returns False without a message so cmd1_Click can close the
