@@ -338,8 +338,8 @@ Public Class frmtvGroup
 
             Select Case shKind
                 Case 0
-                    ' A system's own Nr is what its children store in the System column.
-                    shSystem = lNr
+                    ' A system's own System value is what its children store in the System column.
+                    shSystem = Val(dvTemp(0).Item("System"))
                     sGroup1 = ""
                     sGroup2 = ""
                     sGroup3 = ""
@@ -507,7 +507,7 @@ Public Class frmtvGroup
         ' In edit mode a duplicate is only possible when the code was changed.
         If Me.m_lNr > 0 Then
             If Me.m_sCode <> Trim(txt0.Text) Then
-                sName = txt0.Text
+                sName = Trim(txt0.Text)
                 sCode = ReturnFilterCode(sName)
                 If sCode <> "" Then
                     sMessage = ShowMessage(381)
@@ -519,7 +519,7 @@ Public Class frmtvGroup
             End If
             AddLeiferumfangDel(False)
         Else
-            sName = txt0.Text
+            sName = Trim(txt0.Text)
             sCode = ReturnFilterCode(sName)
             If sCode <> "" Then
                 sMessage = ShowMessage(381)
@@ -622,7 +622,7 @@ Public Class frmtvGroup
         dvTableI = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
 
         '   Form is in update mode
-        If dvTableI.Count >= 0 Then
+        If dvTableI.Count > 0 Then
 
             ' DropDown lets Text take a value that is not in the item list, so the parent can be
             ' shown even if it is not listed.
