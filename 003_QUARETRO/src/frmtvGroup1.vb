@@ -283,8 +283,6 @@ Public Class frmtvGroup1
         sSubGroup = String.Empty
         sGroup = String.Empty
 
-        On Error Resume Next
-
         If Me.opt0.Checked Then
             shNewKind = 1
         Else
@@ -718,7 +716,7 @@ Public Class frmtvGroup1
         If bAdd = True Then
             rsDataView = Nothing
             rsDataView = New DataView
-            sDsc = "SELECT * FROM MDetails WHERE (Meeting =" & m_MeetingNr & ") AND (Code = '" & Val(Me.txt0.Text) & "');"
+            sDsc = "SELECT * FROM MDetails WHERE (Meeting =" & m_MeetingNr & ") AND ((Code = '" & Replace(Me.txt0.Text, "'", "''") & "') OR (Code = '" & Val(Me.txt0.Text) & "'));"
             rsDataView = BLLDF.ExecuteDataTable(1, sDsc).DefaultView
 
             If rsDataView.Count > 0 Then
@@ -1107,8 +1105,8 @@ Public Class frmtvGroup1
                 rsDataView = BLLDF.ExecuteDataTable(1, sDsc).DefaultView
 
                 ' A match counts as a duplicate when its code differs from m_sCode. If it carries
-                ' the loaded code, it counts as a duplicate when its stored description differs
-                ' from txt1.
+                ' the loaded code and no record is loaded, it counts as a duplicate when its stored
+                ' description differs from txt1.
                 If rsDataView.Count > 0 Then
                     dName = rsDataView(0)("Description").ToString
                     If m_sCode <> Me.txt0.Text Then
@@ -1117,7 +1115,7 @@ Public Class frmtvGroup1
                         bFound2 = False
                     End If
                     If Not bFound2 Then
-                        If Not dName = Me.txt1.Text Then
+                        If Not dName = Me.txt1.Text And Val(m_lNr) <= 0 Then
                             bFound2 = True
                         Else
                             bFound2 = False
@@ -1154,7 +1152,7 @@ Public Class frmtvGroup1
                     ' record itself.
                     If m_sCode <> Trim(Me.txt0.Text) Then
                         'Check if the individual element may enter child elements
-                        sCode = Me.txt0.Text
+                        sCode = Trim(Me.txt0.Text)
                         sParent = ReturnFilterCode(sCode)
                         If sParent <> "" Then
                             sMsg = ShowMessage(381)
@@ -1215,7 +1213,7 @@ Public Class frmtvGroup1
                     End If
 
                 Else
-                    sCode = Me.txt0.Text
+                    sCode = Trim(Me.txt0.Text)
                     sParent = ReturnFilterCode(sCode)
                     If sParent <> "" Then
                         sMsg = ShowMessage(381)
@@ -1261,7 +1259,8 @@ Public Class frmtvGroup1
                 Close()
             End If
         Catch ex As Exception
-
+            Me.Cursor = System.Windows.Forms.Cursors.Default
+            MsgBox("Error while saving." & vbCrLf & ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.DefaultButton1 + MsgBoxStyle.ApplicationModal, Me.Text)
         End Try
     End Sub
 End Class
