@@ -706,6 +706,9 @@ Module modCreateTable
         ProjectLink.Fields(2).Name = "LinkDatabase" : ProjectLink.Fields(2).Type = 130 : ProjectLink.Fields(2).Len = 100
         ProjectLink.Fields(3).Name = "LinkPath" : ProjectLink.Fields(3).Type = 130 : ProjectLink.Fields(3).Len = 100
 
+        ProjectLink.Indexes(0).Name = "PrimaryKey" : ProjectLink.Indexes(0).Fields(0).Name = "Nr" : ProjectLink.Indexes(0).PrimaryKey = True
+        ProjectLink.SetDefault = False
+
     End Sub
 
 #End Region
@@ -714,7 +717,8 @@ Module modCreateTable
     ''' <summary>
     ''' nWhat selects the database and is passed straight through; nWhatTable picks the definition,
     ''' numbered as in GetTableNames. The result is False when nWhat is 0, when nWhatTable has no
-    ''' case, or when the BLLDF call raises, since the resumed error leaves nRet at its default.
+    ''' case, when one of the table's CREATE statements fails, or when the BLLDF call raises,
+    ''' since the resumed error leaves nRet at its default.
     ''' </summary>
     Public Function CreateTable(ByVal nWhat As Integer, ByVal nWhatTable As Integer) As Boolean
         On Error Resume Next
