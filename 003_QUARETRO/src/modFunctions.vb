@@ -535,8 +535,8 @@ Module modFunctions
         Try
             ' The global connection object is replaced before the login is tried. On failure it
             ' stays replaced, while g_sServer keeps its old value.
+            If g_oSQLServer IsNot Nothing Then g_oSQLServer.DisConnect()
             g_oSQLServer = New SQLDMO.SQLServer()
-            g_oSQLServer.DisConnect()
 
             ' The server name is upper-cased. An empty setting falls back to the default local
             ' instance.
