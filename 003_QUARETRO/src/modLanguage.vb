@@ -2469,9 +2469,9 @@ Module modLanguage
     End Function
     ''' <summary>
     ''' Stores sWhat1 as the label for company lCompanyNr, type sForm and code sWhat. It updates
-    ''' Text when a matching row exists and inserts a new row otherwise. Errors are suppressed and
-    ''' the result of the data layer call is not checked, so the caller gets no sign that the save
-    ''' failed.
+    ''' Text when a matching row exists and inserts a new row otherwise. Errors are suppressed, but
+    ''' when the data layer call fails or raises an error the user is told that the label was not
+    ''' saved.
     ''' </summary>
     Public Sub SaveLabel5(ByVal lCompanyNr As Long, ByVal sForm As String, ByVal sWhat As String, ByVal sWhat1 As String)
         'Save a label, add new ot modify exixting
@@ -2525,7 +2525,8 @@ Module modLanguage
             ReDim Preserve arrWhere(lInd)
             arrWhere(lInd).Name = "Code"
             arrWhere(lInd).Value = " = '" & Replace(sWhat, "'", "''") & "'"
-            If BLLDF.UpdateDataWithValidation(0, arrField, strTableName, arrWhere, sSQL) Then
+            If Not BLLDF.UpdateDataWithValidation(0, arrField, strTableName, arrWhere, sSQL) Then
+                MessageBox.Show(ShowMessage(2))
             End If
             Erase arrWhere
         Else
@@ -2555,7 +2556,8 @@ Module modLanguage
             arrField(lInd).Value = "'" & Replace(sWhat1, "'", "''") & "'"
 
             'Add To DB
-            If BLLDF.AddDataWithValidation(0, arrField, strTableName, sSQL) Then
+            If Not BLLDF.AddDataWithValidation(0, arrField, strTableName, sSQL) Then
+                MessageBox.Show(ShowMessage(2))
             End If
         End If
         ' Cleared after both paths so the next user of the shared array starts empty.
