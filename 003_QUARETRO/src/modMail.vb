@@ -18,7 +18,7 @@ Module modMail
 
             For Each to_Address As String In strTo
 
-                Dim message As New MailMessage(New MailAddress(strFrom.Trim), New MailAddress(to_Address))
+                Using message As New MailMessage(New MailAddress(strFrom.Trim), New MailAddress(to_Address))
                 message.BodyEncoding = System.Text.Encoding.Default
                 message.Subject = strSubject.Trim
                 message.Body = strMessage.Trim & vbCrLf
@@ -90,6 +90,7 @@ Module modMail
                     End If
 
                 End Try
+                End Using
             Next to_Address
             ' The failure list goes to the invitation form or the minutes form, depending on
             ' bInvitation. An empty string means every send succeeded.
@@ -111,7 +112,7 @@ Module modMail
     Public Function SendEmailMessage(ByVal strFrom As String, ByVal strTo As String, ByVal strSubject As String, ByVal strMessage As String, ByVal fileList() As String) As Boolean
         SendEmailMessage = False
         Try
-            Dim message As New MailMessage(New MailAddress(strFrom.Trim), New MailAddress(strTo))
+            Using message As New MailMessage(New MailAddress(strFrom.Trim), New MailAddress(strTo))
             message.BodyEncoding = System.Text.Encoding.Default
             message.Subject = strSubject.Trim
             message.Body = strMessage.Trim & vbCrLf
@@ -173,6 +174,7 @@ Module modMail
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                 SendEmailMessage = False
             End Try
+            End Using
         Catch ex As Exception
         End Try
         Return SendEmailMessage
