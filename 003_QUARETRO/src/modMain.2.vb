@@ -17,6 +17,8 @@ Partial Module modMain
         Dim sCompanyName As String
         Dim sCompanyCurrency As String
         Dim sNoAccessToCompany As String = ""
+        Dim lLastUserNr As Long
+        Dim sLastDBUser As String
 
         iLastCompanyNr = 0
 
@@ -25,6 +27,8 @@ Partial Module modMain
 On Error Resume Next
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         iLastCompanyNr = g_lSelectedCompanyNr
+        lLastUserNr = g_lUserNr
+        sLastDBUser = g_sDBUser
         If bWhat Then
             sTemp = (VB.Trim(profile.ReadProfileString("Default Company", "Nr", "")))
             If sTemp <> "" Then g_lSelectedCompanyNr = CLng(sTemp)
@@ -84,7 +88,7 @@ On Error Resume Next
         sTemp = sTemp & "WHERE (([MLB001].[Cpynum]=" & g_lSelectedCompanyNr & ")) "
 
         dView = BLLDF.ExecuteDataTable(0, sTemp).DefaultView
-        If dView.Count > 0 Then
+        If dView IsNot Nothing AndAlso dView.Count > 0 Then
 
             sCompanyName = dView.Item(0)("Cpyname").ToString
             sCatalog = dView.Item(0)("Cpymdb").ToString
@@ -140,6 +144,9 @@ On Error Resume Next
                 If sNoAccessToCompany <> "" Then
                     Call MsgBox(sNoAccessToCompany, MsgBoxStyle.Exclamation, g_sAppTitle)
                     iResult = False
+                    g_lSelectedCompanyNr = iLastCompanyNr
+                    g_lUserNr = lLastUserNr
+                    g_sDBUser = sLastDBUser
                     Exit Function
                 End If
 
@@ -157,6 +164,7 @@ On Error Resume Next
 
         End If
 
+        If Not iResult Then g_lSelectedCompanyNr = iLastCompanyNr
         SelectCompany = iResult
 
     End Function
