@@ -35,6 +35,7 @@ Partial Module modMain
         End If
 
         sSQL = "SELECT [PlanSchedule].[LinkRec] FROM [PlanSchedule] "
+        m_iData = Nothing
         m_iData = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
         bErr = m_iData Is Nothing
         sSQL = ""
@@ -96,7 +97,10 @@ Partial Module modMain
             If Not Right(sAppPath, 1) = "\" Then
                 sAppPath = sAppPath & "\"
             End If
-            sFilename = Trim(g_sCompanyNameT) & ".mdb"
+            sFilename = Trim(g_sCompanyNameT)
+            If Not sFilename.EndsWith(".mdb", StringComparison.OrdinalIgnoreCase) Then
+                sFilename = sFilename & ".mdb"
+            End If
             sCatalog = sAppPath & sFilename
             ' An existing file is reused as is; otherwise a new empty database is created.
             If System.IO.File.Exists(sCatalog) = True Then
