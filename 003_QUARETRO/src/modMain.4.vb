@@ -106,6 +106,7 @@ Partial Module modMain
         End If
 
         'New Password field
+        l_tblDataView = Nothing
         l_sSQL = "SELECT [Employees].[Pword] FROM [Employees] "
         l_tblDataView = BLLDF.ExecuteDataTable(1, l_sSQL).DefaultView
 
