@@ -66,7 +66,11 @@ Module modMain
         Err.Clear()
 
         If bAdd Then
-            strSQL = "ALTER TABLE [Open Item] ADD COLUMN EmailSent BIT;"
+            If g_nDatabaseType = 1 Then
+                strSQL = "ALTER TABLE dbo.[Open Item] ADD EmailSent BIT"
+            Else
+                strSQL = "ALTER TABLE [Open Item] ADD COLUMN EmailSent BIT;"
+            End If
             BLLDF.ExecuteSQL(1, strSQL)
             Err.Clear()
         End If
@@ -178,8 +182,14 @@ Module modMain
             Else
                 strSQL = "ALTER TABLE [Open Item] ADD [Dummy] INT;"
                 BLLDF.ExecuteSQL(1, strSQL)
+                Err.Clear()
                 strSQL = "UPDATE [Open Item] SET [Open Item].Dummy = [Open Item].[Status];"
                 BLLDF.ExecuteSQL(1, strSQL)
+                If Err.Number <> 0 Then
+                    strSQL = "ALTER TABLE [Open Item] DROP COLUMN [Dummy];"
+                    BLLDF.ExecuteSQL(1, strSQL)
+                    Return True
+                End If
                 strSQL = "ALTER TABLE [Open Item] DROP COLUMN [Status];"
                 BLLDF.ExecuteSQL(1, strSQL)
                 strSQL = "ALTER TABLE [Open Item] ADD [Status] INT;"
