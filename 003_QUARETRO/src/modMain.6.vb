@@ -111,13 +111,19 @@ Partial Module modMain
         Err.Clear()
 
         If bResult Then
-            sSQL = "ALTER TABLE Result ADD COLUMN EmailSent BIT;"
-            BLLDF.ExecuteSQL(1, sSQL)
-            Err.Clear()
+            If g_nDatabaseType = eWorkDatabase.DATABASE_TYPE_ACCESS Then
+                sSQL = "ALTER TABLE Result ADD COLUMN EmailSent BIT;"
+                BLLDF.ExecuteSQL(1, sSQL)
+                Err.Clear()
+            Else
+                sSQL = "ALTER TABLE dbo.[Result] ADD EmailSent BIT"
+                BLLDF.ExecuteSQL(1, sSQL)
+                Err.Clear()
+            End If
         End If
 
 
-        oDV = Nothing
+        oDV1 = Nothing
         sSQL = "SELECT [Result].[Expenditure] FROM [Result] "
         oDV1 = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
         bResult = oDV1 Is Nothing
@@ -169,9 +175,15 @@ Partial Module modMain
 
 
         If bResult Then
-            sSQL = "ALTER TABLE Result ADD COLUMN TestItem Bit;"
-            BLLDF.ExecuteSQL(1, sSQL)
-            Err.Clear()
+            If g_nDatabaseType = eWorkDatabase.DATABASE_TYPE_ACCESS Then
+                sSQL = "ALTER TABLE Result ADD COLUMN TestItem Bit;"
+                BLLDF.ExecuteSQL(1, sSQL)
+                Err.Clear()
+            Else
+                sSQL = "ALTER TABLE dbo.[Result] ADD TestItem BIT"
+                BLLDF.ExecuteSQL(1, sSQL)
+                Err.Clear()
+            End If
         End If
 
 
