@@ -35,8 +35,14 @@ Partial Module modMain
             ' block adding the next one.
             BLLDF.ExecuteSQL(1, szSQL)
             Err.Clear()
+            szSQL = "ALTER TABLE dbo.[TestProcess] ADD TStatusNOK BIT;"
+            BLLDF.ExecuteSQL(1, szSQL)
+            Err.Clear()
             'Check for TStatusOKV field
             szSQL = "ALTER TABLE TestProcess ADD COLUMN TStatusOKV Bit;"
+            BLLDF.ExecuteSQL(1, szSQL)
+            Err.Clear()
+            szSQL = "ALTER TABLE dbo.[TestProcess] ADD TStatusOKV BIT;"
             BLLDF.ExecuteSQL(1, szSQL)
             Err.Clear()
         End If
@@ -44,7 +50,7 @@ Partial Module modMain
         'Check if Category field was added
         oDV = Nothing
         'if errors then check for new fields added 08/18/2017
-        szSQL = "SELECT [TestProcess].[Category] FROM [Result] "
+        szSQL = "SELECT [TestProcess].[Category] FROM [TestProcess] "
         ' Like the other probes, this relies on oDV being reset to Nothing just before; otherwise
         ' an earlier result would hide a failure.
         oDV = BLLDF.ExecuteDataTable(1, szSQL).DefaultView
@@ -99,6 +105,9 @@ Partial Module modMain
         If bConverted Then
             'Check for OIOK field
             szSQL = "ALTER TABLE TestProcess ADD COLUMN OIOK Bit;"
+            BLLDF.ExecuteSQL(1, szSQL)
+            Err.Clear()
+            szSQL = "ALTER TABLE dbo.[TestProcess] ADD OIOK BIT;"
             BLLDF.ExecuteSQL(1, szSQL)
             Err.Clear()
         End If
