@@ -176,7 +176,7 @@ Partial Module modMain
                 BLLDF.ExecuteSQL(1, sSQL)
                 Err.Clear()
                 'Above Is for the ProjectGanttchart
-                sSQL = "ALTER TABLE dbo.[TestProcess] ADD GanttStatus VARCHAR(30);"
+                sSQL = "ALTER TABLE dbo.[Task] ADD GanttStatus VARCHAR(30);"
 
                 BLLDF.ExecuteSQL(1, sSQL)
                 Err.Clear()
@@ -201,7 +201,7 @@ Partial Module modMain
 
         On Error Resume Next
 
-        sSQL = "SELECT [ProjectLink].[User] FROM [ProjectLink] "
+        sSQL = "SELECT [ProjectLink].[PrjUserNr] FROM [ProjectLink] "
         ' If the column is missing, dvCheck stays Nothing and the columns below are added.
         dvCheck = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
         bool = dvCheck Is Nothing
@@ -223,6 +223,16 @@ Partial Module modMain
                 BLLDF.ExecuteSQL(1, sSQL)
             ElseIf g_nDatabaseType = 1 Then
                 sSQL = "ALTER TABLE dbo.ProjectLink ADD PrjUserNr INT;"
+                BLLDF.ExecuteSQL(1, sSQL)
+                Err.Clear()
+
+                sSQL = "ALTER TABLE dbo.ProjectLink ADD PrjUserFName Varchar(30);"
+                BLLDF.ExecuteSQL(1, sSQL)
+                Err.Clear()
+                sSQL = "ALTER TABLE dbo.ProjectLink ADD PrjUserLName Varchar(30);"
+                BLLDF.ExecuteSQL(1, sSQL)
+                Err.Clear()
+                sSQL = "ALTER TABLE dbo.ProjectLink ADD PrjUserINI Varchar(6);"
                 BLLDF.ExecuteSQL(1, sSQL)
                 Err.Clear()
             End If
