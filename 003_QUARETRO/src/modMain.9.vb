@@ -61,6 +61,8 @@ Partial Module modMain
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, g_sAppTitle)
+            OpenDatabaseLink = False
         End Try
 
 
