@@ -48,6 +48,11 @@ Partial Module modMain
 
         g_sAppRootName = Reflection.Assembly.GetExecutingAssembly.GetName.Name
         g_sLNGPath = Trim$(profile.ReadProfileString("Path Settings", "LNGFiles", ""))
+        If g_sLNGPath = "" Then
+            g_sLNGPath = g_sAppPath
+        ElseIf Right$(g_sLNGPath, 1) <> "\" Then
+            g_sLNGPath = g_sLNGPath & "\"
+        End If
         g_nLangNr = Val(profile.ReadProfileString("Language", "UserLang", ""))
         If g_nLangNr <= 0 Then g_nLangNr = 1
         g_sFrmLngFile = g_sAppPath & g_sAppRootName & ".1FL"
@@ -274,6 +279,7 @@ Partial Module modMain
                     sMessageText = ShowMessage(29)
                     Beep()
                     MsgBox(sMessageText, MsgBoxStyle.OkOnly, g_sAppTitle)
+                    Exit Do
                 End If
             End If
         Loop Until bShowCompany
