@@ -1386,7 +1386,7 @@ Module modMiscFunction01
 
             ReDim Preserve arrField(nOption)
             arrField(nOption).Name = "DocumentPath"
-            arrField(nOption).Value = "'" & sPath & "'"
+            arrField(nOption).Value = "'" & F.CheckForQuote(sPath) & "'"
             arrField(nOption).Validate = False
             arrField(nOption).bNum = False
 
@@ -1525,9 +1525,10 @@ Module modMiscFunction01
             For nCnt = Len(sTemp) To 1 Step -1
                 Select Case Mid(sTemp, nCnt, 1)
                     Case "0" To "9"
-                        sResult = sResult & Mid(sTemp, nCnt, 1)
+                        sResult = Mid(sTemp, nCnt, 1) & sResult
                     Case Else
                         Mid(sTemp, nCnt, 1) = ","
+                        sResult = "," & sResult
                 End Select
             Next
         Catch ex As Exception
