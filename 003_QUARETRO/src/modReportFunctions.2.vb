@@ -88,6 +88,8 @@ Partial Module modReportFunctions
 
         Catch exc As Exception
             MsgBox(ShowMessage(45), vbOKOnly + vbInformation, g_sAppTitle)
+            myReport.Close()
+            myReport.Dispose()
             Exit Sub
         End Try
 
@@ -126,6 +128,8 @@ Partial Module modReportFunctions
             Next
         Catch exc As Exception
             MsgBox(ShowMessage(45), vbOKOnly + vbInformation, g_sAppTitle)
+            myReport.Close()
+            myReport.Dispose()
             Exit Sub
         End Try
 
@@ -207,9 +211,13 @@ Partial Module modReportFunctions
             End If
         Catch exc As Exception
             MsgBox(ShowMessage(45), vbOKOnly + vbInformation, g_sAppTitle)
+            myReport.Close()
+            myReport.Dispose()
             Exit Sub
         End Try
 
+        myReport.Close()
+        myReport.Dispose()
         myReport = Nothing
 
     End Sub
@@ -241,7 +249,8 @@ Partial Module modReportFunctions
         Try
             sSQL = "SELECT * FROM CTF " _
                  & "WHERE ((Code = '" & sCLine1 & "') OR (Code = '" & sCLine2 & "') " _
-                 & "OR (Code = '" & sCLine3 & "') OR (Code = '" & sCLine4 & "')) "
+                 & "OR (Code = '" & sCLine3 & "') OR (Code = '" & sCLine4 & "')) " _
+                 & "ORDER BY Code"
             myDataView = BLLDF.ExecuteDataTable(1, sSQL).DefaultView()
             ' Rows are read by position 0 to 3, so any non-empty result must hold four rows. With
             ' fewer rows, the exception shows message 45 and the report is not shown.
@@ -294,6 +303,8 @@ Partial Module modReportFunctions
 
         Catch exc As Exception
             MsgBox(ShowMessage(45), vbOKOnly + vbInformation, g_sAppTitle)
+            myReport.Close()
+            myReport.Dispose()
             Exit Sub
         End Try
 
@@ -328,6 +339,8 @@ Partial Module modReportFunctions
             Next
         Catch exc As Exception
             MsgBox(ShowMessage(45), vbOKOnly + vbInformation, g_sAppTitle)
+            myReport.Close()
+            myReport.Dispose()
             Exit Sub
         End Try
         'End of translated label code
@@ -369,9 +382,13 @@ Partial Module modReportFunctions
             End If
         Catch exc As Exception
             MsgBox(ShowMessage(45), vbOKOnly + vbInformation, g_sAppTitle)
+            myReport.Close()
+            myReport.Dispose()
             Exit Sub
         End Try
 
+        myReport.Close()
+        myReport.Dispose()
         myReport = Nothing
 
     End Sub
