@@ -29,7 +29,7 @@ Partial Module modReportFunctions
 				"(Code = '" & sLine1 & "') OR (" & _
 				"Code = '" & sLine2 & "') OR (" & _
 				"Code = '" & sLine3 & "') OR (" & _
-				"Code = '" & sLine4 & "')) "
+				"Code = '" & sLine4 & "')) ORDER BY Code"
 			myDiff = BLLDF.ExecuteDataTable(1, xSQL).DefaultView
 			' When rows exist they are taken by position, so exactly four are expected. Fewer rows
 			' throw here, and the catch below shows the message and ends without a report.
@@ -76,6 +76,8 @@ Partial Module modReportFunctions
 			Next
 		Catch ex As Exception
 			MsgBox(modLanguage.ShowMessage(45), MsgBoxStyle.Information, modServiceDeclares.g_sAppTitle)
+			XPRep.Close()
+			XPRep.Dispose()
 			Exit Sub
 		End Try
 
@@ -109,6 +111,8 @@ Partial Module modReportFunctions
 			Next
 		Catch ex As Exception
 			MsgBox(modLanguage.ShowMessage(45), MsgBoxStyle.Information, modServiceDeclares.g_sAppTitle)
+			XPRep.Close()
+			XPRep.Dispose()
 			Exit Sub
 		End Try
 
@@ -127,7 +131,7 @@ Partial Module modReportFunctions
 		Try
 			xSQL = "SELECT * FROM [Open Item]"
 			myTable = BLLDF.ExecuteDataTable(1, xSQL)
-			myTable.TableName = "[Open Item]"
+			myTable.TableName = "Open Item"
 			myData.Merge(myTable, True, MissingSchemaAction.Add)
 		Catch ex As Exception
 		Finally
@@ -176,14 +180,19 @@ Partial Module modReportFunctions
 			End If
 		Catch ex As Exception
 			MsgBox(modLanguage.ShowMessage(45), MsgBoxStyle.Information, modServiceDeclares.g_sAppTitle)
+			XPRep.Close()
+			XPRep.Dispose()
 			Exit Sub
 		End Try
 
+		XPRep.Close()
+		XPRep.Dispose()
 		XPRep = Nothing
 	End Sub
 
 	''' <summary>
 	''' Same flow as ShowResultD for the meeting report. nNr selects the meeting's detail rows.
+	''' If those rows cannot be read, message 45 is shown and nothing is printed.
 	''' </summary>
 	Public Sub ShowMeeting(ByVal bPreview As Boolean, ByVal sSQL1 As String, ByVal nNr As Integer)
 		Dim XPRep As CrystalDecisions.CrystalReports.Engine.ReportDocument
@@ -321,6 +330,8 @@ Partial Module modReportFunctions
 			myTable.TableName = "MDetails"
 			myData.Merge(myTable, True, MissingSchemaAction.Add)
 		Catch ex As Exception
+			MsgBox(modLanguage.ShowMessage(45), MsgBoxStyle.Information, modServiceDeclares.g_sAppTitle)
+			Exit Sub
 		Finally
 			myTable = Nothing
 		End Try
