@@ -36,7 +36,7 @@ Partial Module modReportFunctions
         Try
             Dim sSQL As String
             sSQL = "SELECT * FROM CTF WHERE ((Code = '" & sCLine1 & "') OR (Code = '" & sCLine2 & "') OR " & _
-                    "(Code = '" & sCLine3 & "') OR (Code = '" & sCLine4 & "')) "
+                    "(Code = '" & sCLine3 & "') OR (Code = '" & sCLine4 & "')) ORDER BY Code"
             dtv = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
             ' Rows are read by position and four are expected. A result of one to three rows
             ' throws here and ends in the Catch below, which shows message 45 and abandons the
@@ -100,6 +100,8 @@ Partial Module modReportFunctions
             ' Any failure while filling the footer or priority labels stops the sub before data is
             ' loaded or anything is shown.
             MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            crxAdm06.Close()
+            crxAdm06.Dispose()
             Exit Sub
         End Try
 
@@ -141,14 +143,16 @@ Partial Module modReportFunctions
             Next
         Catch ex As Exception
             MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            crxAdm06.Close()
+            crxAdm06.Dispose()
             Exit Sub
         End Try
 
         Try
             Dim sSQl As String
             sSQl = sSQL1
-            ' sSQL1 is run exactly as the caller passed it. A failure is swallowed, so the report
-            ' still opens without any Task rows.
+            ' sSQL1 is run exactly as the caller passed it. A failure shows message 45 and
+            ' abandons the report.
             dtb = BLLDF.ExecuteDataTable(1, sSQl)
             ' The table is given the name the report binds to when it is set as the data source.
             dtb.TableName = "Task"
@@ -156,7 +160,10 @@ Partial Module modReportFunctions
             ' its rows.
             ds.Merge(dtb, True, MissingSchemaAction.Add)
         Catch ex As Exception
-
+            MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            crxAdm06.Close()
+            crxAdm06.Dispose()
+            Exit Sub
         Finally
             dtb = Nothing
         End Try
@@ -191,8 +198,12 @@ Partial Module modReportFunctions
             End If
         Catch ex As Exception
             MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            crxAdm06.Close()
+            crxAdm06.Dispose()
             Exit Sub
         End Try
+        crxAdm06.Close()
+        crxAdm06.Dispose()
         crxAdm06 = Nothing
     End Sub
 
@@ -318,7 +329,10 @@ Partial Module modReportFunctions
             dtb.TableName = "Task"
             ds.Merge(dtb, True, MissingSchemaAction.Add)
         Catch ex As Exception
-
+            MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            crxAdm07.Close()
+            crxAdm07.Dispose()
+            Exit Sub
         Finally
             dtb = Nothing
         End Try
