@@ -38,13 +38,13 @@ Partial Module modReportFunctions
                 "(Code = '" & sLine4 & "')) "
             'CTF for The Cost Line Item
             dvBreaks = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
-            ' Rows are read by position, so four CTF rows are expected. Any exception in this
+            ' Rows are matched by Code, and a code with no row gives an empty line. Any exception in this
             ' block shows message 45 and leaves the function returning False.
             If dvBreaks.Count > 0 Then
-                sLine1 = dvBreaks.Item(0)("Text").ToString
-                sLine2 = dvBreaks.Item(1)("Text").ToString
-                sLine3 = dvBreaks.Item(2)("Text").ToString
-                sLine4 = dvBreaks.Item(3)("Text").ToString
+                sLine1 = GetMeetingDLineText(dvBreaks, sLine1)
+                sLine2 = GetMeetingDLineText(dvBreaks, sLine2)
+                sLine3 = GetMeetingDLineText(dvBreaks, sLine3)
+                sLine4 = GetMeetingDLineText(dvBreaks, sLine4)
             Else
                 sLine1 = String.Empty
                 sLine2 = String.Empty
@@ -123,6 +123,8 @@ Partial Module modReportFunctions
 
         Catch
             MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            rptDoc.Close()
+            rptDoc.Dispose()
             Exit Function
         End Try
 
@@ -172,6 +174,8 @@ Partial Module modReportFunctions
             Next
         Catch
             MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            rptDoc.Close()
+            rptDoc.Dispose()
             Exit Function
         End Try
 
@@ -184,6 +188,10 @@ Partial Module modReportFunctions
             objDT.TableName = "Meeting"
             ds.Merge(objDT, True, System.Data.MissingSchemaAction.Add)
         Catch
+            MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            rptDoc.Close()
+            rptDoc.Dispose()
+            Exit Function
         Finally
             objDT = Nothing
         End Try
@@ -209,6 +217,10 @@ Partial Module modReportFunctions
             objDT.TableName = "MDetails"
             ds.Merge(objDT, True, System.Data.MissingSchemaAction.Add)
         Catch
+            MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            rptDoc.Close()
+            rptDoc.Dispose()
+            Exit Function
         Finally
             objDT = Nothing
         End Try
@@ -340,6 +352,8 @@ Partial Module modReportFunctions
                     End If
                 Catch lErr As Exception
                     MsgBox("Please wait a few seconds till your first mail be sent.", MsgBoxStyle.Information, "Meeting")
+                    rptDoc.Close()
+                    rptDoc.Dispose()
                     rptDoc = Nothing
                     Return False
                 End Try
@@ -353,11 +367,22 @@ Partial Module modReportFunctions
             End If
         Catch
             MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
+            rptDoc.Close()
+            rptDoc.Dispose()
             Exit Function
         End Try
 
+        rptDoc.Close()
+        rptDoc.Dispose()
         rptDoc = Nothing
         Return True
+    End Function
+
+    Private Function GetMeetingDLineText(ByVal dv As DataView, ByVal sCode As String) As String
+        For Each drv As DataRowView In dv
+            If String.Equals(drv("Code").ToString, sCode, StringComparison.OrdinalIgnoreCase) Then Return drv("Text").ToString
+        Next
+        Return String.Empty
     End Function
 #End Region
 End Module
