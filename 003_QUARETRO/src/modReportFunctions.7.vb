@@ -28,6 +28,7 @@ Partial Module modReportFunctions
         Dim sText As String
 
         myReportDocument = New Con26l
+        Try
 
         'get labels at report top
         Try
@@ -152,6 +153,11 @@ Partial Module modReportFunctions
             Exit Sub
         End Try
 
+        Finally
+            myReportDocument.Close()
+            myReportDocument.Dispose()
+        End Try
+
         ' Reached only when every step succeeded. Each Exit Sub above leaves before this point.
         myReportDocument = Nothing
 
@@ -178,6 +184,7 @@ Partial Module modReportFunctions
         Dim sText As String
 
         myReportDocument = New Con27l
+        Try
 
         'get labels at report top
         Try
@@ -284,6 +291,11 @@ Partial Module modReportFunctions
             Exit Sub
         End Try
 
+        Finally
+            myReportDocument.Close()
+            myReportDocument.Dispose()
+        End Try
+
         myReportDocument = Nothing
 
     End Sub
@@ -309,6 +321,7 @@ Partial Module modReportFunctions
         Dim sText As String
 
         myReportDocument = New Con28l
+        Try
 
         'get labels at report top
         Try
@@ -413,6 +426,11 @@ Partial Module modReportFunctions
         Catch ex As Exception
             MsgBox(ShowMessage(45), MsgBoxStyle.Information, g_sAppTitle)
             Exit Sub
+        End Try
+
+        Finally
+            myReportDocument.Close()
+            myReportDocument.Dispose()
         End Try
 
         myReportDocument = Nothing
