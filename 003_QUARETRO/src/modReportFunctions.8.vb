@@ -29,13 +29,14 @@ Partial Module modReportFunctions
         Dim oDataView As DataView
         Dim RptDoc As ReportDocument
         RptDoc = New Con29l
+        Try
         Dim oField As FormulaFieldDefinition
 
         Dim sCTFLine1 As String = "CLine1"
         Dim sCTFLine2 As String = "CLine2"
         Dim sCTFLine3 As String = "CLine3"
-        ' These codes only build the query below. They are then overwritten with the fetched text
-        ' or with empty strings.
+        ' These codes build the query below and pick out its rows. They are then overwritten with
+        ' the fetched text or with empty strings.
         Dim sCTFLine4 As String = "Cline4"
 
         Dim sSQL As String
@@ -50,14 +51,22 @@ Partial Module modReportFunctions
 
             oDataView = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
 
-            ' Rows are taken by position, not matched on Code, and four are expected. With one to
-            ' three rows the indexing throws, and the Catch shows message 45 and leaves without
-            ' printing. With no rows all four lines stay empty.
+            ' Rows are matched on Code, in any order. A code with no row leaves its line empty.
+            ' With no rows all four lines stay empty.
             If oDataView.Count > 0 Then
-                sCTFLine1 = oDataView.Item(0).Item("Text").ToString
-                sCTFLine2 = oDataView.Item(1).Item("Text").ToString
-                sCTFLine3 = oDataView.Item(2).Item("Text").ToString
-                sCTFLine4 = oDataView.Item(3).Item("Text").ToString
+                Dim sCodes() As String = {sCTFLine1, sCTFLine2, sCTFLine3, sCTFLine4}
+                Dim sLines() As String = {String.Empty, String.Empty, String.Empty, String.Empty}
+                Dim oRow As DataRowView
+                Dim i As Integer
+                For Each oRow In oDataView
+                    For i = 0 To 3
+                        If String.Compare(Trim(oRow.Item("Code").ToString), sCodes(i), True) = 0 Then sLines(i) = oRow.Item("Text").ToString
+                    Next
+                Next
+                sCTFLine1 = sLines(0)
+                sCTFLine2 = sLines(1)
+                sCTFLine3 = sLines(2)
+                sCTFLine4 = sLines(3)
             Else
                 sCTFLine1 = String.Empty
                 sCTFLine2 = String.Empty
@@ -168,7 +177,11 @@ Partial Module modReportFunctions
             Exit Sub
         End Try
 
-        RptDoc = Nothing
+        Finally
+            RptDoc.Close()
+            RptDoc.Dispose()
+            RptDoc = Nothing
+        End Try
 
     End Sub
 
@@ -184,6 +197,7 @@ Partial Module modReportFunctions
         Dim oDataView As DataView
         Dim RptDoc As ReportDocument
         RptDoc = New Con30l
+        Try
         Dim oField As FormulaFieldDefinition
 
         Dim sCTFLine1 As String = "CLine1"
@@ -203,13 +217,22 @@ Partial Module modReportFunctions
 
             oDataView = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
 
-            ' As in ShowVersionList, four rows are expected and taken by position. Fewer than four
-            ' throws into the Catch below.
+            ' As in ShowVersionList, rows are matched on Code. A code with no row leaves its line
+            ' empty.
             If oDataView.Count > 0 Then
-                sCTFLine1 = oDataView.Item(0).Item("Text").ToString
-                sCTFLine2 = oDataView.Item(1).Item("Text").ToString
-                sCTFLine3 = oDataView.Item(2).Item("Text").ToString
-                sCTFLine4 = oDataView.Item(3).Item("Text").ToString
+                Dim sCodes() As String = {sCTFLine1, sCTFLine2, sCTFLine3, sCTFLine4}
+                Dim sLines() As String = {String.Empty, String.Empty, String.Empty, String.Empty}
+                Dim oRow As DataRowView
+                Dim i As Integer
+                For Each oRow In oDataView
+                    For i = 0 To 3
+                        If String.Compare(Trim(oRow.Item("Code").ToString), sCodes(i), True) = 0 Then sLines(i) = oRow.Item("Text").ToString
+                    Next
+                Next
+                sCTFLine1 = sLines(0)
+                sCTFLine2 = sLines(1)
+                sCTFLine3 = sLines(2)
+                sCTFLine4 = sLines(3)
             Else
                 sCTFLine1 = String.Empty
                 sCTFLine2 = String.Empty
@@ -315,7 +338,11 @@ Partial Module modReportFunctions
             Exit Sub
         End Try
 
-        RptDoc = Nothing
+        Finally
+            RptDoc.Close()
+            RptDoc.Dispose()
+            RptDoc = Nothing
+        End Try
 
     End Sub
 End Module
