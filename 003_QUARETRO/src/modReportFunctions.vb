@@ -37,7 +37,7 @@ Partial Module modReportFunctions
                     Dim sTemp As String = dvTemp(0).Item(CompanyVars(I, 1)).ToString
                     ' Wrapping the value in double quotes makes the formula a string literal in
                     ' Crystal syntax.
-                    fmla.Text = ChrW(34) & sTemp & ChrW(34)
+                    fmla.Text = ChrW(34) & Replace(sTemp, ChrW(34), ChrW(34) & ChrW(34)) & ChrW(34)
                     Exit For
                 End If
             Next
@@ -113,6 +113,8 @@ Partial Module modReportFunctions
 
         Catch ex As Exception
             MsgBox(ShowMessage(45), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, g_sAppTitle)
+            rpt.Close()
+            rpt.Dispose()
             Exit Sub
         End Try
 
@@ -148,6 +150,8 @@ Partial Module modReportFunctions
             Next
         Catch ex As Exception
             MsgBox(ShowMessage(45), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, g_sAppTitle)
+            rpt.Close()
+            rpt.Dispose()
             Exit Sub
         End Try
 
@@ -174,8 +178,12 @@ Partial Module modReportFunctions
             End If
         Catch ex As Exception
             MsgBox(ShowMessage(45), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, g_sAppTitle)
+            rpt.Close()
+            rpt.Dispose()
             Exit Sub
         End Try
+        rpt.Close()
+        rpt.Dispose()
         rpt = Nothing
     End Sub
 
@@ -257,6 +265,8 @@ Partial Module modReportFunctions
 
         Catch ex As Exception
             MsgBox(ShowMessage(45), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, g_sAppTitle)
+            rpt.Close()
+            rpt.Dispose()
             Exit Sub
         End Try
 
@@ -298,6 +308,8 @@ Partial Module modReportFunctions
             Next
         Catch ex As Exception
             MsgBox(ShowMessage(45), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, g_sAppTitle)
+            rpt.Close()
+            rpt.Dispose()
             Exit Sub
         End Try
 
@@ -386,8 +398,12 @@ Partial Module modReportFunctions
             End If
         Catch ex As Exception
             MsgBox(ShowMessage(45), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, g_sAppTitle)
+            rpt.Close()
+            rpt.Dispose()
             Exit Sub
         End Try
+        rpt.Close()
+        rpt.Dispose()
         rpt = Nothing
     End Sub
 #End Region
