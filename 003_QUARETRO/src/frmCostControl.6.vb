@@ -362,12 +362,12 @@ Partial Public Class frmCostControl
 
                         BLLDF.DeleteData(1, m_sTable, arrWhere)
                         ' The database row is deleted before the grid row is removed.
-                        grd.Rows.Remove(grd.CurrentRow)
+                        grd.Rows.RemoveAt(nRow)
 
                         ' Count - 1 leaves out the grid's last row; once only that row remains,
                         ' the detail fields are cleared.
                         If grd.Rows.Count - 1 > 0 Then
-                            grd.Rows(nRow - 1).Selected = True
+                            grd.Rows(Math.Max(nRow - 1, 0)).Selected = True
                             grd.SelectedCells(4).Selected = True
                         Else
                             ClearDetails()
