@@ -1678,8 +1678,8 @@ Public Class frmGantt
 #Region "Delete Table and Field from DeletedData"
 
     ''' <summary>
-    ''' Deletes the Task row with Nr nRow, and its Documents rows with TypeNr nRow and Type 4, each
-    ''' only when IsItOkayToEnter allows. Returns True whenever the user confirms, even if neither
+    ''' Deletes the Task row with Nr nRow, and then its Documents rows with TypeNr nRow and Type 4,
+    ''' each only when IsItOkayToEnter allows. Returns True whenever the user confirms, even if neither
     ''' delete ran. nRow 0 clears bChanged and returns False. ExitOpenForms also runs in Finally on
     ''' every path.
     ''' </summary>
@@ -1702,8 +1702,6 @@ Public Class frmGantt
                         nRowIndex = nRowIndex - 1
                         bFlag = ExitOpenForms(m_sTable, sRef)
 
-                    End If
-
                     If IsItOkayToEnter("Documents", sRef) = True Then
                         arrWhere = Nothing
                         nField = 0
@@ -1715,7 +1713,8 @@ Public Class frmGantt
                         arrWhere(nField).Name = "Type"
                         arrWhere(nField).Value = " =4"
                         BLLDF.DeleteData(1, "Documents", arrWhere)
-                        bFlag = ExitOpenForms(m_sTable, sRef)
+                        bFlag = ExitOpenForms("Documents", sRef)
+                    End If
                     End If
 
 
