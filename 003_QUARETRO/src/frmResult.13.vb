@@ -85,11 +85,11 @@ Partial Public Class frmResult
         If Not IsNothing(g_sDateFromTool) And g_sDateFromTool <> "" Then
             Select Case nTemp
                 Case 7
-                    msk0.Text = Format(CDate(g_sDateFromTool), "")
+                    msk0.Text = Format(CDate(g_sDateFromTool), g_sDateFormat)
                 Case 9
-                    msk1.Text = Format(CDate(g_sDateFromTool), "")
+                    msk1.Text = Format(CDate(g_sDateFromTool), g_sDateFormat)
                 Case 11
-                    msk2.Text = Format(CDate(g_sDateFromTool), "")
+                    msk2.Text = Format(CDate(g_sDateFromTool), g_sDateFormat)
             End Select
         End If
     End Sub
