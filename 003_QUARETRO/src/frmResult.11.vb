@@ -188,7 +188,7 @@ Partial Public Class frmResult
         ' arrow, Tab and F4 handling below.
         If e.KeyCode = Keys.Down Then
             If grd.RowCount > 0 Then
-                If m_nRow <> grd.RowCount Then m_nRow += 1
+                If m_nRow < grd.RowCount - 1 Then m_nRow += 1
             End If
         End If
         If e.KeyCode = Keys.Up Then
@@ -340,12 +340,13 @@ Partial Public Class frmResult
                     nVal = sFileTemp.Length
                     m_dvTemp = Nothing
                     ' The target folder comes from the CTF row with Code 'CRDoc'. If there is no
-                    ' such row, the Documents folder under the application path is used. The
-                    ' lookup runs again for each dropped file.
+                    ' such row or its Text is blank, the Documents folder under the application
+                    ' path is used. The lookup runs again for each dropped file.
                     sSql = "Select * FROM CTF WHERE Code = 'CRDoc'"
                     dv = (BLLDF.ExecuteDataTable(1, sSql)).DefaultView
                     If dv.Count <> 0 Then
                         sPath = dv(0)("Text").ToString
+                        If sPath.Length = 0 Then sPath = g_sAppPath & "Documents\"
                     Else
                         sPath = g_sAppPath & "Documents\"
                     End If
