@@ -62,6 +62,7 @@ Partial Public Class frmTestProcess
             aWhere(0).Value = " = " & Val(sNr)
             BLLDF.UpdateData(1, aField, m_sTable, aWhere)
         Catch ex As Exception
+            MsgBox(ex.Message, vbExclamation, Text)
         End Try
         Return nOINr
     End Function
