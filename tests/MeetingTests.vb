@@ -69,6 +69,8 @@ Public Class MeetingTests
         AddMeeting("Budget review", 2, 2, "1")
         AddMeeting("Elsewhere", 1, 1, "2")
         AddMeeting("No leader", 1, 0, "1")
+        ' A leader without an employee row hides only its own meeting, listed first here.
+        AddMeeting("Orphan", 1, 99, "1")
         Dim m As frmMeeting = OpenMeetings()
         Assert.Equal("Budget review,Kickoff", Titles(m))
 
@@ -141,6 +143,62 @@ Public Class MeetingTests
         m.grd.CurrentCell = m.grd("Agenda/Title", 0)
         Run(m, "grd_SelectionChanged", m.grd, EventArgs.Empty)
         Assert.Equal("Retro  ", Rows("SELECT [Title] FROM [Meeting] WHERE [Nr] = " & nNr).Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub ADatePickedInTheListIsStoredWhenTheListIsLeft()
+        NewMeetingProject()
+        Dim nNr As Integer = AddMeeting("Kickoff", 1, 1, "1")
+        Dim m As frmMeeting = OpenMeetings()
+        m.grd.CurrentCell = m.grd("Agenda/Title", 0)
+        ' A double-click on the row's "..." cell opens the calendar, where 20 April is picked.
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each d As frmDate In Application.OpenForms.OfType(Of frmDate).ToList
+                                       d.cal0.SetDate(New Date(2026, 4, 20))
+                                       Run(d, "cmd0_Click", d.cmd0, EventArgs.Empty)
+                                   Next
+                               End Sub
+            t.Start()
+            Run(m, "grd_CellDoubleClick", m.grd, New DataGridViewCellEventArgs(m.grd.Columns("gB").Index, 0))
+        End Using
+        Run(m, "grd_Leave", m.grd, EventArgs.Empty)
+        Assert.Equal(New Date(2026, 4, 20), CDate(Rows("SELECT [MeetingDate] FROM [Meeting] WHERE [Nr] = " & nNr).Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub AMeetingHeldByAnotherUserKeepsItsAgendaWhenDeleted()
+        NewMeetingProject()
+        Dim nNr As Integer = AddMeeting("Kickoff", 1, 1, "1")
+        AddItem(nNr, "1", 0, "", "")
+        Dim m As frmMeeting = OpenMeetings()
+        ' The lock table of a shared database, where another user holds the meeting; the refusal's
+        ' message box is closed as well.
+        BLLDF.ExecuteSQL(1, "CREATE TABLE [Open Forms] ([ID Nr] TEXT(50), [Record Nr] TEXT(50))")
+        BLLDF.ExecuteSQL(1, "INSERT INTO [Open Forms] ([ID Nr], [Record Nr]) VALUES ('Meeting', ?)", CStr(nNr))
+        AnswerYes(Sub() m.DeleteData(0))
+        Assert.Equal(1, Rows("SELECT * FROM [Meeting] WHERE [Nr] = " & nNr).Rows.Count)
+        Assert.Equal(1, Rows("SELECT * FROM [MDetails] WHERE [Meeting] = " & nNr).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub AnAgendaItemsEditedDescriptionIsStored()
+        NewMeetingProject()
+        Dim nNr As Integer = AddMeeting("Kickoff", 1, 1, "1")
+        AddItem(nNr, "1", 0, "", "")
+        AddItem(nNr, "A1", 1, "", "")
+        ' The group opened as frmMeetingS's Edit opens it; a refusal's message box is closed.
+        Dim g As frmtvGroup1 = Forms.frmtvGroup1
+        g.m_sTable = "MDetails"
+        g.m_MeetingNr = nNr
+        g.m_sCode = "A1"
+        g.m_lNr = CInt(Rows("SELECT [Nr] FROM [MDetails] WHERE [Code] = 'A1'").Rows(0)(0))
+        g.ShowRecord()
+        Run(g, "frmtvDialog_Load", g, EventArgs.Empty)
+        g.txt1.Text = "Scope"
+        AnswerYes(Sub() Run(g, "cmd0_Click", g.cmd0, EventArgs.Empty))
+        g.Dispose()
+        Assert.Equal("Scope", Rows("SELECT [Description] FROM [MDetails] WHERE [Code] = 'A1'").Rows(0)(0))
     End Sub
 
     <Fact>

@@ -182,7 +182,47 @@ Public Class OpenItemTests
         doc.Show()
         Run(f, "cmd4_Click", f.cmd4, EventArgs.Empty)
         Assert.Equal({2, n1}, {CInt(doc.nType), CInt(doc.nTypeNr)})
+        ' The same name dropped there from a folder with an apostrophe replaces it (OK), with that folder.
+        Dim sDir As String = IO.Path.Combine(TestFolder, "Anna's")
+        IO.Directory.CreateDirectory(sDir)
+        IO.File.WriteAllText(IO.Path.Combine(sDir, "plan.txt"), "plan 2")
+        d = New DataObject(DataFormats.FileDrop, New String() {IO.Path.Combine(sDir, "plan.txt")})
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(m) m.Modal).ToList.ForEach(Sub(m) m.DialogResult = DialogResult.OK)
+            t.Start()
+            Run(doc, "grd_DragDrop", doc.grd, New DragEventArgs(d, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        End Using
+        Assert.Equal(sDir & "/", BLLDF.ExecuteDataTable(1, "SELECT DocumentPath FROM Documents WHERE Type = 2 AND TypeNr = ?", n1).Rows(0)(0))
         doc.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub AnItemHeldByAnotherUserKeepsItsDocumentsWhenDeleted()
+        Dim nA As Integer = Login()
+        Dim n1 As Integer = AddOI("Wiring", nA)
+        BLLDF.ExecuteSQL(1, "INSERT INTO Documents (Type, TypeNr, Document, DocumentPath) VALUES (2, ?, 'spec.txt', 'C:\docs\')", n1)
+        Dim f As frmOpenItem = OpenItems()
+        ' The lock table of a shared database, where another user holds the item; the refusal's
+        ' message box is closed as well.
+        BLLDF.ExecuteSQL(1, "CREATE TABLE [Open Forms] ([ID Nr] TEXT(50), [Record Nr] TEXT(50))")
+        BLLDF.ExecuteSQL(1, "INSERT INTO [Open Forms] ([ID Nr], [Record Nr]) VALUES ('Open Item', ?)", CStr(n1))
+        f.grd.CurrentCell = f.grd("Title", 0)
+        AnswerYes(Sub() f.DeleteData(0))
+        Assert.Equal(1, Rows("SELECT * FROM [Open Item]").Rows.Count)
+        Assert.Equal(1, Rows("SELECT * FROM Documents").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub TheItemsOfAnItemNumberAreListedSortedByResponsible()
+        Dim nA As Integer = Login()
+        BLLDF.ExecuteSQL(1, "UPDATE [Open Item] SET OpenItem = 1 WHERE Nr = ?", AddOI("Wiring", nA))
+        Dim nSort As Short = GetSortINI("SortOI")
+        SaveSortINI(5, "SortOI")
+        Dim f As frmOpenItem = OpenItems()
+        f.sEmpNumOI = "1"
+        f.ShowData()
+        SaveSortINI(nSort, "SortOI")
+        Assert.Equal("Wiring", Titles(f))
     End Sub
 
     <Fact>
@@ -329,5 +369,35 @@ Public Class OpenItemTests
         Assert.Equal(nA, CInt(GetEmpNr("Smith Anna")))
         Assert.Equal(0, CInt(GetEmpNr("Smith Anna" & Space(100) & nA)))
         Assert.Equal(0, CInt(GetEmpNr("Nobody Here")))
+    End Sub
+
+    <Fact>
+    Public Sub OpenItemActivitiesStoreAHalfFilledDateAsEmpty()
+        Dim n1 As Integer = AddOI("Wiring", Login())
+        ' The toolbar's Activities (cmd13) as frmOpenItem.OIActivities sets the dialog up.
+        Dim a As frmActivities = Forms.frmActivities
+        a.lblRefNr.Text = CStr(n1)
+        Run(a, "frmActivities_Load", a, EventArgs.Empty)
+        a.txt0.Text = "7"
+        a.msk0.Text = "01/02/2024"
+        a.msk1.Text = "12"
+        Run(a, "cmd0_Click", a.cmd0, EventArgs.Empty)
+        Dim r As DataRow = Rows("SELECT * FROM Activities").Rows(0)
+        Assert.False(IsDBNull(r("StartDateTarget")))
+        Assert.True(IsDBNull(r("EndDateTarget")))
+        a.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub TheDocumentListShowsEveryDocumentAlsoAfterAShortName()
+        Dim n1 As Integer = AddOI("Wiring", Login())
+        BLLDF.ExecuteSQL(1, "INSERT INTO Documents (Type, TypeNr, Document, DocumentPath) VALUES (2, ?, 'a', 'C:\docs\')", n1)
+        BLLDF.ExecuteSQL(1, "INSERT INTO Documents (Type, TypeNr, Document, DocumentPath) VALUES (2, ?, 'b.doc', 'C:\docs\')", n1)
+        ' "Attachment" (frmOpenItem.cmd4) sets the item, then frmDocument loads.
+        Dim doc As frmDocument = Forms.frmDocument
+        doc.nType = 2 : doc.nTypeNr = n1
+        Run(doc, "frmDocument_Load", doc, EventArgs.Empty)
+        Assert.Equal({"a", "b.doc"}, doc.grd.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells("Document Name").Value)))
+        doc.Dispose()
     End Sub
 End Class

@@ -43,6 +43,12 @@ Public Class ProjectTests
     <Fact>
     Public Sub OpenLastProjectUsedOpensTheSavedProject()
         Dim sFirst As String = NewProject()
+        CheckEmployees()
+        CheckResult()
+        ' An older project: Employees without Pword, Result without Expenditure, Cost and OINumber.
+        For Each sDrop As String In {"Employees DROP COLUMN Pword", "Result DROP COLUMN Expenditure", "Result DROP COLUMN Cost", "Result DROP COLUMN OINumber"}
+            BLLDF.ExecuteSQL(1, "ALTER TABLE " & sDrop)
+        Next
         NewProject()
         Global.QUARETRO.My.MySettings.Default.LastCompany = sFirst
         Dim o As frmOpen = Forms.frmOpen
@@ -52,6 +58,9 @@ Public Class ProjectTests
         Assert.Equal(Path.GetFileName(sFirst), g_sCompanyName)
         Assert.Equal(sFirst, Global.QUARETRO.My.MySettings.Default.LastCompany)
         Assert.True(MainForm().tViewOI.Nodes.Count > 0)
+        ' The open's checks gave the older project its missing columns.
+        Assert.NotNull(Rows("SELECT [Pword] FROM [Employees]"))
+        Assert.NotNull(Rows("SELECT [Expenditure], [Cost], [OINumber] FROM [Result]"))
         o.Dispose()
     End Sub
 

@@ -150,6 +150,10 @@ Public Class ResultTests
         res.ShowDetails(0)
         Assert.Equal({"350", "12/24/2026", "long names"}, {res.txt7.Text, res.msk1.Text, res.rtf0.Text.Trim()})
         Assert.Equal(New Date(2026, 12, 24), CDate(Result(r1)("Deadline")))
+        ' A half-typed date is refused; it does not store the entry date as the deadline.
+        res.msk1.Text = "12/2"
+        AnswerYes(Sub() Edit(res, res.msk1))
+        Assert.Equal(New Date(2026, 12, 24), CDate(Result(r1)("Deadline")))
         ' The grid's new row starts with the responsible and today's date, which are no edit yet.
         res.grd.CurrentCell = res.grd.Item("Title", res.grd.NewRowIndex)
         Run(res, "grd_UserAddedRow", res.grd, New DataGridViewRowEventArgs(res.grd.Rows(res.grd.NewRowIndex)))
@@ -397,6 +401,42 @@ Public Class ResultTests
         res.grd.CurrentCell = res.grd.Item("Title", 1 - nRow)
         Assert.Equal(New Date(2024, 6, 2), CDate(Rows("SELECT DateDone FROM [Open Item] WHERE Nr = " & o1).Rows(0)(0)))
         Assert.Equal(New Date(2024, 5, 1), CDate(Rows("SELECT DateDone FROM [Open Item] WHERE Nr = " & o2).Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub ANewRowLeftWithoutTitleTakesNoOtherResultsNr()
+        Dim nA As Integer = Login()
+        AddResult(nA, "Login fails")
+        Dim res As frmResult = OpenResult()
+        AnswerYes(Sub() TypeIntoNewRow(res.grd, "Deadline", "12/24/2026"))
+        AnswerYes(Sub() Pick(res, 0))
+        Assert.Null(res.grd.Item("Nr", 1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub AResultWithoutEmailFlagHidesNoResult()
+        Dim nA As Integer = Login()
+        Dim r1 As Integer = AddResult(nA, "Login fails")
+        Dim r2 As Integer = AddResult(nA, "Export broken")
+        Dim res As frmResult = OpenResult()
+        ' EmailSent came with a later version (ALTER TABLE), so older results hold NULL.
+        Dim nFirst As Integer = CInt(res.grd.Item("Nr", 0).Value)
+        BLLDF.ExecuteSQL(1, "UPDATE Result SET EmailSent = NULL WHERE Nr = ?", nFirst)
+        AnswerYes(Sub() res.ShowData())
+        Assert.Equal({nFirst, If(nFirst = r1, r2, r1)}, {CInt(res.grd.Item("Nr", 0).Value), CInt(res.grd.Item("Nr", 1).Value)})
+    End Sub
+
+    <Fact>
+    Public Sub AResultHeldElsewhereKeepsItsDocumentsOnDelete()
+        Dim nA As Integer = Login()
+        Dim r1 As Integer = AddResultWithDocument(nA)
+        Dim res As frmResult = Pick(OpenResult(), 0)
+        ' Another user has the result open: his entry in the lock table (which a new project lacks).
+        BLLDF.ExecuteSQL(1, "CREATE TABLE [Open Forms] ([ID Nr] TEXT(50), [Record Nr] TEXT(50))")
+        BLLDF.ExecuteSQL(1, "INSERT INTO [Open Forms] ([ID Nr], [Record Nr]) VALUES ('Result', ?)", CStr(r1))
+        AnswerYes(Sub() res.DeleteData(0))
+        Assert.Equal(1, Rows("SELECT * FROM Result WHERE Nr = " & r1).Rows.Count)
+        Assert.Equal(1, Rows("SELECT * FROM Documents WHERE Type = 3 AND TypeNr = " & r1).Rows.Count)
     End Sub
 
     <Fact>

@@ -17,4 +17,12 @@ Public Class StartTests
         Next
         Assert.True(MainForm().tViewMeet.Nodes.Count > 0)
     End Sub
+
+    <Fact>
+    Public Sub ALanguageFolderWithoutTrailingBackslashGivesTheLanguageFiles()
+        IO.File.WriteAllText(TestFolder & "\MIVELOR.INI", "[Path Settings]" & vbLf & "LNGFiles=" & TestFolder & "\lng" & vbLf)
+        MainForm()
+        Main()
+        Assert.Equal(TestFolder & "\lng\QUARETRO.1FL", g_sFrmLngFile)
+    End Sub
 End Class

@@ -65,8 +65,10 @@ Public Class TableTests
         e.m_nNr = CInt(r("Nr"))
         e.ShowData()
         Assert.Equal("Speaks Estonian", e.rtf0.Text.Trim())
+        ' A key in the initials box (Tab on the way through) is no change of the initials.
+        Run(e, "txt1_KeyDown", e.txt1, New KeyEventArgs(Keys.Tab))
         e.txt4.Text = "Annika"
-        Run(e, "cmd1_Click", e.cmd1, EventArgs.Empty)
+        AnswerYes(Sub() Run(e, "cmd1_Click", e.cmd1, EventArgs.Empty))
         Assert.Equal("Annika", Rows("SELECT FirstName FROM Employees WHERE Initials = 'AB'").Rows(0)(0))
         e.Dispose()
     End Sub
@@ -101,6 +103,14 @@ Public Class TableTests
         Dim r As DataRow = Rows("SELECT * FROM PerformanceTypeS").Rows(0)
         Assert.Equal({"ENG", "Engineering", "h", "120.5"}, {r("Code").ToString, r("Description").ToString, r("Unit").ToString, r("AmountPerUnit").ToString})
         Assert.Equal(1, t.grd.Rows.Count)
+        p.Dispose()
+        ' An edit keeps the income account and VAT code, which the dialog does not show.
+        BLLDF.ExecuteSQL(1, "UPDATE PerformanceTypeS SET Income = '4000', VatCode = 'V19'")
+        p = Forms.frmPerformanceTypeDetails
+        p.nWhat = t.nWhat : p.m_nNr = CInt(r("Nr")) : p.Showdata()
+        p.txt2.Text = "Eng"
+        Run(p, "Save_Click", p.cmd1, EventArgs.Empty)
+        Assert.Equal({"Eng", "4000", "V19"}, Rows("SELECT Description, Income, VatCode FROM PerformanceTypeS").Rows(0).ItemArray.Select(Function(x) x.ToString))
         p.Dispose()
     End Sub
 
@@ -240,5 +250,44 @@ Public Class TableTests
         Next
         Assert.Equal({sFolder & "\: a.txt", "sub: b.txt"}, listed)
         d.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub TheOverviewNamesTheProjectOfEachLinkedItem()
+        ' Two linked projects, each with John Doe's open item 1; the link is saved as frmTablesEmp's
+        ' Link Project (cmd2) saves it.
+        Dim sLinked As New List(Of String)
+        For i As Integer = 1 To 2
+            sLinked.Add(NewProject())
+            CheckEmployees() : CheckOpenItem() : CheckResult() : CheckCostControl()
+            BLLDF.ExecuteSQL(1, "INSERT INTO Employees (Initials, LastName, FirstName, Inactive) VALUES ('JD', 'Doe', 'John', 0)")
+            Dim nJD As Integer = NewNr("Employees")
+            BLLDF.ExecuteSQL(1, "INSERT INTO [Open Item] (Title, Responsible, Code, OpenItem, Documents) VALUES ('Linked item', ?, '1', 1, 0)", nJD)
+            BLLDF.ExecuteSQL(1, "INSERT INTO Result (Title, Responsible, Code, Documents) VALUES ('Linked result', ?, '1', 0)", nJD)
+            BLLDF.ExecuteSQL(1, "INSERT INTO PerformanceTypeS (Description, AmountPerUnit) VALUES (?, 50)", "Type" & i)
+            BLLDF.ExecuteSQL(1, "INSERT INTO CostControl (Employee, PerformanceType, Rate, Effort, FixedCost, Total) VALUES (?, 1, 100, 5, 50, 550)", nJD)
+        Next
+        NewProject()
+        CheckEmployees() : CheckOpenItem() : CheckResult() : CheckCostControl() : CheckProjectLink()
+        BLLDF.ExecuteSQL(1, "INSERT INTO Employees (Initials, LastName, FirstName, Inactive) VALUES ('JD', 'Doe', 'John', 0)")
+        Dim nEmp As Integer = NewNr("Employees")
+        Dim e As frmTablesEmp = Forms.frmTablesEmp
+        e.txt0.Text = CStr(nEmp)
+        For Each s As String In sLinked
+            Run(e, "SaveLink", Path.GetFileName(s.Replace("\"c, "/"c)), s.Substring(0, s.LastIndexOf("\"c) + 1))
+        Next
+        e.Dispose()
+        Dim f As frmMain = MainForm()
+        f.EmpMainNr = CShort(nEmp)
+        Run(f, "nav7_Click", f.nav7, EventArgs.Empty)
+        Dim o As frmEmployee = Forms.frmEmployee
+        Run(o, "frmEmployee_Load", o, EventArgs.Empty)
+        Dim sNames As String() = sLinked.Select(Function(x) Path.GetFileName(x.Replace("\"c, "/"c))).OrderBy(Function(x) x).ToArray()
+        ' Open items, results and cost lines, each with its own project's name.
+        For Each grd As DataGridView In {o.grd, o.grd2, o.grd3}
+            Assert.Equal(sNames, Column(grd, "Project").OrderBy(Function(x) x))
+        Next
+        Assert.Equal({"Type1", "Type2"}, Column(o.grd3, "Performance Type").OrderBy(Function(x) x))
+        o.Dispose()
     End Sub
 End Class

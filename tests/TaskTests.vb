@@ -9,7 +9,7 @@ Imports Xunit
 ''' The task section (issue 11) as frmMain joins it: its nav handler and tView_AfterSelect open
 ''' frmTask on a group, frmTask's Gantt Chart button opens frmGantt. frmMain is not shown here, so
 ''' its MDI children do not load by themselves: their Load and Shown handlers run as showing them
-''' would run them. Paths that end in a message box or a modal dialog (deleting, sending mail,
+''' would run them. Paths that end in a message box or a modal dialog (sending mail,
 ''' printing, the attachment dialog, exporting to MS Project) are not run here.
 ''' </summary>
 Public Class TaskTests
@@ -130,6 +130,32 @@ Public Class TaskTests
         Task().grd("Description", 0).Value = "Weld the frame"
         Run(Task(), "grd_Leave", Task().grd, EventArgs.Empty)
         Assert.Equal("1", Value("SELECT [Code] FROM [Task] WHERE [Description] = ?", "Weld the frame"))
+        ' An emptied description is refused (message 491) and the stored one stays.
+        Task().grd("Description", 0).Value = ""
+        AnswerYes(Sub() Run(Task(), "grd_Leave", Task().grd, EventArgs.Empty))
+        Assert.Equal("1", Value("SELECT [Code] FROM [Task] WHERE [Description] = ?", "Weld the frame"))
+    End Sub
+
+    <Fact>
+    Public Sub AnEndDateWithoutItsStartStillShowsTheLaterDetails()
+        OpenTasks()
+        Sql("UPDATE [Task] SET [StartBudget] = NULL, [EndActual] = ?, [ManHoursIS] = 5 WHERE [Nr] = ?", #1/9/2027#, 2)
+        Task().ShowDetails(Array.IndexOf(GridTexts(), "Build parts"))
+        Assert.Equal("5", Task().txt1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ATaskHeldElsewhereKeepsItsDocumentsWhenDeleted()
+        OpenTasks()
+        Sql("INSERT INTO [Documents] ([Type], [TypeNr], [Document], [DocumentPath]) VALUES (4, 2, 'spec.txt', 'C:\docs\')")
+        ' Another user has task 2 open (the shared database's lock table); the delete is refused
+        ' with message 607.
+        Sql("CREATE TABLE [Open Forms] ([ID Nr] TEXT(50), [Record Nr] TEXT(50))")
+        IsItOkayToEnter("Task", "2")
+        Dim nRow As Integer = Array.IndexOf(GridTexts(), "Build parts")
+        Task().grd.CurrentCell = Task().grd("Nr", nRow)
+        AnswerYes(Sub() Task().DeleteData(nRow))
+        Assert.Equal("1", Value("SELECT COUNT(*) FROM [Documents] WHERE [Type] = 4 AND [TypeNr] = 2"))
     End Sub
 
     <Fact>

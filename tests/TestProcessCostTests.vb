@@ -166,6 +166,17 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
+    Public Sub Job2TheMemosOfOneTestAreNotShownWithTheNext()
+        Dim nA As Integer = Login()
+        AddTest(nA, nA, "V") : AddTest(nA, nA, "V")
+        Dim tp As frmTestProcess = OpenTestProcess()
+        BLLDF.ExecuteSQL(1, "UPDATE TestProcess SET PMemo = 'plan', TMemo = 'check' WHERE Nr = ?", tp.grd.Item("Nr", 1).Value)
+        tp.ShowDetails(1)
+        tp.ShowDetails(0)
+        Assert.Equal({"", ""}, {tp.rtf0.Text.Trim(), tp.rtf1.Text.Trim()})
+    End Sub
+
+    <Fact>
     Public Sub MemoMenuActsOnTheMemoRightClicked()
         Login()
         Dim tp As frmTestProcess = OpenTestProcess()
@@ -286,6 +297,23 @@ Public Class TestProcessCostTests
         Run(tv, "DestroyHandle")
         Assert.Equal("2", Mine(nA).Rows(0)("Code").ToString)
         Assert.Equal(0, tp.grd.Rows.Count - 1)
+    End Sub
+
+    <Fact>
+    Public Sub Job7AGroupCodeTypedWithSpacesIsRefusedWhenTaken()
+        ' The code is stored trimmed, so " G1 " is refused next to G1 (message 381).
+        Login()
+        Dim f As frmMain = MainForm()
+        Run(f, "nav6_Click", Nothing, EventArgs.Empty)
+        For Each sCode As String In {"G1", " G1 "}
+            Dim g As frmtvGroup = Global.QUARETRO.My.MyProject.Forms.frmtvGroup
+            g.m_sTable = "MainTestProcess" : g.m_sCombo = f.tViewTP.Nodes(0).Text : g.m_sKind = "0"
+            g.Show()
+            g.txt0.Text = sCode : g.txt1.Text = "Smoke"
+            AnswerYes(Sub() Run(g, "cmd0_Click", g.cmd0, EventArgs.Empty))
+            g.Dispose()
+        Next
+        Assert.Equal(1, Rows("SELECT * FROM MainTestProcess WHERE Code = 'G1'").Rows.Count)
     End Sub
 
     <Fact>
@@ -475,5 +503,30 @@ Public Class TestProcessCostTests
         cc.grd.CurrentCell = cc.grd.Item(7, 0)
         Dim r As DataRow = Rows("SELECT * FROM CostControl ORDER BY Nr").Rows(0)
         Assert.Equal({"100", "150", "50"}, {r("Total").ToString, r("ISValue").ToString, r("Difference").ToString})
+    End Sub
+
+    <Fact>
+    Public Sub ATestDroppedOntoItsOwnSelectedGroupStaysInTheList()
+        Dim nA As Integer = Login()
+        BLLDF.ExecuteSQL(1, "INSERT INTO TestProcess (PResponsible, TResponsible, TStatus2, Code, ResultNr) VALUES (?, ?, 'V', '1', 0)", nA, nA)
+        Dim n1 As Integer = NewNr("TestProcess")
+        Dim f As frmMain = MainForm()
+        Run(f, "nav6_Click", Nothing, EventArgs.Empty)
+        Run(f, "tView_AfterSelect", f.tViewTP, New TreeViewEventArgs(f.tViewTP.SelectedNode))
+        Dim tp As frmTestProcess = Forms.frmTestProcess
+        Run(tp, "frmTestProcess_Load", tp, EventArgs.Empty)
+        Run(tp, "frmOpenItem_Shown", tp, EventArgs.Empty)
+        Dim tv As TreeView = f.tViewTP
+        ' As in Job7, the tree needs its handle for the drop point; the drop is on the group shown.
+        f.lblNum.Text = ""
+        Dim h As IntPtr = tv.Handle
+        Dim target As TreeNode = tv.SelectedNode
+        Dim pt As Drawing.Point = tv.PointToScreen(New Drawing.Point(target.Bounds.X + 2, target.Bounds.Y + 2))
+        Dim e As New DragEventArgs(New DataObject(DataFormats.StringFormat, n1 & ";frmTestProcess"), 0, pt.X, pt.Y, DragDropEffects.Copy, DragDropEffects.None)
+        tp.grd.CurrentCell = tp.grd.Item(3, 0)
+        Run(f, "tViewMeet_DragDrop", tv, e)
+        Run(tv, "DestroyHandle")
+        Assert.Equal("1", Rows("SELECT Code FROM TestProcess WHERE Nr = " & n1).Rows(0)(0).ToString)
+        Assert.Equal(1, tp.grd.Rows.Count - 1)
     End Sub
 End Class
