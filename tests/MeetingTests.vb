@@ -172,10 +172,8 @@ Public Class MeetingTests
         Dim nNr As Integer = AddMeeting("Kickoff", 1, 1, "1")
         AddItem(nNr, "1", 0, "", "")
         Dim m As frmMeeting = OpenMeetings()
-        ' The lock table of a shared database, where another user holds the meeting; the refusal's
-        ' message box is closed as well.
-        BLLDF.ExecuteSQL(1, "CREATE TABLE [Open Forms] ([ID Nr] TEXT(50), [Record Nr] TEXT(50))")
-        BLLDF.ExecuteSQL(1, "INSERT INTO [Open Forms] ([ID Nr], [Record Nr]) VALUES ('Meeting', ?)", CStr(nNr))
+        ' The refusal's message box is closed as well.
+        HeldElsewhere("Meeting", CStr(nNr))
         AnswerYes(Sub() m.DeleteData(0))
         Assert.Equal(1, Rows("SELECT * FROM [Meeting] WHERE [Nr] = " & nNr).Rows.Count)
         Assert.Equal(1, Rows("SELECT * FROM [MDetails] WHERE [Meeting] = " & nNr).Rows.Count)

@@ -202,10 +202,8 @@ Public Class OpenItemTests
         Dim n1 As Integer = AddOI("Wiring", nA)
         BLLDF.ExecuteSQL(1, "INSERT INTO Documents (Type, TypeNr, Document, DocumentPath) VALUES (2, ?, 'spec.txt', 'C:\docs\')", n1)
         Dim f As frmOpenItem = OpenItems()
-        ' The lock table of a shared database, where another user holds the item; the refusal's
-        ' message box is closed as well.
-        BLLDF.ExecuteSQL(1, "CREATE TABLE [Open Forms] ([ID Nr] TEXT(50), [Record Nr] TEXT(50))")
-        BLLDF.ExecuteSQL(1, "INSERT INTO [Open Forms] ([ID Nr], [Record Nr]) VALUES ('Open Item', ?)", CStr(n1))
+        ' The refusal's message box is closed as well.
+        HeldElsewhere("Open Item", CStr(n1))
         f.grd.CurrentCell = f.grd("Title", 0)
         AnswerYes(Sub() f.DeleteData(0))
         Assert.Equal(1, Rows("SELECT * FROM [Open Item]").Rows.Count)

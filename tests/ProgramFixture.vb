@@ -87,6 +87,15 @@ Friend Module ProgramFixture
         grd.EndEdit()
     End Sub
 
+    ''' <summary>
+    ''' Another user holds record sNr of sTable: his entry in the lock table of a shared database, which a
+    ''' new project lacks.
+    ''' </summary>
+    Friend Sub HeldElsewhere(ByVal sTable As String, ByVal sNr As String)
+        BLLDF.ExecuteSQL(1, "CREATE TABLE [Open Forms] ([ID Nr] TEXT(50), [Record Nr] TEXT(50))")
+        IsItOkayToEnter(sTable, sNr)
+    End Sub
+
     ''' <summary>A user's action whose message box (MsgBox) is answered Yes.</summary>
     Friend Sub AnswerYes(ByVal action As Action)
         Using t As New Timer With {.Interval = 100}

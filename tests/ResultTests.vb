@@ -431,9 +431,7 @@ Public Class ResultTests
         Dim nA As Integer = Login()
         Dim r1 As Integer = AddResultWithDocument(nA)
         Dim res As frmResult = Pick(OpenResult(), 0)
-        ' Another user has the result open: his entry in the lock table (which a new project lacks).
-        BLLDF.ExecuteSQL(1, "CREATE TABLE [Open Forms] ([ID Nr] TEXT(50), [Record Nr] TEXT(50))")
-        BLLDF.ExecuteSQL(1, "INSERT INTO [Open Forms] ([ID Nr], [Record Nr]) VALUES ('Result', ?)", CStr(r1))
+        HeldElsewhere("Result", CStr(r1))
         AnswerYes(Sub() res.DeleteData(0))
         Assert.Equal(1, Rows("SELECT * FROM Result WHERE Nr = " & r1).Rows.Count)
         Assert.Equal(1, Rows("SELECT * FROM Documents WHERE Type = 3 AND TypeNr = " & r1).Rows.Count)

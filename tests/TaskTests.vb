@@ -148,10 +148,8 @@ Public Class TaskTests
     Public Sub ATaskHeldElsewhereKeepsItsDocumentsWhenDeleted()
         OpenTasks()
         Sql("INSERT INTO [Documents] ([Type], [TypeNr], [Document], [DocumentPath]) VALUES (4, 2, 'spec.txt', 'C:\docs\')")
-        ' Another user has task 2 open (the shared database's lock table); the delete is refused
-        ' with message 607.
-        Sql("CREATE TABLE [Open Forms] ([ID Nr] TEXT(50), [Record Nr] TEXT(50))")
-        IsItOkayToEnter("Task", "2")
+        ' Another user has task 2 open; the delete is refused with message 607.
+        HeldElsewhere("Task", "2")
         Dim nRow As Integer = Array.IndexOf(GridTexts(), "Build parts")
         Task().grd.CurrentCell = Task().grd("Nr", nRow)
         AnswerYes(Sub() Task().DeleteData(nRow))

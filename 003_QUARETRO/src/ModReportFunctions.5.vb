@@ -33,17 +33,10 @@ Partial Module modReportFunctions
             ' Rows are mapped to the four lines by their Code value. A line whose code has no
             ' matching row is left empty.
             If oDV.Count > 0 Then
-                Dim sCodes() As String = {sLine1, sLine2, sLine3, sLine4}
-                Dim sTexts() As String = {String.Empty, String.Empty, String.Empty, String.Empty}
-                For Each oRow As DataRowView In oDV
-                    For i As Integer = 0 To 3
-                        If String.Equals(oRow("Code").ToString.Trim, sCodes(i), StringComparison.OrdinalIgnoreCase) Then sTexts(i) = oRow("Text").ToString
-                    Next
-                Next
-                sLine1 = sTexts(0)
-                sLine2 = sTexts(1)
-                sLine3 = sTexts(2)
-                sLine4 = sTexts(3)
+                sLine1 = GetCTFLineText(oDV, sLine1)
+                sLine2 = GetCTFLineText(oDV, sLine2)
+                sLine3 = GetCTFLineText(oDV, sLine3)
+                sLine4 = GetCTFLineText(oDV, sLine4)
             Else
                 sLine1 = String.Empty
                 sLine2 = String.Empty

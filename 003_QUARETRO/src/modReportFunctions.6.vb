@@ -41,10 +41,10 @@ Partial Module modReportFunctions
             ' Rows are matched by Code, and a code with no row gives an empty line. Any exception in this
             ' block shows message 45 and leaves the function returning False.
             If dvBreaks.Count > 0 Then
-                sLine1 = GetMeetingDLineText(dvBreaks, sLine1)
-                sLine2 = GetMeetingDLineText(dvBreaks, sLine2)
-                sLine3 = GetMeetingDLineText(dvBreaks, sLine3)
-                sLine4 = GetMeetingDLineText(dvBreaks, sLine4)
+                sLine1 = GetCTFLineText(dvBreaks, sLine1)
+                sLine2 = GetCTFLineText(dvBreaks, sLine2)
+                sLine3 = GetCTFLineText(dvBreaks, sLine3)
+                sLine4 = GetCTFLineText(dvBreaks, sLine4)
             Else
                 sLine1 = String.Empty
                 sLine2 = String.Empty
@@ -378,9 +378,10 @@ Partial Module modReportFunctions
         Return True
     End Function
 
-    Private Function GetMeetingDLineText(ByVal dv As DataView, ByVal sCode As String) As String
+    ' The Text of the CTF row in dv whose Code is sCode (case and outer spaces aside), or "" when none.
+    Private Function GetCTFLineText(ByVal dv As DataView, ByVal sCode As String) As String
         For Each drv As DataRowView In dv
-            If String.Equals(drv("Code").ToString, sCode, StringComparison.OrdinalIgnoreCase) Then Return drv("Text").ToString
+            If String.Equals(drv("Code").ToString.Trim, sCode, StringComparison.OrdinalIgnoreCase) Then Return drv("Text").ToString
         Next
         Return String.Empty
     End Function

@@ -54,19 +54,10 @@ Partial Module modReportFunctions
             ' Rows are matched on Code, in any order. A code with no row leaves its line empty.
             ' With no rows all four lines stay empty.
             If oDataView.Count > 0 Then
-                Dim sCodes() As String = {sCTFLine1, sCTFLine2, sCTFLine3, sCTFLine4}
-                Dim sLines() As String = {String.Empty, String.Empty, String.Empty, String.Empty}
-                Dim oRow As DataRowView
-                Dim i As Integer
-                For Each oRow In oDataView
-                    For i = 0 To 3
-                        If String.Compare(Trim(oRow.Item("Code").ToString), sCodes(i), True) = 0 Then sLines(i) = oRow.Item("Text").ToString
-                    Next
-                Next
-                sCTFLine1 = sLines(0)
-                sCTFLine2 = sLines(1)
-                sCTFLine3 = sLines(2)
-                sCTFLine4 = sLines(3)
+                sCTFLine1 = GetCTFLineText(oDataView, sCTFLine1)
+                sCTFLine2 = GetCTFLineText(oDataView, sCTFLine2)
+                sCTFLine3 = GetCTFLineText(oDataView, sCTFLine3)
+                sCTFLine4 = GetCTFLineText(oDataView, sCTFLine4)
             Else
                 sCTFLine1 = String.Empty
                 sCTFLine2 = String.Empty
@@ -220,19 +211,10 @@ Partial Module modReportFunctions
             ' As in ShowVersionList, rows are matched on Code. A code with no row leaves its line
             ' empty.
             If oDataView.Count > 0 Then
-                Dim sCodes() As String = {sCTFLine1, sCTFLine2, sCTFLine3, sCTFLine4}
-                Dim sLines() As String = {String.Empty, String.Empty, String.Empty, String.Empty}
-                Dim oRow As DataRowView
-                Dim i As Integer
-                For Each oRow In oDataView
-                    For i = 0 To 3
-                        If String.Compare(Trim(oRow.Item("Code").ToString), sCodes(i), True) = 0 Then sLines(i) = oRow.Item("Text").ToString
-                    Next
-                Next
-                sCTFLine1 = sLines(0)
-                sCTFLine2 = sLines(1)
-                sCTFLine3 = sLines(2)
-                sCTFLine4 = sLines(3)
+                sCTFLine1 = GetCTFLineText(oDataView, sCTFLine1)
+                sCTFLine2 = GetCTFLineText(oDataView, sCTFLine2)
+                sCTFLine3 = GetCTFLineText(oDataView, sCTFLine3)
+                sCTFLine4 = GetCTFLineText(oDataView, sCTFLine4)
             Else
                 sCTFLine1 = String.Empty
                 sCTFLine2 = String.Empty
