@@ -24,8 +24,10 @@ Module modShowFunctions
         lbl.Tag = ""
         If sWhatNr <> "" Then
             sSQL = "SELECT [MLOBJ01].* FROM [MLOBJ01] "
+            Err.Clear()
             ' CInt puts a number, not raw text, into the SQL.
             sSQL = sSQL & "WHERE (([Nr]=" & Trim(CInt(sWhatNr)) & ")) "
+            If Err.Number <> 0 Then Return True
             rsSearch = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
             If rsSearch.Count > 0 Then
                 sWhatNr2 = rsSearch(0)("Nr").ToString
@@ -131,6 +133,8 @@ Module modShowFunctions
                         ' accepts type "B". An empty Chatype gives InStr 1 and is accepted.
                         bFlag = InStr(sType, rsSearch(0)("Chatype").ToString()) > 0
                     End If
+                Else
+                    bFlag = False
                 End If
                 If bFlag = True Then
 
@@ -173,7 +177,7 @@ Module modShowFunctions
                         End If
                     End If
                     ' The result is only assigned on this path. When the module flag is off, the
-                    ' code is empty or the type test fails, the function returns False.
+                    ' code is empty or unknown, or the type test fails, the function returns False.
                     ShowAccountNr = bHere
                 End If
             End If
@@ -883,7 +887,7 @@ Module modShowFunctions
                         sGet = .Item(j)("Document").ToString
                         ' Only the last four characters are tested, so "report.docx" gives "DOCX"
                         ' and the generic icon 0. frmMain.img must hold images 0 to 6.
-                        sGet = sGet.Substring(sGet.Length - 4, 4)
+                        sGet = Right(sGet, 4)
                         Select Case UCase(sGet)
                             Case ".DOC"
                                 i = 1
@@ -1042,6 +1046,8 @@ Module modShowFunctions
                 sLastName = Left(sName, lRetValue - 1)
                 sFirstName = Mid(sName, lRetValue + 1, sName.Length)
             End If
+            ' No such employee, or a failed query: 0, not the position of the space.
+            lRetValue = 0
 
             sSQL = "SELECT * FROM Employees WHERE LastName = '" & Replace(sLastName, "'", "''") & "' AND FirstName = '" & Replace(sFirstName, "'", "''") & "'"
             rsSearch = Nothing
@@ -1049,9 +1055,6 @@ Module modShowFunctions
             rsSearch = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
             If rsSearch.Count > 0 Then
                 lRetValue = CInt(rsSearch.Item(0)("Nr"))
-            Else
-                ' No such employee: 0, not the position of the space kept from above.
-                lRetValue = 0
             End If
         Catch ex As Exception
         End Try
