@@ -202,12 +202,14 @@ Public Class TestProcessCostTests
         Dim tp As frmTestProcess = OpenTestProcess()
         Dim sFile As String = TestFolder & "\spec.txt"
         IO.File.WriteAllText(sFile, "spec")
+        ' A name under four characters, listed first, leaves the next document in the grid.
+        IO.File.WriteAllText(TestFolder & "\ab", "ab")
         tp.grd.CurrentCell = tp.grd.Item(3, 0)
-        Dim d As New DataObject(DataFormats.FileDrop, New String() {sFile})
+        Dim d As New DataObject(DataFormats.FileDrop, New String() {TestFolder & "\ab", sFile})
         Run(tp, "grd1_DragDrop", tp.grd1, New DragEventArgs(d, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
-        Assert.Equal("spec.txt", BLLDF.ExecuteDataTable(1, "SELECT Document FROM Documents WHERE Type = 5 AND TypeNr = ?", n1).Rows(0)(0).ToString)
+        Assert.Equal("spec.txt", BLLDF.ExecuteDataTable(1, "SELECT Document FROM Documents WHERE Type = 5 AND TypeNr = ? ORDER BY Nr", n1).Rows(1)(0).ToString)
         Assert.True(CBool(tp.grd.Item("Documents", 0).Value))
-        Assert.Equal(1, tp.grd1.Rows.Count - If(tp.grd1.AllowUserToAddRows, 1, 0))
+        Assert.Equal(2, tp.grd1.Rows.Count - If(tp.grd1.AllowUserToAddRows, 1, 0))
     End Sub
 
     <Fact>
