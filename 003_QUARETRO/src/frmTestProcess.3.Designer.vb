@@ -1,4 +1,0 @@
-Partial Class frmTestProcess
-    Inherits System.Windows.Forms.Form
-
-End Class
