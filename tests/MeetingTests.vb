@@ -63,7 +63,7 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
-    Public Sub Job1ListsFiltersSortsSearchesAndReloads()
+    Public Sub ListsFiltersSortsSearchesAndReloads()
         NewMeetingProject()
         AddMeeting("Kickoff", 1, 1, "1")
         AddMeeting("Budget review", 2, 2, "1")
@@ -97,7 +97,7 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
-    Public Sub Job2DetailFieldsAreSavedWhenLeftAndShownAgain()
+    Public Sub DetailFieldsAreSavedWhenLeftAndShownAgain()
         NewMeetingProject()
         Dim nNr As Integer = AddMeeting("Kickoff", 1, 1, "1")
         Dim m As frmMeeting = OpenMeetings()
@@ -132,7 +132,7 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
-    Public Sub Job2ListedRowsAreNoEditWhenAnotherRowIsChosen()
+    Public Sub ListedRowsAreNoEditWhenAnotherRowIsChosen()
         ' Choosing a row saves the row edited before; the listed rows are no edit (though Mono
         ' reports their cells as set), so none is written back, e.g. with its title trimmed.
         NewMeetingProject()
@@ -200,7 +200,7 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
-    Public Sub Job4NewAndCopiedMeetingsOpenWithTheirAgendaTree()
+    Public Sub NewAndCopiedMeetingsOpenWithTheirAgendaTree()
         NewMeetingProject()
         Dim nFrom As Integer = AddMeeting("Kickoff", 1, 1, "1")
         AddItem(nFrom, "1", 0, "", "")
@@ -240,7 +240,7 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
-    Public Sub Job5CopyAgendaAddsTheChosenMeetingsItemsToTheOpenMeeting()
+    Public Sub CopyAgendaAddsTheChosenMeetingsItemsToTheOpenMeeting()
         NewMeetingProject()
         Dim nFrom As Integer = AddMeeting("Kickoff", 1, 1, "1")
         AddItem(nFrom, "1", 0, "", "")
@@ -266,7 +266,7 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
-    Public Sub Job5CopyAgendaTakesTheMeetingThatIsCurrentWhenItOpens()
+    Public Sub CopyAgendaTakesTheMeetingThatIsCurrentWhenItOpens()
         NewMeetingProject()
         Dim nTo As Integer = AddMeeting("Follow-up", 1, 1, "1")
         Dim nFrom As Integer = AddMeeting("Kickoff", 1, 1, "1")
@@ -282,7 +282,7 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
-    Public Sub Job5CopyAgendaListsTheMeetingsOfTheChosenType()
+    Public Sub CopyAgendaListsTheMeetingsOfTheChosenType()
         NewMeetingProject()
         AddMeeting("Kickoff", 1, 1, "1")
         AddMeeting("Budget review", 2, 2, "1")
@@ -296,7 +296,7 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
-    Public Sub Job7InvitationIsSavedAndExportedForTheMail()
+    Public Sub InvitationIsSavedAndExportedForTheMail()
         NewMeetingProject()
         Dim nNr As Integer = AddMeeting("Kickoff", 1, 1, "1")
         Dim i As frmMeetingI = Forms.frmMeetingI
@@ -319,7 +319,7 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
-    Public Sub Job8ParticipantsAreAddedTickedRemovedAndTheLeaderIsMarked()
+    Public Sub ParticipantsAreAddedTickedRemovedAndTheLeaderIsMarked()
         NewMeetingProject()
         Dim nNr As Integer = AddMeeting("Kickoff", 1, 1, "1")
         Dim p As frmMeetingP = Forms.frmMeetingP
@@ -353,7 +353,7 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
-    Public Sub Job9MinutesAreSavedAndSentToTheTickedParticipants()
+    Public Sub MinutesAreSavedAndSentToTheTickedParticipants()
         NewMeetingProject()
         Dim nNr As Integer = AddMeeting("Kickoff", 1, 1, "1")
         BLLDF.ExecuteSQL(1, "INSERT INTO [Participant] ([Meeting], [Participant], [CCAbsent]) VALUES (?, 1, 2)", nNr)
@@ -378,7 +378,7 @@ Public Class MeetingTests
     End Sub
 
     <Fact>
-    Public Sub Job10DroppedFilesAreCopiedAndListed()
+    Public Sub DroppedFilesAreCopiedAndListed()
         NewMeetingProject()
         Dim nNr As Integer = AddMeeting("Kickoff", 1, 1, "1")
         Dim m As frmMeeting = OpenMeetings()

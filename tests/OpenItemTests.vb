@@ -67,7 +67,7 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
-    Public Sub Job1ListsFiltersSearchesSortsAndKeepsWidths()
+    Public Sub ListsFiltersSearchesSortsAndKeepsWidths()
         Dim nA As Integer = Login()
         Dim nB As Integer = AddEmployee("Jones", "Bob")
         BLLDF.ExecuteSQL(1, "INSERT INTO Category (Description) VALUES ('Hardware')")
@@ -111,7 +111,7 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
-    Public Sub Job2AddsInTheGridAndEditsInTheDetails()
+    Public Sub AddsInTheGridAndEditsInTheDetails()
         Dim nA As Integer = Login()
         BLLDF.ExecuteSQL(1, "INSERT INTO Category (Description) VALUES ('Hardware')")
         Dim f As frmOpenItem = OpenItems()
@@ -149,7 +149,7 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
-    Public Sub Job3DeletingTheGroupDeletesItsListedItemsAndTheirDocuments()
+    Public Sub DeletingTheGroupDeletesItsListedItemsAndTheirDocuments()
         Dim nA As Integer = Login()
         Dim n1 As Integer = AddOI("Wiring", nA)
         AddOI("Cabling", nA)
@@ -163,7 +163,7 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
-    Public Sub Job4DroppedFilesAndTheAttachmentButtonReachTheItemsDocuments()
+    Public Sub DroppedFilesAndTheAttachmentButtonReachTheItemsDocuments()
         Dim nA As Integer = Login()
         Dim n1 As Integer = AddOI("Wiring", nA)
         Dim f As frmOpenItem = OpenItems()
@@ -224,7 +224,7 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
-    Public Sub Job1TheListOpensOnTheOpenItemsOnly()
+    Public Sub TheListOpensOnTheOpenItemsOnly()
         Dim nA As Integer = Login()
         AddOI("Wiring", nA)
         BLLDF.ExecuteSQL(1, "UPDATE [Open Item] SET DateDone = '2024-05-01 00:00:00' WHERE Nr = ?", AddOI("Export", nA))
@@ -232,7 +232,7 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
-    Public Sub Job2AnotherGroupsListTakesANewItem()
+    Public Sub AnotherGroupsListTakesANewItem()
         Login()
         Dim f As frmOpenItem = OpenItems()
         ' The only item of group 1 typed in, then deleted with the grid's context menu (Yes).
@@ -253,7 +253,7 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
-    Public Sub Job2AnEmptiedTitleIsRefused()
+    Public Sub AnEmptiedTitleIsRefused()
         Dim nA As Integer = Login()
         Dim n1 As Integer = AddOI("Wiring", nA)
         Dim f As frmOpenItem = OpenItems()
@@ -275,7 +275,7 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
-    Public Sub Job5ASentItemIsMarkedAndShownSo()
+    Public Sub ASentItemIsMarkedAndShownSo()
         ' OISendEmail ends in a message box either way, so its marking is taken.
         Dim nA As Integer = Login()
         Dim n1 As Integer = AddOI("Wiring", nA)
@@ -288,7 +288,7 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
-    Public Sub Job6TheListPrintsTheGroupAsTheResponsibleFilterShowsIt()
+    Public Sub TheListPrintsTheGroupAsTheResponsibleFilterShowsIt()
         ' The preview is a modal window and printing needs a printer: the printed query is run.
         Dim nA As Integer = Login()
         Dim nB As Integer = AddEmployee("Jones", "Bob")
@@ -304,7 +304,7 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
-    Public Sub Job8DragsAnItemOntoASubgroup()
+    Public Sub DragsAnItemOntoASubgroup()
         Dim nA As Integer = Login()
         Dim n1 As Integer = AddOI("Wiring", nA)
         Dim f As frmMain = MainForm()
@@ -337,7 +337,7 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
-    Public Sub Job9AClosedItemClosesItsOwnResult()
+    Public Sub AClosedItemClosesItsOwnResult()
         Dim nA As Integer = Login()
         BLLDF.ExecuteSQL(1, "INSERT INTO Result (Title, Responsible, Code, Show) VALUES ('Login fails', ?, '1', '0')", nA)
         Dim r1 As Integer = NewNr("Result")

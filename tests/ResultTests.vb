@@ -92,7 +92,7 @@ Public Class ResultTests
     End Sub
 
     <Fact>
-    Public Sub Job1ListsFiltersSearchesSortsAndKeepsWidths()
+    Public Sub ListsFiltersSearchesSortsAndKeepsWidths()
         Dim nA As Integer = Login()
         Dim nB As Integer = AddEmployee("Jones", "Bob")
         BLLDF.ExecuteSQL(1, "INSERT INTO Category (Description) VALUES ('Security')")
@@ -127,7 +127,7 @@ Public Class ResultTests
     End Sub
 
     <Fact>
-    Public Sub Job2AddsAndEditsInTheDetailPanelAndTheGrid()
+    Public Sub AddsAndEditsInTheDetailPanelAndTheGrid()
         Dim nA As Integer = Login()
         Dim res As frmResult = OpenResult()
         Run(res, "AddToolStripMenuItem1_Click", Nothing, EventArgs.Empty)
@@ -167,7 +167,7 @@ Public Class ResultTests
     End Sub
 
     <Fact>
-    Public Sub Job2AnotherGroupsListTakesANewResult()
+    Public Sub AnotherGroupsListTakesANewResult()
         Login()
         Dim res As frmResult = OpenResult()
         ' The only result of group 1 typed in, then deleted as the toolbar's Delete does (Yes).
@@ -186,7 +186,7 @@ Public Class ResultTests
     End Sub
 
     <Fact>
-    Public Sub Job4CreatesAnOpenItemWithCopiesOfTheDocuments()
+    Public Sub CreatesAnOpenItemWithCopiesOfTheDocuments()
         Dim nA As Integer = Login()
         Dim r1 As Integer = AddResultWithDocument(nA)
         Dim res As frmResult = Pick(OpenResult(), 0)
@@ -225,7 +225,7 @@ Public Class ResultTests
     End Sub
 
     <Fact>
-    Public Sub Job5LinksOpenItemsAndOpensTheLinkedOne()
+    Public Sub LinksOpenItemsAndOpensTheLinkedOne()
         Dim nA As Integer = Login()
         Dim r1 As Integer = AddResult(nA, "Login fails")
         Dim nOI As Integer = AddOI(r1, 7)
@@ -253,7 +253,7 @@ Public Class ResultTests
     End Sub
 
     <Fact>
-    Public Sub Job6TheResponsibleIsTheRecipientAndTheResultIsMarkedSent()
+    Public Sub TheResponsibleIsTheRecipientAndTheResultIsMarkedSent()
         ' CRSendEmail ends in a message box either way, so its recipient and its marking are taken.
         Dim nA As Integer = Login()
         Dim r1 As Integer = AddResult(nA, "Login fails")
@@ -267,7 +267,7 @@ Public Class ResultTests
     End Sub
 
     <Fact>
-    Public Sub Job7TheListPrintsWhatTheFiltersShow()
+    Public Sub TheListPrintsWhatTheFiltersShow()
         ' The preview is a modal window and printing needs a printer: the printed query is run.
         Dim nA As Integer = Login()
         AddResult(nA, "Login fails")
@@ -279,7 +279,7 @@ Public Class ResultTests
     End Sub
 
     <Fact>
-    Public Sub Job8DroppedFilesBecomeDocumentsOfTheResult()
+    Public Sub DroppedFilesBecomeDocumentsOfTheResult()
         Dim nA As Integer = Login()
         Dim r1 As Integer = AddResult(nA, "Login fails")
         Dim res As frmResult = Pick(OpenResult(), 0)
@@ -297,7 +297,7 @@ Public Class ResultTests
     End Sub
 
     <Fact>
-    Public Sub Job9TestProcessTakesTheResultsNumberCategoryPhaseVersionAndDocuments()
+    Public Sub TestProcessTakesTheResultsNumberCategoryPhaseVersionAndDocuments()
         Dim nA As Integer = Login()
         BLLDF.ExecuteSQL(1, "INSERT INTO Category (Description) VALUES ('Security')")
         BLLDF.ExecuteSQL(1, "INSERT INTO Phase (Description) VALUES ('Design')")
@@ -337,7 +337,7 @@ Public Class ResultTests
     End Sub
 
     <Fact>
-    Public Sub Job10DragsAResultOntoAnotherGroup()
+    Public Sub DragsAResultOntoAnotherGroup()
         Dim nA As Integer = Login()
         Dim r1 As Integer = AddResult(nA, "Login fails")
         Dim res As frmResult = Pick(OpenResult(), 0)

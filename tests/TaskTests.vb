@@ -6,7 +6,7 @@ Imports QUARETRO
 Imports Xunit
 
 ''' <summary>
-''' The task section (issue 11) as frmMain joins it: its nav handler and tView_AfterSelect open
+''' The task section as frmMain joins it: its nav handler and tView_AfterSelect open
 ''' frmTask on a group, frmTask's Gantt Chart button opens frmGantt. frmMain is not shown here, so
 ''' its MDI children do not load by themselves: their Load and Shown handlers run as showing them
 ''' would run them. Paths that end in a message box or a modal dialog (sending mail,

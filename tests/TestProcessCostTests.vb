@@ -103,7 +103,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job1ListsFiltersSearchesSortsAndKeepsWidths()
+    Public Sub ListsFiltersSearchesSortsAndKeepsWidths()
         Dim nA As Integer = Login()
         Dim nB As Integer = AddEmployee("Jones", "Bob")
         Dim n1 As Integer = AddTest(nA, nA, "V")
@@ -133,7 +133,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job2AddsAndEditsInTheDetailPanelAndTheGrid()
+    Public Sub AddsAndEditsInTheDetailPanelAndTheGrid()
         Dim nA As Integer = Login()
         Dim tp As frmTestProcess = OpenTestProcess()
         Run(tp, "AddToolStripMenuItem1_Click", Nothing, EventArgs.Empty)
@@ -166,7 +166,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job2TheMemosOfOneTestAreNotShownWithTheNext()
+    Public Sub TheMemosOfOneTestAreNotShownWithTheNext()
         Dim nA As Integer = Login()
         AddTest(nA, nA, "V") : AddTest(nA, nA, "V")
         Dim tp As frmTestProcess = OpenTestProcess()
@@ -196,7 +196,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job3DroppedFilesBecomeDocumentsOfTheTest()
+    Public Sub DroppedFilesBecomeDocumentsOfTheTest()
         Dim nA As Integer = Login()
         Dim n1 As Integer = AddTest(nA, nA, "V")
         Dim tp As frmTestProcess = OpenTestProcess()
@@ -213,7 +213,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job4TheTesterIsTheRecipientAndTheTestIsMarkedSent()
+    Public Sub TheTesterIsTheRecipientAndTheTestIsMarkedSent()
         ' OISendEmail ends in a message box either way, so its recipient and its marking are taken.
         Dim nA As Integer = Login()
         Dim n1 As Integer = AddTest(nA, nA, "V")
@@ -226,7 +226,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job5OpenItemsFromATestAndOIOKFollowsThem()
+    Public Sub OpenItemsFromATestAndOIOKFollowsThem()
         Dim nA As Integer = Login()
         Dim n1 As Integer = AddTest(nA, nA, "V")
         Dim tp As frmTestProcess = OpenTestProcess()
@@ -261,7 +261,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job6AddsATestFromAResult()
+    Public Sub AddsATestFromAResult()
         Dim nA As Integer = Login()
         Dim d As New frmTestProcessD
         d.nNR = 7
@@ -278,7 +278,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job7DragsATestOntoAnotherGroup()
+    Public Sub DragsATestOntoAnotherGroup()
         Dim nA As Integer = Login()
         Dim n1 As Integer = AddTest(nA, nA, "V")
         Dim tp As frmTestProcess = OpenTestProcess()
@@ -302,7 +302,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job7AGroupCodeTypedWithSpacesIsRefusedWhenTaken()
+    Public Sub AGroupCodeTypedWithSpacesIsRefusedWhenTaken()
         ' The code is stored trimmed, so " G1 " is refused next to G1 (message 381).
         Login()
         Dim f As frmMain = MainForm()
@@ -319,7 +319,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job2ANewTestShowsItsDetailsAfterItsFirstSave()
+    Public Sub ANewTestShowsItsDetailsAfterItsFirstSave()
         ' The first field left saves the new test and reloads the list; the next field's save
         ' takes the details shown, so they must be the new test's. With its handle, as on screen,
         ' the grid takes a current row on the reload.
@@ -339,7 +339,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job2AddAloneStoresNoTest()
+    Public Sub AddAloneStoresNoTest()
         ' Mono raises UserAddedRow as the new row becomes current, before anything is typed.
         Login()
         Dim tp As frmTestProcess = OpenTestProcess()
@@ -349,7 +349,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job1AndJob6TheStatusOKIsSavedAndFiltered()
+    Public Sub TheStatusOKIsSavedAndFiltered()
         ' "OK" is the first entry of the status lists.
         Dim nA As Integer = Login()
         Dim d As New frmTestProcessD
@@ -365,7 +365,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job1SortsByTheStatusWritten()
+    Public Sub SortsByTheStatusWritten()
         Dim nA As Integer = Login()
         AddTest(nA, nA, "V")
         Dim n2 As Integer = AddTest(nA, nA, "N")
@@ -375,7 +375,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job5TheItemsMadeForAnotherTesterAreListed()
+    Public Sub TheItemsMadeForAnotherTesterAreListed()
         ' The test's tester, Bob Jones, is the item's responsible, not Anna Smith logged in.
         Dim nA As Integer = Login()
         Dim n1 As Integer = AddTest(nA, AddEmployee("Jones", "Bob"), "V")
@@ -391,7 +391,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job8ListsTheLinesOfANodeAsTheCostSettingNestsThem()
+    Public Sub ListsTheLinesOfANodeAsTheCostSettingNestsThem()
         Dim nA As Integer = Login()
         Dim nB As Integer = AddEmployee("Jones", "Bob")
         CostTables()
@@ -418,7 +418,7 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
-    Public Sub Job9AddsAndEditsALineWithRateTotalAndDifference()
+    Public Sub AddsAndEditsALineWithRateTotalAndDifference()
         Dim nA As Integer = Login()
         CostTables()
         SaveCTF("Cost", "True")
@@ -519,7 +519,7 @@ Public Class TestProcessCostTests
         Run(tp, "frmTestProcess_Load", tp, EventArgs.Empty)
         Run(tp, "frmOpenItem_Shown", tp, EventArgs.Empty)
         Dim tv As TreeView = f.tViewTP
-        ' As in Job7, the tree needs its handle for the drop point; the drop is on the group shown.
+        ' As in DragsATestOntoAnotherGroup, the tree needs its handle for the drop point; the drop is on the group shown.
         f.lblNum.Text = ""
         Dim h As IntPtr = tv.Handle
         Dim target As TreeNode = tv.SelectedNode
