@@ -33,7 +33,7 @@ Public Class DatabaseTests
         Dim OpenItem As TableType
         ReDim OpenItem.Fields(3) : ReDim OpenItem.Indexes(0) : ReDim OpenItem.Indexes(0).Fields(0)
         OpenItem.Name = "Open Item"
-        OpenItem.Fields(0).Name = "Nr" : OpenItem.Fields(0).Type = 3 : OpenItem.Fields(0).AuotoInc = True
+        OpenItem.Fields(0).Name = "Nr" : OpenItem.Fields(0).Type = 3 : OpenItem.Fields(0).AutoInc = True
         OpenItem.Fields(1).Name = "Title" : OpenItem.Fields(1).Type = 130 : OpenItem.Fields(1).Len = 100
         OpenItem.Fields(2).Name = "DueDate" : OpenItem.Fields(2).Type = 7
         OpenItem.Fields(3).Name = "Documents" : OpenItem.Fields(3).Type = 11

@@ -181,7 +181,7 @@ Public Class OpenItemTests
         Dim doc As frmDocument = Global.QUARETRO.My.MyProject.Forms.frmDocument
         doc.Show()
         Run(f, "cmd4_Click", f.cmd4, EventArgs.Empty)
-        Assert.Equal({2, n1}, {CInt(doc.nType), CInt(doc.nTypeNr)})
+        Assert.Equal({2, n1}, {CInt(doc.nType), doc.nTypeNr})
         ' The same name dropped there from a folder with an apostrophe replaces it (OK), with that folder.
         Dim sDir As String = IO.Path.Combine(TestFolder, "Anna's")
         IO.Directory.CreateDirectory(sDir)

@@ -14,9 +14,7 @@ Public Class DBMainToolDA
     ''' The returned reader holds the shared connection until the caller closes it.
     ''' </summary>
     Function ReadData(ByVal sSQL As String) As DbDataReader
-        Dim cOBJData As DbDataReader
-        cOBJData = DB.ExecuteReader(CommandType.Text, sSQL)
-        Return cOBJData
+        Return DB.ExecuteReader(CommandType.Text, sSQL)
     End Function
     Sub New(ByVal Factory As Integer, ByVal sConn As String)
         DB = New DbMainHelperDA()

@@ -6,8 +6,7 @@ Public Class DBTempToolDA
     End Sub
 
     Public Function ReadData(ByVal sSQL As String) As System.Data.Common.DbDataReader
-        Dim dr As System.Data.Common.DbDataReader = DB.ExecuteReader(CommandType.Text, sSQL)
-        Return dr
+        Return DB.ExecuteReader(CommandType.Text, sSQL)
     End Function
     Public Sub New(ByVal Factory As Integer, ByVal sConn As String)
         ' Factory must be 1 to 5 to match Providers. The connection string is stored and applied

@@ -93,14 +93,14 @@ Public Class DatabaseFunctionDA
                     Case 5  ' Double
                         sql = sql & "[" & WhatTable.Fields(i).Name & "] [float] NULL "
                     Case 2  ' Integer
-                        If WhatTable.Fields(i).AuotoInc = True Then
+                        If WhatTable.Fields(i).AutoInc = True Then
                             sql = sql & "[" & WhatTable.Fields(i).Name & "] [smallint]  IDENTITY "
                         Else
                             sql = sql & "[" & WhatTable.Fields(i).Name & "] [smallint] NULL "
 
                         End If
                     Case 3  ' Long
-                        If WhatTable.Fields(i).AuotoInc = True Then
+                        If WhatTable.Fields(i).AutoInc = True Then
                             sql = sql & "[" & WhatTable.Fields(i).Name & "] [int]  IDENTITY "
                         Else
                             sql = sql & "[" & WhatTable.Fields(i).Name & "] [int] NULL "
@@ -165,13 +165,13 @@ Public Class DatabaseFunctionDA
                     Case 5  ' Double
                         sql = sql & "[" & WhatTable.Fields(i).Name & "] DOUBLE "
                     Case 2  ' Integer
-                        If WhatTable.Fields(i).AuotoInc = True Then
+                        If WhatTable.Fields(i).AutoInc = True Then
                             sql = sql & "[" & WhatTable.Fields(i).Name & "] AUTOINCREMENT "
                         Else
                             sql = sql & "[" & WhatTable.Fields(i).Name & "] SMALLINT "
                         End If
                     Case 3  ' Long
-                        If WhatTable.Fields(i).AuotoInc = True Then
+                        If WhatTable.Fields(i).AutoInc = True Then
                             sql = sql & "[" & WhatTable.Fields(i).Name & "] AUTOINCREMENT "
                         Else
                             sql = sql & "[" & WhatTable.Fields(i).Name & "] LONG "
@@ -299,7 +299,7 @@ Public Class DatabaseFunctionDA
         If sPass = "" Then sPass = "YOUR_DB_PASSWORD"
 
         If nWhatDatabaseType = 1 Then
-            If Factory = 2 Then
+            If Factory = DbMainHelperDA.Providers.OleDb Then
                 If bWinAuthentication Then
                     sConnection = "Provider=SQLOLEDB.1;"
                     sConnection = sConnection & "Integrated Security=SSPI;"

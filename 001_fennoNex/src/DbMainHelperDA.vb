@@ -45,8 +45,8 @@ Public Class DbMainHelperDA
             Con = oProviderFactory.CreateConnection()
             End Set
     End Property
-    Private Shared Function GetFactoryByProvider(ByVal oGetFactory As Providers) As String
-        Select Case oGetFactory
+    Private Shared Function GetFactoryByProvider(ByVal oProvider As Providers) As String
+        Select Case oProvider
             Case Providers.Odbc : Return "System.Data.Odbc"
             Case Providers.OleDb : Return "System.Data.OleDb"
             Case Providers.OracleClient : Return "System.Data.OracleClient"
@@ -123,12 +123,12 @@ Public Class DbMainHelperDA
             'Commit Transcation 
             m_tran.Commit()
             Return val
-        Catch odbc As DbException
+        Catch DbEx As DbException
             'rollback Transcation in case any error occured
             If m_tran IsNot Nothing Then m_tran.Rollback()
             ' Only the message of a DbException survives here, while other exceptions are kept as
             ' InnerException.
-            Throw New Exception("DB Exception " + odbc.Message)
+            Throw New Exception("DB Exception " + DbEx.Message)
 
         Catch ex As Exception
             If m_tran IsNot Nothing Then m_tran.Rollback()
@@ -171,10 +171,10 @@ Public Class DbMainHelperDA
             'Commit Transcation 
             m_tran.Commit()
             Return val
-        Catch odbc As DbException
+        Catch DbEx As DbException
             'rollback Transcation in case any error occured
             If m_tran IsNot Nothing Then m_tran.Rollback()
-            Throw New Exception("DB Exception " + odbc.Message)
+            Throw New Exception("DB Exception " + DbEx.Message)
 
         Catch ex As Exception
             If m_tran IsNot Nothing Then m_tran.Rollback()
@@ -277,8 +277,8 @@ Public Class DbMainHelperDA
                 Next parm
             End If
             Return _Val
-        Catch odbc As DbException
-            Throw New Exception("SQL Exception ", odbc)
+        Catch DbEx As DbException
+            Throw New Exception("SQL Exception ", DbEx)
         Catch ex As Exception
             Throw New Exception("ExecuteReader", ex)
         Finally
@@ -301,7 +301,6 @@ Public Class DbMainHelperDA
         Dim m_cmd As DbCommand = Con.CreateCommand
         'First ,Get the Provider Factory to create the command
         Dim m_da As DbDataAdapter = oProviderFactory.CreateDataAdapter()
-        Dim val As DataRow = Nothing
         Dim oDT As New DataTable
         Try
             PrepareCommand(m_cmd, Con, cmdType, cmdText, cmdParms)
@@ -311,8 +310,7 @@ Public Class DbMainHelperDA
             If oDT.Rows.Count = 0 Then
                 Return Nothing
             End If
-            val = oDT.Rows(0)
-            Return val
+            Return oDT.Rows(0)
         Catch ex As DbException
             Throw New Exception("DB Exception ", ex)
 
@@ -330,7 +328,7 @@ Public Class DbMainHelperDA
     ''' Writes the added, modified and deleted rows of oTable back through commands built from
     ''' cmdText. cmdText must be a SELECT over a single table that includes its key column.
     ''' </summary>
-    Public Overloads Shared Function ExcuteAdapter(ByVal oTable As DataTable, ByVal cmdText As String, Optional ByRef lngMaxID As Long = 0) As Boolean
+    Public Overloads Shared Function ExecuteAdapter(ByVal oTable As DataTable, ByVal cmdText As String, Optional ByRef lngMaxID As Long = 0) As Boolean
 
         If Con.State <> ConnectionState.Open Then Con.ConnectionString = _connectionString
 
@@ -362,9 +360,9 @@ Public Class DbMainHelperDA
             If oID IsNot Nothing AndAlso Not IsDBNull(oID) Then lngMaxID = CLng(oID)
             m_tran.Commit()
             Return True
-        Catch odbc As DbException
+        Catch DbEx As DbException
             If m_tran IsNot Nothing Then m_tran.Rollback()
-            Throw New Exception("DB Exception ", odbc)
+            Throw New Exception("DB Exception ", DbEx)
         Catch ex As System.Exception
             If m_tran IsNot Nothing Then m_tran.Rollback()
             Throw New Exception("ExeculateAdapter", ex)

@@ -41,9 +41,9 @@ Public Class DbTempHelperDA
         End Get
     End Property ' Property Factory
 
-    Private Shared Function GetFactoryByProvider(ByVal oGetFactory As Providers) As String
+    Private Shared Function GetFactoryByProvider(ByVal oProvider As Providers) As String
         Dim sFactory As String = ""
-        Select Case oGetFactory
+        Select Case oProvider
             Case Providers.Odbc
                 sFactory = "System.Data.Odbc"
             Case Providers.OleDb
@@ -293,7 +293,6 @@ Public Class DbTempHelperDA
         cmd = Con.CreateCommand
         da = oProviderFactory.CreateDataAdapter
 
-        Dim datarow As DataRow = Nothing
         Dim dt As New DataTable
         Try
             PrepareCommand(cmd, Con, cmdType, cmdText, cmdParms)
@@ -305,8 +304,7 @@ Public Class DbTempHelperDA
             If (dt.Rows.Count = 0) Then
                 Return Nothing
             Else
-                datarow = dt.Rows(0)
-                Return datarow
+                Return dt.Rows(0)
             End If
         Catch sqlEx As System.Data.Common.DbException
             Throw New Exception("DB Exception ", sqlEx)
@@ -323,7 +321,7 @@ Public Class DbTempHelperDA
     ''' Saves the pending changes of oTable through commands derived from cmdText, all inside one
     ''' transaction.
     ''' </summary>
-    Public Shared Function ExcuteAdapter(ByVal oTable As Data.DataTable, ByVal cmdText As String, Optional ByRef lngMaxID As Long = 0) As Boolean
+    Public Shared Function ExecuteAdapter(ByVal oTable As Data.DataTable, ByVal cmdText As String, Optional ByRef lngMaxID As Long = 0) As Boolean
         If (Con.State = ConnectionState.Open) = False Then
             Con.ConnectionString = _connectionString
         End If

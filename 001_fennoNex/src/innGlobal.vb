@@ -20,7 +20,7 @@ Namespace Global.inntactDeclares
             Public Name As String
             Public Type As Integer
             Public Len As Integer
-            Public AuotoInc As Boolean
+            Public AutoInc As Boolean
         End Structure
 
         Public Structure TableType

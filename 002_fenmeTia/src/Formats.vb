@@ -275,7 +275,7 @@ Public Class Formats
             sWSTemp = ""
             ' Digits are read back in pairs; the count is always even, so none is dropped.
             For iPos = 1 To Len(sWSTemp1) \ 2
-                sWSTemp = sWSTemp & CStr(Chr(CInt(Val("&H" & Mid(sWSTemp1, iPos * 2 - 1, 2)))))
+                sWSTemp = sWSTemp & Chr(CInt(Val("&H" & Mid(sWSTemp1, iPos * 2 - 1, 2))))
             Next iPos
 
         Catch ex As Exception
@@ -363,7 +363,6 @@ Public Class Formats
     Function GVal(ByVal msg As String) As String
 
         Dim TmpMsg As String = String.Empty
-        Dim IsValMsg As String = Nothing
         Dim Neg As Boolean
         Dim negMatch As String = "-"
         Dim match As System.Text.RegularExpressions.Match
@@ -377,8 +376,7 @@ Public Class Formats
         For Each match In matches
             TmpMsg = TmpMsg & match.ToString
         Next
-        IsValMsg = TmpMsg
-        Neg = (IsValMsg.Contains(negMatch))
+        Neg = TmpMsg.Contains(negMatch)
         If Not Neg Then
             TmpMsg = ""
             matches = System.Text.RegularExpressions.Regex.Matches(msg, "[0-9.+]")
@@ -628,11 +626,7 @@ Public Class Formats
     ''' </summary>
     Private Function CheckIsNumeric(ByVal txtBox As TextBox, ByVal chr As Char) As Char
 
-        Dim sValue As String
-
-        sValue = txtBox.Text & chr
-
-        If IsNumeric(sValue) Then
+        If IsNumeric(txtBox.Text & chr) Then
             CheckIsNumeric = chr
         End If
 

@@ -237,7 +237,7 @@ Public Class INIManager
         Dim firstChar As String = String.Empty
         Dim ptr As Integer
         Dim sTemp As String = String.Empty
-        Dim temP1 As String = String.Empty
+        Dim sProfileFolder As String = String.Empty
 
         ' Outside the Try, so an unset Windir throws out of this function.
         Dim objInitVars As New InitVars
@@ -248,7 +248,7 @@ Public Class INIManager
             If strResult <> String.Empty Then
                 'trim off last \
                 strResult = strResult.Substring(0, strResult.LastIndexOf("\"))
-                temP1 = strResult.Trim
+                sProfileFolder = strResult.Trim
 
                 'reference folder name
                 If Right(strResult, 1) <> "\" Then
@@ -270,9 +270,9 @@ Public Class INIManager
                     Else
                         If strResult.Substring(0, 2) = "\\" Then 'check windows share drive type, exisiting drive will not give path for // folder type eg "\\c" 
                             'put drive letter in buffer
-                            ptr = temP1.LastIndexOf("\") 'return position of last occurance of "\"
-                            temP1 = Right(temP1, temP1.Length - (ptr + 1)).Trim
-                            strResult = "C:\users\" & temP1 & "\" & winDir & "\mivelor.ini"
+                            ptr = sProfileFolder.LastIndexOf("\") 'return position of last occurance of "\"
+                            sProfileFolder = Right(sProfileFolder, sProfileFolder.Length - (ptr + 1)).Trim
+                            strResult = "C:\users\" & sProfileFolder & "\" & winDir & "\mivelor.ini"
                             mivelorIniFile = strResult.Trim
                             ' INIFilename changes here and stays changed even when the
                             ' fallback below is used.

@@ -71,7 +71,7 @@ Module modCreateTable
         ' The table name is "Employees" while the variable is Employee; GetTableNames(1, 4) must
         ' return the table name, not the variable name.
         Employee.Name = "Employees"
-        Employee.Fields(0).Name = "Nr" : Employee.Fields(0).Type = 3 : Employee.Fields(0).AuotoInc = True
+        Employee.Fields(0).Name = "Nr" : Employee.Fields(0).Type = 3 : Employee.Fields(0).AutoInc = True
         Employee.Fields(1).Name = "Initials" : Employee.Fields(1).Type = 130 : Employee.Fields(1).Len = 10
         Employee.Fields(2).Name = "LastName" : Employee.Fields(2).Type = 130 : Employee.Fields(2).Len = 50
         Employee.Fields(3).Name = "FirstName" : Employee.Fields(3).Type = 130 : Employee.Fields(3).Len = 50
@@ -96,7 +96,7 @@ Module modCreateTable
         ' The name contains a space, and GetTableNames(1, 5) must return it exactly as written.
         MeetingType.Name = "Meeting Type"
 
-        MeetingType.Fields(0).Name = "Nr" : MeetingType.Fields(0).Type = 3 : MeetingType.Fields(0).AuotoInc = True
+        MeetingType.Fields(0).Name = "Nr" : MeetingType.Fields(0).Type = 3 : MeetingType.Fields(0).AutoInc = True
         MeetingType.Fields(1).Name = "Description" : MeetingType.Fields(1).Type = 130 : MeetingType.Fields(1).Len = 100
         MeetingType.Fields(2).Name = "Description1" : MeetingType.Fields(2).Type = 130 : MeetingType.Fields(2).Len = 100
         MeetingType.Fields(3).Name = "Description2" : MeetingType.Fields(3).Type = 130 : MeetingType.Fields(3).Len = 100
@@ -111,7 +111,7 @@ Module modCreateTable
         ' separately; a change to one is not carried to the others.
         Category.Name = "Category"
 
-        Category.Fields(0).Name = "Nr" : Category.Fields(0).Type = 3 : Category.Fields(0).AuotoInc = True
+        Category.Fields(0).Name = "Nr" : Category.Fields(0).Type = 3 : Category.Fields(0).AutoInc = True
         Category.Fields(1).Name = "Description" : Category.Fields(1).Type = 130 : Category.Fields(1).Len = 100
         Category.Fields(2).Name = "Description1" : Category.Fields(2).Type = 130 : Category.Fields(2).Len = 100
         Category.Fields(3).Name = "Description2" : Category.Fields(3).Type = 130 : Category.Fields(3).Len = 100
@@ -127,7 +127,7 @@ Module modCreateTable
         Phase.Name = "Phase"
 
 
-        Phase.Fields(0).Name = "Nr" : Phase.Fields(0).Type = 3 : Phase.Fields(0).AuotoInc = True
+        Phase.Fields(0).Name = "Nr" : Phase.Fields(0).Type = 3 : Phase.Fields(0).AutoInc = True
         Phase.Fields(1).Name = "Description" : Phase.Fields(1).Type = 130 : Phase.Fields(1).Len = 100
         Phase.Fields(2).Name = "Description1" : Phase.Fields(2).Type = 130 : Phase.Fields(2).Len = 100
         Phase.Fields(3).Name = "Description2" : Phase.Fields(3).Type = 130 : Phase.Fields(3).Len = 100
@@ -144,7 +144,7 @@ Module modCreateTable
         ' MainMeeting, MainOI, MainResult, MainTask, MainTestProcess, MainCostControl and
         ' MainCostControl2 all use these same nine columns and lengths. Each copy is written out
         ' separately, so a change to one layout must be repeated in the others by hand.
-        MainMeeting.Fields(0).Name = "Nr" : MainMeeting.Fields(0).Type = 3 : MainMeeting.Fields(0).AuotoInc = True
+        MainMeeting.Fields(0).Name = "Nr" : MainMeeting.Fields(0).Type = 3 : MainMeeting.Fields(0).AutoInc = True
         MainMeeting.Fields(1).Name = "Code" : MainMeeting.Fields(1).Type = 130 : MainMeeting.Fields(1).Len = 250
         MainMeeting.Fields(2).Name = "Description" : MainMeeting.Fields(2).Type = 130 : MainMeeting.Fields(2).Len = 250
 
@@ -165,7 +165,7 @@ Module modCreateTable
         ReDim MainOI.Fields(8) : ReDim MainOI.Indexes(0) : ReDim MainOI.Indexes(0).Fields(0)
         MainOI.Name = "MainOI"
 
-        MainOI.Fields(0).Name = "Nr" : MainOI.Fields(0).Type = 3 : MainOI.Fields(0).AuotoInc = True
+        MainOI.Fields(0).Name = "Nr" : MainOI.Fields(0).Type = 3 : MainOI.Fields(0).AutoInc = True
         MainOI.Fields(1).Name = "Code" : MainOI.Fields(1).Type = 130 : MainOI.Fields(1).Len = 250
         MainOI.Fields(2).Name = "Description" : MainOI.Fields(2).Type = 130 : MainOI.Fields(2).Len = 250
 
@@ -183,7 +183,7 @@ Module modCreateTable
         ReDim MainResult.Fields(8) : ReDim MainResult.Indexes(0) : ReDim MainResult.Indexes(0).Fields(0)
         MainResult.Name = "MainResult"
 
-        MainResult.Fields(0).Name = "Nr" : MainResult.Fields(0).Type = 3 : MainResult.Fields(0).AuotoInc = True
+        MainResult.Fields(0).Name = "Nr" : MainResult.Fields(0).Type = 3 : MainResult.Fields(0).AutoInc = True
         MainResult.Fields(1).Name = "Code" : MainResult.Fields(1).Type = 130 : MainResult.Fields(1).Len = 250
         MainResult.Fields(2).Name = "Description" : MainResult.Fields(2).Type = 130 : MainResult.Fields(2).Len = 250
 
@@ -205,7 +205,7 @@ Module modCreateTable
         OpenItem.Name = "Open Item"
 
 
-        OpenItem.Fields(0).Name = "Nr" : OpenItem.Fields(0).Type = 3 : OpenItem.Fields(0).AuotoInc = True
+        OpenItem.Fields(0).Name = "Nr" : OpenItem.Fields(0).Type = 3 : OpenItem.Fields(0).AutoInc = True
         OpenItem.Fields(1).Name = "MeetingType" : OpenItem.Fields(1).Type = 3
         OpenItem.Fields(2).Name = "RefNr" : OpenItem.Fields(2).Type = 3
         OpenItem.Fields(3).Name = "Category" : OpenItem.Fields(3).Type = 3
@@ -248,7 +248,7 @@ Module modCreateTable
         ' item, or both.
         Activities.Name = "Activities"
 
-        Activities.Fields(0).Name = "Nr" : Activities.Fields(0).Type = 3 : Activities.Fields(0).AuotoInc = True
+        Activities.Fields(0).Name = "Nr" : Activities.Fields(0).Type = 3 : Activities.Fields(0).AutoInc = True
         Activities.Fields(1).Name = "ResultNr" : Activities.Fields(1).Type = 3
         ' Each measure comes as an IS and a Target pair, from DurationIS/DurationTarget down to
         ' EndDateIS/EndDateTarget.
@@ -277,7 +277,7 @@ Module modCreateTable
 
         ' Type and TypeNr are both Type 3 numbers; the table itself only stores them and says
         ' nothing about what they point to.
-        Documents.Fields(0).Name = "Nr" : Documents.Fields(0).Type = 3 : Documents.Fields(0).AuotoInc = True
+        Documents.Fields(0).Name = "Nr" : Documents.Fields(0).Type = 3 : Documents.Fields(0).AutoInc = True
         Documents.Fields(1).Name = "Type" : Documents.Fields(1).Type = 3
         Documents.Fields(2).Name = "TypeNr" : Documents.Fields(2).Type = 3
         Documents.Fields(3).Name = "Document" : Documents.Fields(3).Type = 130 : Documents.Fields(3).Len = 100
@@ -291,7 +291,7 @@ Module modCreateTable
         ReDim Meeting.Fields(15) : ReDim Meeting.Indexes(0) : ReDim Meeting.Indexes(0).Fields(0)
         Meeting.Name = "Meeting"
 
-        Meeting.Fields(0).Name = "Nr" : Meeting.Fields(0).Type = 3 : Meeting.Fields(0).AuotoInc = True
+        Meeting.Fields(0).Name = "Nr" : Meeting.Fields(0).Type = 3 : Meeting.Fields(0).AutoInc = True
         Meeting.Fields(1).Name = "MeetingType" : Meeting.Fields(1).Type = 3
         Meeting.Fields(2).Name = "Title" : Meeting.Fields(2).Type = 130 : Meeting.Fields(2).Len = 150
         Meeting.Fields(3).Name = "MeetingText" : Meeting.Fields(3).Type = 203
@@ -317,7 +317,7 @@ Module modCreateTable
         ReDim Result.Fields(17) : ReDim Result.Indexes(0) : ReDim Result.Indexes(0).Fields(0)
         Result.Name = "Result"
 
-        Result.Fields(0).Name = "Nr" : Result.Fields(0).Type = 3 : Result.Fields(0).AuotoInc = True
+        Result.Fields(0).Name = "Nr" : Result.Fields(0).Type = 3 : Result.Fields(0).AutoInc = True
         ' Show holds a single character, as in Open Item and Task.
         Result.Fields(1).Name = "Show" : Result.Fields(1).Type = 130 : Result.Fields(1).Len = 1
 
@@ -354,7 +354,7 @@ Module modCreateTable
 
         ' Participant only links two numbers, Meeting and Participant, under its own counter;
         ' nothing in this definition stops the same pair from appearing twice.
-        Participant.Fields(0).Name = "Nr" : Participant.Fields(0).Type = 3 : Participant.Fields(0).AuotoInc = True
+        Participant.Fields(0).Name = "Nr" : Participant.Fields(0).Type = 3 : Participant.Fields(0).AutoInc = True
         Participant.Fields(1).Name = "Meeting" : Participant.Fields(1).Type = 3
         Participant.Fields(2).Name = "Participant" : Participant.Fields(2).Type = 3
 
@@ -368,7 +368,7 @@ Module modCreateTable
         ' separate definitions.
         Invitation.Name = "Invitation"
 
-        Invitation.Fields(0).Name = "Nr" : Invitation.Fields(0).Type = 3 : Invitation.Fields(0).AuotoInc = True
+        Invitation.Fields(0).Name = "Nr" : Invitation.Fields(0).Type = 3 : Invitation.Fields(0).AutoInc = True
         Invitation.Fields(1).Name = "Meeting" : Invitation.Fields(1).Type = 3
         Invitation.Fields(2).Name = "Title" : Invitation.Fields(2).Type = 130 : Invitation.Fields(2).Len = 150
         Invitation.Fields(3).Name = "PlaceTime" : Invitation.Fields(3).Type = 130 : Invitation.Fields(3).Len = 150
@@ -383,7 +383,7 @@ Module modCreateTable
         ReDim MStructure.Fields(11) : ReDim MStructure.Indexes(0) : ReDim MStructure.Indexes(0).Fields(0)
         MStructure.Name = "MStructure"
 
-        MStructure.Fields(0).Name = "Nr" : MStructure.Fields(0).Type = 3 : MStructure.Fields(0).AuotoInc = True
+        MStructure.Fields(0).Name = "Nr" : MStructure.Fields(0).Type = 3 : MStructure.Fields(0).AutoInc = True
         ' MStructure uses 150 characters for Code, Group, SubGroup and Element, shorter than the
         ' 250 of the Main tables. Text copied from a Main table can exceed these columns.
         MStructure.Fields(1).Name = "Code" : MStructure.Fields(1).Type = 130 : MStructure.Fields(1).Len = 150
@@ -413,7 +413,7 @@ Module modCreateTable
         ' both DateEntered and DateEdited.
         Task.Name = "Task"
 
-        Task.Fields(0).Name = "Nr" : Task.Fields(0).Type = 3 : Task.Fields(0).AuotoInc = True
+        Task.Fields(0).Name = "Nr" : Task.Fields(0).Type = 3 : Task.Fields(0).AutoInc = True
         Task.Fields(1).Name = "Show" : Task.Fields(1).Type = 130 : Task.Fields(1).Len = 1
 
         Task.Fields(2).Name = "EntryDate" : Task.Fields(2).Type = 7
@@ -456,7 +456,7 @@ Module modCreateTable
 
         ' ResultOI links a ResultNr to an OINr under its own counter; the same pair can be stored
         ' more than once.
-        ResultOI.Fields(0).Name = "Nr" : ResultOI.Fields(0).Type = 3 : ResultOI.Fields(0).AuotoInc = True
+        ResultOI.Fields(0).Name = "Nr" : ResultOI.Fields(0).Type = 3 : ResultOI.Fields(0).AutoInc = True
         ResultOI.Fields(1).Name = "ResultNr" : ResultOI.Fields(1).Type = 3
         ResultOI.Fields(2).Name = "OINr" : ResultOI.Fields(2).Type = 3
 
@@ -468,7 +468,7 @@ Module modCreateTable
         ReDim MDetails.Fields(17) : ReDim MDetails.Indexes(0) : ReDim MDetails.Indexes(0).Fields(0)
         MDetails.Name = "MDetails"
 
-        MDetails.Fields(0).Name = "Nr" : MDetails.Fields(0).Type = 3 : MDetails.Fields(0).AuotoInc = True
+        MDetails.Fields(0).Name = "Nr" : MDetails.Fields(0).Type = 3 : MDetails.Fields(0).AutoInc = True
         ' MDetails also uses 150 characters for Code, Group, SubGroup and Element, not the 250 of
         ' the Main tables.
         MDetails.Fields(1).Name = "Code" : MDetails.Fields(1).Type = 130 : MDetails.Fields(1).Len = 150
@@ -505,7 +505,7 @@ Module modCreateTable
         ReDim MainTask.Fields(8) : ReDim MainTask.Indexes(0) : ReDim MainTask.Indexes(0).Fields(0)
         MainTask.Name = "MainTask"
 
-        MainTask.Fields(0).Name = "Nr" : MainTask.Fields(0).Type = 3 : MainTask.Fields(0).AuotoInc = True
+        MainTask.Fields(0).Name = "Nr" : MainTask.Fields(0).Type = 3 : MainTask.Fields(0).AutoInc = True
         MainTask.Fields(1).Name = "Code" : MainTask.Fields(1).Type = 130 : MainTask.Fields(1).Len = 250
         MainTask.Fields(2).Name = "Description" : MainTask.Fields(2).Type = 130 : MainTask.Fields(2).Len = 250
 
@@ -524,7 +524,7 @@ Module modCreateTable
         ReDim Protocol.Fields(5) : ReDim Protocol.Indexes(0) : ReDim Protocol.Indexes(0).Fields(0)
         Protocol.Name = "Protocol"
 
-        Protocol.Fields(0).Name = "Nr" : Protocol.Fields(0).Type = 3 : Protocol.Fields(0).AuotoInc = True
+        Protocol.Fields(0).Name = "Nr" : Protocol.Fields(0).Type = 3 : Protocol.Fields(0).AutoInc = True
         Protocol.Fields(1).Name = "Meeting" : Protocol.Fields(1).Type = 3
         Protocol.Fields(2).Name = "Title" : Protocol.Fields(2).Type = 130 : Protocol.Fields(2).Len = 150
         Protocol.Fields(3).Name = "PlaceTime" : Protocol.Fields(3).Type = 130 : Protocol.Fields(3).Len = 150
@@ -542,7 +542,7 @@ Module modCreateTable
 
         ' Fields prefixed P and T form two parallel sets (responsible, due date, date done,
         ' expenditure, memo). Only the T set has a status column, TStatus, of up to 20 characters.
-        TestProcess.Fields(0).Name = "Nr" : TestProcess.Fields(0).Type = 3 : TestProcess.Fields(0).AuotoInc = True
+        TestProcess.Fields(0).Name = "Nr" : TestProcess.Fields(0).Type = 3 : TestProcess.Fields(0).AutoInc = True
 
         TestProcess.Fields(1).Name = "PResponsible" : TestProcess.Fields(1).Type = 3
         TestProcess.Fields(2).Name = "PDueDate" : TestProcess.Fields(2).Type = 7
@@ -575,7 +575,7 @@ Module modCreateTable
         ReDim MainTestProcess.Fields(8) : ReDim MainTestProcess.Indexes(0) : ReDim MainTestProcess.Indexes(0).Fields(0)
         MainTestProcess.Name = "MainTestProcess"
 
-        MainTestProcess.Fields(0).Name = "Nr" : MainTestProcess.Fields(0).Type = 3 : MainTestProcess.Fields(0).AuotoInc = True
+        MainTestProcess.Fields(0).Name = "Nr" : MainTestProcess.Fields(0).Type = 3 : MainTestProcess.Fields(0).AutoInc = True
         MainTestProcess.Fields(1).Name = "Code" : MainTestProcess.Fields(1).Type = 130 : MainTestProcess.Fields(1).Len = 250
         MainTestProcess.Fields(2).Name = "Description" : MainTestProcess.Fields(2).Type = 130 : MainTestProcess.Fields(2).Len = 250
 
@@ -596,7 +596,7 @@ Module modCreateTable
         MVersion.Name = "MVersion"
 
         ' MVersion holds only a counter and a description of up to 50 characters.
-        MVersion.Fields(0).Name = "Nr" : MVersion.Fields(0).Type = 3 : MVersion.Fields(0).AuotoInc = True
+        MVersion.Fields(0).Name = "Nr" : MVersion.Fields(0).Type = 3 : MVersion.Fields(0).AutoInc = True
         MVersion.Fields(1).Name = "Description" : MVersion.Fields(1).Type = 130 : MVersion.Fields(1).Len = 50
 
         MVersion.Indexes(0).Name = "PrimaryKey" : MVersion.Indexes(0).Fields(0).Name = "Nr" : MVersion.Indexes(0).PrimaryKey = True
@@ -608,7 +608,7 @@ Module modCreateTable
         ReDim StatusDefinition.Fields(2) : ReDim StatusDefinition.Indexes(0) : ReDim StatusDefinition.Indexes(0).Fields(0)
         StatusDefinition.Name = "StatusDefinition"
 
-        StatusDefinition.Fields(0).Name = "Nr" : StatusDefinition.Fields(0).Type = 3 : StatusDefinition.Fields(0).AuotoInc = True
+        StatusDefinition.Fields(0).Name = "Nr" : StatusDefinition.Fields(0).Type = 3 : StatusDefinition.Fields(0).AutoInc = True
         StatusDefinition.Fields(1).Name = "Description" : StatusDefinition.Fields(1).Type = 130 : StatusDefinition.Fields(1).Len = 50
         StatusDefinition.Fields(2).Name = "Description2" : StatusDefinition.Fields(2).Type = 130 : StatusDefinition.Fields(2).Len = 50
 
@@ -620,7 +620,7 @@ Module modCreateTable
         ReDim MainCostControl.Fields(8) : ReDim MainCostControl.Indexes(0) : ReDim MainCostControl.Indexes(0).Fields(0)
         MainCostControl.Name = "MainCostControl"
 
-        MainCostControl.Fields(0).Name = "Nr" : MainCostControl.Fields(0).Type = 3 : MainCostControl.Fields(0).AuotoInc = True
+        MainCostControl.Fields(0).Name = "Nr" : MainCostControl.Fields(0).Type = 3 : MainCostControl.Fields(0).AutoInc = True
         MainCostControl.Fields(1).Name = "Code" : MainCostControl.Fields(1).Type = 130 : MainCostControl.Fields(1).Len = 250
         MainCostControl.Fields(2).Name = "Description" : MainCostControl.Fields(2).Type = 130 : MainCostControl.Fields(2).Len = 250
 
@@ -640,7 +640,7 @@ Module modCreateTable
         ' derives them from Rate, Effort or FixedCost, so whatever writes a row must fill them.
         CostControl.Name = "CostControl"
 
-        CostControl.Fields(0).Name = "Nr" : CostControl.Fields(0).Type = 3 : CostControl.Fields(0).AuotoInc = True
+        CostControl.Fields(0).Name = "Nr" : CostControl.Fields(0).Type = 3 : CostControl.Fields(0).AutoInc = True
         CostControl.Fields(1).Name = "Employee" : CostControl.Fields(1).Type = 3
         CostControl.Fields(2).Name = "PerformanceType" : CostControl.Fields(2).Type = 3
         CostControl.Fields(3).Name = "Rate" : CostControl.Fields(3).Type = 5
@@ -662,7 +662,7 @@ Module modCreateTable
 
         ' MainCostControl2 repeats the nine-column layout of MainCostControl as a separate table,
         ' number 28 against 26.
-        MainCostControl2.Fields(0).Name = "Nr" : MainCostControl2.Fields(0).Type = 3 : MainCostControl2.Fields(0).AuotoInc = True
+        MainCostControl2.Fields(0).Name = "Nr" : MainCostControl2.Fields(0).Type = 3 : MainCostControl2.Fields(0).AutoInc = True
         MainCostControl2.Fields(1).Name = "Code" : MainCostControl2.Fields(1).Type = 130 : MainCostControl2.Fields(1).Len = 250
         MainCostControl2.Fields(2).Name = "Description" : MainCostControl2.Fields(2).Type = 130 : MainCostControl2.Fields(2).Len = 250
 
@@ -682,7 +682,7 @@ Module modCreateTable
         PerformanceTypeS.Name = "PerformanceTypeS"
 
         ' Color holds 2 characters, VatCode 4, and Expense a single character.
-        PerformanceTypeS.Fields(0).Name = "Nr" : PerformanceTypeS.Fields(0).Type = 3 : PerformanceTypeS.Fields(0).AuotoInc = True
+        PerformanceTypeS.Fields(0).Name = "Nr" : PerformanceTypeS.Fields(0).Type = 3 : PerformanceTypeS.Fields(0).AutoInc = True
         PerformanceTypeS.Fields(1).Name = "Code" : PerformanceTypeS.Fields(1).Type = 130 : PerformanceTypeS.Fields(1).Len = 10
         PerformanceTypeS.Fields(2).Name = "Description" : PerformanceTypeS.Fields(2).Type = 130 : PerformanceTypeS.Fields(2).Len = 50
 
@@ -701,7 +701,7 @@ Module modCreateTable
         ProjectLink.Name = "ProjectLink"
 
         ' ProjectLink is table 30, the last number that CreateTable and GetTableNames know.
-        ProjectLink.Fields(0).Name = "Nr" : ProjectLink.Fields(0).Type = 3 : ProjectLink.Fields(0).AuotoInc = True
+        ProjectLink.Fields(0).Name = "Nr" : ProjectLink.Fields(0).Type = 3 : ProjectLink.Fields(0).AutoInc = True
         ProjectLink.Fields(1).Name = "EmpNr" : ProjectLink.Fields(1).Type = 3
         ProjectLink.Fields(2).Name = "LinkDatabase" : ProjectLink.Fields(2).Type = 130 : ProjectLink.Fields(2).Len = 100
         ProjectLink.Fields(3).Name = "LinkPath" : ProjectLink.Fields(3).Type = 130 : ProjectLink.Fields(3).Len = 100
