@@ -346,7 +346,7 @@ Partial Public Class frmResult
         Dim nNr As Long
         Dim sBody, sSender, sReturnCode, sSubject, sFileCre, sFileName As String
         Dim sPrio As String = String.Empty
-        Dim sCreExNr As String = String.Empty
+        Dim sLineValue As String = String.Empty
 
         DV1 = Nothing
         DV2 = Nothing
@@ -379,42 +379,42 @@ Partial Public Class frmResult
                     sBody = sBody & ShowMessage(496) & DRV1("Title").ToString.Trim & vbCrLf & vbCrLf
 
                     If DRV1("EntryDate").ToString.Trim <> "" Then
-                        sCreExNr = FormatDateTime(DRV1("EntryDate").ToString.Trim, DateFormat.ShortDate).ToString.Trim
+                        sLineValue = FormatDateTime(DRV1("EntryDate").ToString.Trim, DateFormat.ShortDate).Trim
                     Else
-                        sCreExNr = ""
+                        sLineValue = ""
                     End If
 
-                    sBody = sBody & ShowMessage(497) & sCreExNr & vbCrLf
+                    sBody = sBody & ShowMessage(497) & sLineValue & vbCrLf
 
                     sPrio = DRV1("Priority").ToString.Trim
                     ' Only L, M and H map to a priority text. Any other value leaves that line
                     ' blank.
                     If sPrio = "L" Then
-                        sCreExNr = ShowMessage(409)
+                        sLineValue = ShowMessage(409)
                     ElseIf sPrio = "M" Then
-                        sCreExNr = ShowMessage(408)
+                        sLineValue = ShowMessage(408)
                     ElseIf sPrio = "H" Then
-                        sCreExNr = ShowMessage(407)
+                        sLineValue = ShowMessage(407)
                     Else
-                        sCreExNr = ""
+                        sLineValue = ""
                     End If
 
-                    sBody = sBody & ShowMessage(498) & sCreExNr & vbCrLf
+                    sBody = sBody & ShowMessage(498) & sLineValue & vbCrLf
 
                     If DRV1("Deadline").ToString.Trim <> "" Then
-                        sCreExNr = FormatDateTime(DRV1("Deadline").ToString.Trim, DateFormat.ShortDate).ToString.Trim
+                        sLineValue = FormatDateTime(DRV1("Deadline").ToString.Trim, DateFormat.ShortDate).Trim
                     Else
-                        sCreExNr = ""
+                        sLineValue = ""
                     End If
-                    sBody = sBody & ShowMessage(1319) & sCreExNr & vbCrLf
+                    sBody = sBody & ShowMessage(1319) & sLineValue & vbCrLf
 
                     If DRV1("DateDone").ToString.Trim <> "" Then
-                        sCreExNr = FormatDateTime(DRV1("DateDone").ToString.Trim, DateFormat.ShortDate).ToString.Trim
+                        sLineValue = FormatDateTime(DRV1("DateDone").ToString.Trim, DateFormat.ShortDate).Trim
                     Else
-                        sCreExNr = ""
+                        sLineValue = ""
                     End If
 
-                    sBody = sBody & ShowMessage(1316) & sCreExNr & vbCrLf & vbCrLf
+                    sBody = sBody & ShowMessage(1316) & sLineValue & vbCrLf & vbCrLf
                     ' Comments are stored as RTF. Loading them into frmMain.rtf and reading Text
                     ' gives plain text for the body.
                     frmMain.rtf.Rtf = DRV1("Comments").ToString.Trim

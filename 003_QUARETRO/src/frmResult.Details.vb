@@ -48,12 +48,12 @@ Partial Public Class frmResult
                 ' "0" is treated the same as empty, meaning no person is assigned. Category and
                 ' Phase follow the same rule, but Priority checks only for empty.
                 If row.Item("Responsible").ToString() <> "" And row.Item("Responsible").ToString() <> "0" Then
-                    sTmp = Get4Combo(row.Item("Responsible".ToString), 1)
+                    sTmp = Get4Combo(row.Item("Responsible"), 1)
                     cbo4.Text = sTmp
                 End If
 
                 If row.Item("Requestor").ToString() <> "" And row.Item("Requestor").ToString() <> "0" Then
-                    sTmp = Get4Combo(row.Item("Requestor".ToString), 1)
+                    sTmp = Get4Combo(row.Item("Requestor"), 1)
                     cbo3.Text = sTmp
                 End If
 
@@ -161,7 +161,7 @@ Partial Public Class frmResult
                 End If
 
                 If row.Item("Version").ToString() <> "" Then
-                    sTmp = Get4Combo(row.Item("Version".ToString), 11)
+                    sTmp = Get4Combo(row.Item("Version"), 11)
                     cbo7.Text = sTmp
                 End If
 

@@ -166,7 +166,7 @@ Partial Public Class frmResult
                         If grd("Nr", grd.CurrentRow.Index).Value.ToString <> "" Then
                             ' Type 3 is the same document type that the drag-and-drop attachments
                             ' of this form use.
-                            frmDocument.nType = 3
+                            frmDocument.nType = DokArt.lResult
                             frmDocument.nTypeNr = Val(grd("Nr", grd.CurrentRow.Index).Value.ToString)
                             frmDocument.ShowDialog()
                             frmDocument.Dispose()
@@ -266,7 +266,7 @@ Partial Public Class frmResult
         If e.Button = MouseButtons.Right Then Exit Sub
         If grd.Rows.Count <> 0 Then
             ' A click on the column 0 header sorts by column 13.
-            If nCol = 0 Then nCol = 13 'bugfix for sorting changes
+            If nCol = 0 Then nCol = 13
             ' Only columns 4, 5, 6, 8, 10 and 13 (and 0 through the mapping above) are sortable.
             ' Clicks on other headers are ignored.
             If nCol = 4 Or nCol = 5 Or nCol = 6 Or nCol = 8 Or nCol = 10 Or nCol = 13 Then
@@ -302,7 +302,7 @@ Partial Public Class frmResult
             ' onto the last folder name.
             If F.Right(sTemp, 1) <> "\" Then sTemp &= "\"
             sTemp &= grd1("Document Name", grd1.CurrentRow.Index).Value.ToString
-            If IO.File.Exists(CStr(sTemp)) Then
+            If IO.File.Exists(sTemp) Then
                 ' Process.Start opens the file with the program associated with its extension.
                 System.Diagnostics.Process.Start(sTemp)
             Else
@@ -353,16 +353,16 @@ Partial Public Class frmResult
                     ' A true result from FilterDataDocs stores a new attachment. Otherwise the
                     ' user has to confirm with OK, the duplicate is deleted and the attachment is
                     ' saved with the last flag set to True.
-                    If FilterDataDocs(sFileTemp, 3, grd("Nr", grd.CurrentRow.Index).Value) Then
-                        SaveAttachment(sFileTemp, sPath, "Documents", 3, grd("Nr", grd.CurrentRow.Index).Value, False)
+                    If FilterDataDocs(sFileTemp, DokArt.lResult, grd("Nr", grd.CurrentRow.Index).Value) Then
+                        SaveAttachment(sFileTemp, sPath, "Documents", DokArt.lResult, grd("Nr", grd.CurrentRow.Index).Value, False)
                         ' The source folder is the dropped path minus the file name. For example,
                         ' "C:\in\a.pdf" (11 chars) minus "a.pdf" (5) gives "C:\in\".
                         sPath = Microsoft.VisualBasic.Left(V, (V.Length - nVal)).Trim
                         CopyFilesDoc2(sPath, sFileTemp)
                     Else
                         If MsgBoxResult.Ok = MsgBox(ShowMessage(1334), MsgBoxStyle.OkCancel, sFileTemp) Then
-                            DeleteDupDoc(CStr(sFileTemp), 3)
-                            SaveAttachment(sFileTemp, sPath, "Documents", 3, grd("Nr", grd.CurrentRow.Index).Value, True)
+                            DeleteDupDoc(sFileTemp, DokArt.lResult)
+                            SaveAttachment(sFileTemp, sPath, "Documents", DokArt.lResult, grd("Nr", grd.CurrentRow.Index).Value, True)
                             sPath = Microsoft.VisualBasic.Left(V, (V.Length - nVal)).Trim
                             CopyFilesDoc2(sPath, sFileTemp)
                         End If
@@ -481,7 +481,7 @@ Partial Public Class frmResult
                     i = 0
                     ReDim Preserve arrField(i)
                     arrField(i).Name = "Type"
-                    arrField(i).Value = CStr(2)
+                    arrField(i).Value = "2"
                     arrField(i).Validate = False
                     arrField(i).bNum = False
                     i += 1

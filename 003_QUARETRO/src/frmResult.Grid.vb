@@ -161,7 +161,7 @@ Partial Public Class frmResult
                             ' Header text stored in the language file under this form name and
                             ' "grd_col" plus the index overrides the default caption. An empty
                             ' entry falls back to ColumnName.
-                            sTmp = profile.ReadProfileString(Me.Name, "grd_col" & CType(nix, String), g_sFrmLngFile)
+                            sTmp = profile.ReadProfileString(Me.Name, "grd_col" & nix, g_sFrmLngFile)
                             If sTmp = "" Then
                                 sTmp = arrGrdCol(nix).ColumnName
                             End If
@@ -233,8 +233,8 @@ Partial Public Class frmResult
         Dim ds1 As DataView = Nothing
         Dim ds2 As DataView = Nothing
         Dim bSent As Boolean = False
-        Dim bemail As Boolean = False
-        Dim bOK As Boolean = False
+        Dim bDocuments As Boolean = False
+        Dim bFinished As Boolean = False
         Dim nix, nRow As Integer
         Dim sENT As String = String.Empty
         Dim sDL As String = String.Empty
@@ -259,7 +259,7 @@ Partial Public Class frmResult
                 EnabledGrp()
                 For nix = 0 To ds.Count - 1
                     Try
-                    bemail = Not IsDBNull(ds(nix).Item("Documents")) AndAlso CBool(ds(nix).Item("Documents"))
+                    bDocuments = Not IsDBNull(ds(nix).Item("Documents")) AndAlso CBool(ds(nix).Item("Documents"))
 
                     nCRNum = ds(nix).Item("Nr")
 
@@ -269,15 +269,15 @@ Partial Public Class frmResult
                             ") AND (DateDone IS NOT NULL))"
                     ds1 = BLLDF.ExecuteDataTable(1, sSQL1).DefaultView
                     If ds1.Count > 0 Then
-                        bOK = True
+                        bFinished = True
                     Else
                         sSQL1 = "SELECT * FROM [Result] WHERE (([Result].Nr = " & nCRNum & _
                                 ") AND (DateDone IS NOT NULL))"
                         ds2 = BLLDF.ExecuteDataTable(1, sSQL1).DefaultView
                         If ds2.Count > 0 Then
-                            bOK = True
+                            bFinished = True
                         Else
-                            bOK = False
+                            bFinished = False
                         End If
                     End If
 
@@ -325,9 +325,9 @@ Partial Public Class frmResult
                         If sInit = "" Then
                             nCRNum = 0
                         Else
-                            nCRNum = Get100Code(Trim(sInit.ToString))
+                            nCRNum = Get100Code(Trim(sInit))
                         End If
-                        sSQL1 = "SELECT * FROM Employees WHERE (Employees.Nr = " & CType(nCRNum, String) & ") " & _
+                        sSQL1 = "SELECT * FROM Employees WHERE (Employees.Nr = " & nCRNum & ") " & _
                                 "AND (Employees.Inactive = 0)"
                         ds2 = BLLDF.ExecuteDataTable(1, sSQL1).DefaultView
                         If ds2.Count = 0 Then
@@ -359,9 +359,9 @@ Partial Public Class frmResult
                         "", _
                         sDD, _
                         "", _
-                        CStr(bOK), _
+                        CStr(bFinished), _
                         CStr(bSent), _
-                        CStr(bemail) _
+                        CStr(bDocuments) _
                         }
 
                     ' A row is added only when the responsible employee was found as active.

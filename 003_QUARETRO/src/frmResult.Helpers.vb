@@ -196,7 +196,7 @@ Partial Public Class frmResult
             If F.Left(sDone, 1) = "#" Or F.Left(sDone, 8) = "CONVERT(" Then
                 aField(0).Value = sDone
             ElseIf IsDate(sDone) Then
-                If g_nDatabaseType = 0 Then
+                If g_nDatabaseType = DatabaseType.Access Then
                     aField(0).Value = "#" & Format(CDate(sDone), "MM\/dd\/yyyy") & "#"
                 Else
                     aField(0).Value = "CONVERT(DATETIME,'" & Format(CDate(sDone), g_sDateFormat) & "')"

@@ -53,54 +53,54 @@ Partial Public Class frmResult
     End Sub
 
     Private Sub CreateOI(ByVal sNr As String)
-        Dim sCause As String = String.Empty
-        Dim sStartDate As String = String.Empty
-        Dim sCompletion As String = String.Empty
+        Dim sVersion As String = String.Empty
+        Dim sDueDate As String = String.Empty
+        Dim sPriority As String = String.Empty
         Dim bCreateDocuments As Boolean = False
-        Dim sPlanStartDate As String = String.Empty
-        Dim sPlanEndDate As String = String.Empty
+        Dim sCategory As String = String.Empty
+        Dim sPhase As String = String.Empty
         Dim sCreate As String = String.Empty
-        Dim sCB04 As String = String.Empty
-        Dim sCB05 As String = String.Empty
+        Dim sResponsible As String = String.Empty
+        Dim sRequestor As String = String.Empty
 
         Try
             ' For cbo4, cbo3, cbo12 and cbo11 the first entry counts as no choice; cbo5 and cbo7
             ' accept any non-blank text, including the first entry.
             If Trim(cbo4.Text) <> "" And cbo4.SelectedIndex <> 0 Then
-                sCB04 = Trim(cbo4.Text)
+                sResponsible = Trim(cbo4.Text)
             Else
-                sCB04 = ""
+                sResponsible = ""
             End If
 
             If Trim(cbo3.Text) <> "" And cbo3.SelectedIndex <> 0 Then
-                sCB05 = Trim(cbo3.Text)
+                sRequestor = Trim(cbo3.Text)
             Else
-                sCB05 = ""
+                sRequestor = ""
             End If
 
             If Trim(cbo5.Text) <> "" Then
-                sCompletion = Trim(cbo5.Text)
+                sPriority = Trim(cbo5.Text)
             Else
-                sCompletion = ""
+                sPriority = ""
             End If
 
             If Trim(cbo7.Text) <> "" Then
-                sCause = Trim(cbo7.Text)
+                sVersion = Trim(cbo7.Text)
             Else
-                sCause = ""
+                sVersion = ""
             End If
 
 
             If Trim(cbo12.Text) <> "" And cbo12.SelectedIndex <> 0 Then
-                sPlanEndDate = Trim(cbo12.Text)
+                sPhase = Trim(cbo12.Text)
             Else
-                sPlanEndDate = ""
+                sPhase = ""
             End If
 
             If Trim(cbo11.Text) <> "" And cbo11.SelectedIndex <> 0 Then
-                sPlanStartDate = Trim(cbo11.Text)
+                sCategory = Trim(cbo11.Text)
             Else
-                sPlanStartDate = ""
+                sCategory = ""
             End If
 
             ' sBLMSK holds the empty mask text captured at load, so an untouched mask means no
@@ -109,14 +109,14 @@ Partial Public Class frmResult
                 If g_nDatabaseType = DatabaseType.Access Then
                     ' The backslashes keep literal slashes regardless of culture, so 15 March 2024
                     ' becomes #03/15/2024#.
-                    sStartDate = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), "MM\/dd\/yyyy") & "#"
+                    sDueDate = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(msk1.Text))), "MM\/dd\/yyyy") & "#"
                 ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
-                    ' For any other database type sStartDate stays empty, as if no date were
+                    ' For any other database type sDueDate stays empty, as if no date were
                     ' entered.
-                    sStartDate = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), g_sDateFormat) & "')"
+                    sDueDate = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(msk1.Text))), g_sDateFormat) & "')"
                 End If
             Else
-                sStartDate = ""
+                sDueDate = ""
             End If
 
             ' A DBNull in the Documents cell throws here, and nothing is created.
@@ -124,8 +124,8 @@ Partial Public Class frmResult
 
             ' The open item is added first, then documents, then the flag; if an earlier step
             ' throws, the result is not marked.
-            AddOpenItem(Trim(txt0.Text), sCB04, sCompletion, sStartDate, Trim(rtf0.Rtf), sNr, bCreateDocuments, _
-                       False, sCB05, sCause, sPlanStartDate, sPlanEndDate)
+            AddOpenItem(Trim(txt0.Text), sResponsible, sPriority, sDueDate, Trim(rtf0.Rtf), sNr, bCreateDocuments, _
+                       False, sRequestor, sVersion, sCategory, sPhase)
 
             If bCreateDocuments = True Then
                 AddDocuments(grd.Item("Nr", grd.CurrentRow.Index).Value)
@@ -254,7 +254,6 @@ Partial Public Class frmResult
     End Sub
 
     Private Sub cbo0_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo0.SelectedIndexChanged, cbo1.SelectedIndexChanged, cbo2.SelectedIndexChanged, cbo6.SelectedIndexChanged, cbo8.SelectedIndexChanged, cbo9.SelectedIndexChanged, cbo10.SelectedIndexChanged
-        Dim lStr7 As String
         Try
             ' Moves focus off the combo once a choice is made.
             Me.SelectNextControl(ActiveControl, True, True, True, True)
@@ -266,8 +265,7 @@ Partial Public Class frmResult
                 ' The first entry leaves EmpNrMain unchanged; a code above 32767 overflows Short
                 ' and is swallowed.
                 If CType(cbo1.SelectedIndex, Integer) <> 0 Then
-                    lStr7 = Get100Code(Trim(cbo1.Text))
-                    frmMain.EmpNrMain = CType(lStr7, Short)
+                    frmMain.EmpNrMain = CShort(Get100Code(Trim(cbo1.Text)))
                 End If
             End If
 

@@ -51,7 +51,7 @@ Partial Public Class frmResult
         Try
             If Not IsNothing(grd.Item("Nr", grd.CurrentRow.Index).Value) Then
                 If grd.Item("Nr", grd.CurrentRow.Index).Value.ToString <> "" Then
-                    frmDocument.nType = 3
+                    frmDocument.nType = DokArt.lResult
                     frmDocument.nTypeNr = Val(grd.Item("Nr", grd.CurrentRow.Index).Value.ToString)
                     frmDocument.ShowDialog()
                     frmDocument.Dispose()
@@ -110,7 +110,7 @@ Partial Public Class frmResult
         End Try
     End Sub
 
-    Private Sub DataGridView1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles grd.CellPainting
+    Private Sub grd_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles grd.CellPainting
         Dim p As System.Drawing.Point = e.CellBounds.Location
         Try
             ' The sort arrow of the Responsible header (column 5): image 0 descending, 1 ascending.

@@ -114,22 +114,22 @@ Partial Public Class frmResult
             End If
             ' Index 0 of these lists means no filter, so it adds no condition even when text is
             ' shown.
-            If Trim(cbo0.Text.ToString) <> "" And cbo0.SelectedIndex <> 0 Then
-                strTemp = Get100Code(Trim(cbo0.Text.ToString))
+            If Trim(cbo0.Text) <> "" And cbo0.SelectedIndex <> 0 Then
+                strTemp = Get100Code(Trim(cbo0.Text))
                 If strTemp <> "" Then
                     strSQL = strSQL & "AND (Requestor = " & SqlNumber(strTemp) & ") "
                 End If
             End If
-            If Trim(cbo1.Text.ToString) <> "" And cbo1.SelectedIndex <> 0 Then
-                strTemp = Get100Code(Trim(cbo1.Text.ToString))
+            If Trim(cbo1.Text) <> "" And cbo1.SelectedIndex <> 0 Then
+                strTemp = Get100Code(Trim(cbo1.Text))
                 If strTemp <> "" Then
                     strSQL = strSQL & "AND (Responsible = " & SqlNumber(strTemp) & ") "
                 End If
             End If
             ' There is no index-0 test here. Code "0" keeps rows without a DateDone, "1" keeps
             ' rows with one, and any other code adds no condition.
-            If Trim(cbo2.Text.ToString()) <> "" Then
-                strTemp = Get100Code(Trim(cbo2.Text.ToString))
+            If Trim(cbo2.Text) <> "" Then
+                strTemp = Get100Code(Trim(cbo2.Text))
                 If strTemp <> "" Then
                     If strTemp = "0" Then
                         strSQL = strSQL & "AND (DateDone IS NULL) "
@@ -138,8 +138,8 @@ Partial Public Class frmResult
                     End If
                 End If
             End If
-            If Trim(cbo8.Text.ToString) <> "" And cbo8.SelectedIndex <> 0 Then
-                strTemp = Get100Code(Trim(cbo8.Text.ToString))
+            If Trim(cbo8.Text) <> "" And cbo8.SelectedIndex <> 0 Then
+                strTemp = Get100Code(Trim(cbo8.Text))
                 ' nSort can be reused here because the sort was already copied to m_nSort. Val
                 ' reads the leading number: "7" gives 7, "12a" gives 12 and "x" gives 0. A value
                 ' above 32767 overflows the Short and ends in the Catch.
@@ -148,23 +148,23 @@ Partial Public Class frmResult
                     strSQL = strSQL & "AND (Category = " & nSort & ") "
                 End If
             End If
-            If Trim(cbo9.Text.ToString) <> "" And cbo9.SelectedIndex <> 0 Then
-                strTemp = Get100Code(Trim(cbo9.Text.ToString))
+            If Trim(cbo9.Text) <> "" And cbo9.SelectedIndex <> 0 Then
+                strTemp = Get100Code(Trim(cbo9.Text))
                 nSort = Val(strTemp)
                 If strTemp <> "" Then
                     strSQL = strSQL & "AND (Phase = " & nSort & ") "
                 End If
             End If
-            If Trim(cbo10.Text.ToString) <> "" And cbo10.SelectedIndex <> 0 Then
-                strTemp = Get100Code(Trim(cbo10.Text.ToString))
+            If Trim(cbo10.Text) <> "" And cbo10.SelectedIndex <> 0 Then
+                strTemp = Get100Code(Trim(cbo10.Text))
                 If strTemp <> "" Then
                     strSQL = strSQL & "AND (Version = '" & SqlText(strTemp) & "') "
                 End If
             End If
             ' Only "N" and "Y" add a condition: rows without or with an OINumber.
-            If Trim(cbo6.Text.ToString) <> "" Then
-                strTemp = cbo6.Text.ToString
-                strTemp = Get100Code(Trim(cbo6.Text.ToString))
+            If Trim(cbo6.Text) <> "" Then
+                strTemp = cbo6.Text
+                strTemp = Get100Code(Trim(cbo6.Text))
                 If strTemp <> "" Then
                     If strTemp = "N" Then
                         strSQL = strSQL & "AND ([" & m_sTable & "].OINumber IS NULL) "
@@ -305,14 +305,14 @@ Partial Public Class frmResult
 
                 End If
             End If
-            If Trim(cbo0.Text.ToString) <> "" And (cbo0.SelectedIndex <> 0) Then
-                strTemp = Get100Code(Trim(cbo0.Text.ToString))
+            If Trim(cbo0.Text) <> "" And (cbo0.SelectedIndex <> 0) Then
+                strTemp = Get100Code(Trim(cbo0.Text))
                 If strTemp <> "" Then
                     strSQL = strSQL & "AND ([" & m_sTable & "].Requestor = " & SqlNumber(strTemp) & ") "
                 End If
             End If
-            If Trim(cbo1.Text.ToString) <> "" And (cbo1.SelectedIndex <> 0) Then
-                strTemp = Get100Code(Trim(cbo1.Text.ToString))
+            If Trim(cbo1.Text) <> "" And (cbo1.SelectedIndex <> 0) Then
+                strTemp = Get100Code(Trim(cbo1.Text))
                 If strTemp <> "" Then
                     strSQL = strSQL & "AND ([" & m_sTable & "].Responsible = " & SqlNumber(strTemp) & ") "
                 End If
@@ -327,8 +327,8 @@ Partial Public Class frmResult
                 End If
             End If
 
-            If Trim(cbo2.Text.ToString()) <> "" Then
-                strTemp = Get100Code(Trim(cbo2.Text.ToString))
+            If Trim(cbo2.Text) <> "" Then
+                strTemp = Get100Code(Trim(cbo2.Text))
                 If strTemp <> "" Then
                     If strTemp = "0" Then
                         strSQL = strSQL & "AND ([" & m_sTable & "].DateDone IS NULL) "
@@ -337,9 +337,9 @@ Partial Public Class frmResult
                     End If
                 End If
             End If
-            If Trim(cbo6.Text.ToString) <> "" Then
-                strTemp = cbo6.Text.ToString
-                strTemp = Get100Code(Trim(cbo6.Text.ToString))
+            If Trim(cbo6.Text) <> "" Then
+                strTemp = cbo6.Text
+                strTemp = Get100Code(Trim(cbo6.Text))
                 If strTemp <> "" Then
                     If strTemp = "N" Then
                         strSQL = strSQL & "AND ([" & m_sTable & "].OINumber IS NULL) "
@@ -348,20 +348,20 @@ Partial Public Class frmResult
                     End If
                 End If
             End If
-            If Trim(cbo8.Text.ToString) <> "" And (cbo8.SelectedIndex <> 0) Then
-                strTemp = Get100Code(Trim(cbo8.Text.ToString))
+            If Trim(cbo8.Text) <> "" And (cbo8.SelectedIndex <> 0) Then
+                strTemp = Get100Code(Trim(cbo8.Text))
                 If strTemp <> "" Then
                     strSQL = strSQL & "AND ([" & m_sTable & "].Category = " & SqlNumber(strTemp) & ") "
                 End If
             End If
-            If Trim(cbo9.Text.ToString) <> "" And (cbo9.SelectedIndex <> 0) Then
-                strTemp = Get100Code(Trim(cbo9.Text.ToString))
+            If Trim(cbo9.Text) <> "" And (cbo9.SelectedIndex <> 0) Then
+                strTemp = Get100Code(Trim(cbo9.Text))
                 If strTemp <> "" Then
                     strSQL = strSQL & "AND ([" & m_sTable & "].Phase = " & SqlNumber(strTemp) & ") "
                 End If
             End If
-            If Trim(cbo10.Text.ToString) <> "" And (cbo10.SelectedIndex <> 0) Then
-                strTemp = Get100Code(Trim(cbo10.Text.ToString))
+            If Trim(cbo10.Text) <> "" And (cbo10.SelectedIndex <> 0) Then
+                strTemp = Get100Code(Trim(cbo10.Text))
                 If strTemp <> "" Then
                     strSQL = strSQL & "AND ([" & m_sTable & "].Version = '" & SqlText(strTemp) & "') "
                 End If

@@ -9,7 +9,6 @@ Partial Public Class frmResult
         Dim sMsg As String
         Dim sSQL As String
         Dim bErr100 As Boolean
-        Dim sDateEntered As Date
         Dim bValidate As Boolean
         Dim nRowIndex As Integer
         Dim ubField As Integer
@@ -222,25 +221,24 @@ Partial Public Class frmResult
         arrField(ubField).Name = "EntryDate"
         If IsNothing(grd("Nr", nRowIndex).Value) Then
             ' A new row always gets the current date as its entry date, and msk0 is ignored.
-            sDateEntered = Now
-            sCode = sDateEntered.ToString
+            sCode = Now.ToString
             ' Type 0 gets a #...# literal and type 1 gets CONVERT(DATETIME,...) using
             ' g_sDateFormat. The backslashes keep the slashes literal, so the output is always
             ' month/day/year whatever the culture's date separator.
-            If g_nDatabaseType = 0 Then
-                sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sCode)))), "MM\/dd\/yyyy") & "#"
-            ElseIf g_nDatabaseType = 1 Then
-                sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sCode)))), g_sDateFormat) & "')"
+            If g_nDatabaseType = DatabaseType.Access Then
+                sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(sCode))), "MM\/dd\/yyyy") & "#"
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(sCode))), g_sDateFormat) & "')"
             End If
             arrField(ubField).Value = sValue
         Else
             ' Text equal to sBLMSK means the mask is empty, which is stored as NULL.
             If msk0.Text <> sBLMSK Then
                 Err.Clear()
-                If g_nDatabaseType = 0 Then
-                    sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk0.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk0.Text))), g_sDateFormat) & "')"
                 End If
                 If Err.Number <> 0 Then
                     MsgBox(Err.Description, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, Me.Text)
@@ -263,10 +261,10 @@ Partial Public Class frmResult
         arrField(ubField).Name = "Deadline"
         If msk1.Text <> sBLMSK Then
             Err.Clear()
-            If g_nDatabaseType = 0 Then
-                sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), "MM\/dd\/yyyy") & "#"
-            ElseIf g_nDatabaseType = 1 Then
-                sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), g_sDateFormat) & "')"
+            If g_nDatabaseType = DatabaseType.Access Then
+                sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk1.Text))), "MM\/dd\/yyyy") & "#"
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk1.Text))), g_sDateFormat) & "')"
             End If
             If Err.Number <> 0 Then
                 MsgBox(Err.Description, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, Me.Text)
@@ -288,10 +286,10 @@ Partial Public Class frmResult
         arrField(ubField).Name = "DateDone"
         If msk2.Text <> sBLMSK Then
             Err.Clear()
-            If g_nDatabaseType = 0 Then
-                sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), "MM\/dd\/yyyy") & "#"
-            ElseIf g_nDatabaseType = 1 Then
-                sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), g_sDateFormat) & "')"
+            If g_nDatabaseType = DatabaseType.Access Then
+                sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk2.Text))), "MM\/dd\/yyyy") & "#"
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk2.Text))), g_sDateFormat) & "')"
             End If
             If Err.Number <> 0 Then
                 MsgBox(Err.Description, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, Me.Text)

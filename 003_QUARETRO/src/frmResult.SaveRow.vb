@@ -110,10 +110,10 @@ Partial Public Class frmResult
             ' produce a date literal.
             If Not IsNothing(grd.Item("Entry Date", nRow).Value) Then
                 If Not grd.Item("Entry Date", nRow).Value.ToString() = "" Then
-                    If g_nDatabaseType = 0 Then
-                        sTmpDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item("Entry Date", nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                    ElseIf g_nDatabaseType = 1 Then
-                        sTmpDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item("Entry Date", nRow).Value.ToString)))), g_sDateFormat) & "')"
+                    If g_nDatabaseType = DatabaseType.Access Then
+                        sTmpDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item("Entry Date", nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                    ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                        sTmpDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item("Entry Date", nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
                     nFld = nFld + 1
                     ReDim Preserve arrField(nFld)
@@ -128,10 +128,10 @@ Partial Public Class frmResult
 
             If Not IsNothing(grd.Item("Deadline", nRow).Value) Then
                 If Not grd.Item("Deadline", nRow).Value.ToString() = "" Then
-                    If g_nDatabaseType = 0 Then
-                        sTmpDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item("Deadline", nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                    ElseIf g_nDatabaseType = 1 Then
-                        sTmpDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item("Deadline", nRow).Value.ToString)))), g_sDateFormat) & "')"
+                    If g_nDatabaseType = DatabaseType.Access Then
+                        sTmpDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item("Deadline", nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                    ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                        sTmpDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item("Deadline", nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
                     nFld = nFld + 1
                     ReDim Preserve arrField(nFld)
@@ -146,10 +146,10 @@ Partial Public Class frmResult
 
             If Not IsNothing(grd.Item("Date Done", nRow).Value) Then
                 If Not grd.Item("Date Done", nRow).Value.ToString() = "" Then
-                    If g_nDatabaseType = 0 Then
-                        sTmpDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item("Date Done", nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                    ElseIf g_nDatabaseType = 1 Then
-                        sTmpDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item("Date Done", nRow).Value.ToString)))), g_sDateFormat) & "')"
+                    If g_nDatabaseType = DatabaseType.Access Then
+                        sTmpDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item("Date Done", nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                    ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                        sTmpDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item("Date Done", nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
                     nFld = nFld + 1
                     ReDim Preserve arrField(nFld)
