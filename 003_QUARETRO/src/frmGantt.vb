@@ -318,7 +318,7 @@ Public Class frmGantt
 #Region "Gantt Events"
     ''' <summary>
     ''' Order matters here. SaveGrdUpdate rebuilds grd from the chart, Save2Table inserts the new
-    ''' task and sets nNewNr, UpodateGantt1_Nr stamps that Nr on the task, and GrdRefresh rebinds
+    ''' task and sets nNewNr, UpdateGantt1_Nr stamps that Nr on the task, and GrdRefresh rebinds
     ''' grd2.
     ''' </summary>
     Private Sub Gantt1_AfterAdd(ByVal sender As Object, ByVal e As KS.Gantt.GanttItemEventArgs) Handles Gantt1.AfterAdd
@@ -328,7 +328,7 @@ Public Class frmGantt
                 SaveGrdUpdate()
                 Save2Table()
 
-                UpodateGantt1_Nr()
+                UpdateGantt1_Nr()
 
                 GrdRefresh() 'update grd
                 bLoading = False
@@ -713,7 +713,7 @@ Public Class frmGantt
                     End If
                     item.PercentDonePercent = dValue
                     item.SetProperty("MyColumn", "Value " & i.ToString)
-                    ' Nr is kept on the task so that saving, CheckRecord and UpodateGantt1_Nr can
+                    ' Nr is kept on the task so that saving, CheckRecord and UpdateGantt1_Nr can
                     ' find its table row.
                     item.SetProperty("Nr", nNr.ToString)
 
@@ -888,17 +888,17 @@ Public Class frmGantt
                     arrField(nField).Name = "StartBudget"
                     ' A value equal to frmTask.sBLMSK is stored as NULL and is not parsed.
                     If grd.Item(7, i).Value.ToString <> frmTask.sBLMSK Then
-                        If g_nDatabaseType = 0 Then 'Access
+                        If g_nDatabaseType = DatabaseType.Access Then
                             ' Format treats "/" as the culture's date separator, so the slashes
                             ' are escaped to stay literal. Access therefore always gets month, day
                             ' and four-digit year between # signs. Date.Parse reads the grd text
                             ' under the current culture, the same culture CStr used to write it.
-                            sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item(7, i).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                        ElseIf g_nDatabaseType = 1 Then 'SQL
+                            sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item(7, i).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                        ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                             ' For database type 1 the text follows g_sDateFormat. CONVERT is
                             ' called without a style argument, so that format must be one the
                             ' server reads that way.
-                            sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item(7, i).Value.ToString)))), g_sDateFormat) & "')"
+                            sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item(7, i).Value.ToString))), g_sDateFormat) & "')"
                         End If
                         arrField(nField).Value = sDate
                     Else
@@ -914,10 +914,10 @@ Public Class frmGantt
                     ReDim Preserve arrField(nField)
                     arrField(nField).Name = "EndBudget"
                     If grd.Item(8, i).Value.ToString <> frmTask.sBLMSK Then
-                        If g_nDatabaseType = 0 Then 'Access
-                            sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item(8, i).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                        ElseIf g_nDatabaseType = 1 Then 'SQL
-                            sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item(8, i).Value.ToString)))), g_sDateFormat) & "')"
+                        If g_nDatabaseType = DatabaseType.Access Then
+                            sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item(8, i).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                        ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                            sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item(8, i).Value.ToString))), g_sDateFormat) & "')"
                         End If
                         arrField(nField).Value = sDate
                     Else
@@ -1092,10 +1092,10 @@ Public Class frmGantt
                                 ' Now is turned into text and parsed back. In the Access format
                                 ' only the date part is kept.
                                 sPreInfo = Now.ToString
-                                If g_nDatabaseType = 0 Then
-                                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sPreInfo)))), "MM\/dd\/yyyy") & "#"
-                                ElseIf g_nDatabaseType = 1 Then
-                                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sPreInfo)))), g_sDateFormat) & "')"
+                                If g_nDatabaseType = DatabaseType.Access Then
+                                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(sPreInfo))), "MM\/dd\/yyyy") & "#"
+                                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(sPreInfo))), g_sDateFormat) & "')"
                                 End If
                                 arrField(nField).Value = sDate
                                 arrField(nField).Validate = False
@@ -1115,7 +1115,7 @@ Public Class frmGantt
                                     iValue = dtTemp.Item(0).Item("Nr")
                                     nNewNr = iValue
                                     ' Writing the new Nr into column 6 makes later passes treat
-                                    ' the row as existing. nNewNr is the value UpodateGantt1_Nr
+                                    ' the row as existing. nNewNr is the value UpdateGantt1_Nr
                                     ' stamps on the chart task.
                                     grd.Item(6, i).Value = iValue
                                     Gantt1.Tasks.Item(grd.Item(0, i).Value.ToString).SetProperty("Nr", iValue.ToString)
@@ -1168,10 +1168,10 @@ Public Class frmGantt
                             ReDim Preserve arrField(nField)
                             arrField(nField).Name = "EntryDate"
                             sPreInfo = Now.ToString
-                            If g_nDatabaseType = 0 Then
-                                sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sPreInfo)))), "MM\/dd\/yyyy") & "#"
-                            ElseIf g_nDatabaseType = 1 Then
-                                sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sPreInfo)))), g_sDateFormat) & "')"
+                            If g_nDatabaseType = DatabaseType.Access Then
+                                sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(sPreInfo))), "MM\/dd\/yyyy") & "#"
+                            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                                sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(sPreInfo))), g_sDateFormat) & "')"
                             End If
                             arrField(nField).Value = sDate
                             arrField(nField).Validate = False
@@ -1248,10 +1248,10 @@ Public Class frmGantt
                     ReDim Preserve arrField(nField)
                     arrField(nField).Name = "StartBudget"
                     If grd2.Item("StartBudget", i).Value.ToString <> frmTask.sBLMSK Then
-                        If g_nDatabaseType = 0 Then 'Access
-                            sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd2.Item("StartBudget", i).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                        ElseIf g_nDatabaseType = 1 Then 'SQL
-                            sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd2.Item("StartBudget", i).Value.ToString)))), g_sDateFormat) & "')"
+                        If g_nDatabaseType = DatabaseType.Access Then
+                            sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd2.Item("StartBudget", i).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                        ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                            sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd2.Item("StartBudget", i).Value.ToString))), g_sDateFormat) & "')"
                         End If
                         arrField(nField).Value = sDate
                     Else
@@ -1267,10 +1267,10 @@ Public Class frmGantt
                     ReDim Preserve arrField(nField)
                     arrField(nField).Name = "EndBudget"
                     If grd2.Item("EndBudget", i).Value.ToString <> frmTask.sBLMSK Then
-                        If g_nDatabaseType = 0 Then 'Access
-                            sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd2.Item("EndBudget", i).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                        ElseIf g_nDatabaseType = 1 Then 'SQL
-                            sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd2.Item("EndBudget", i).Value.ToString)))), g_sDateFormat) & "')"
+                        If g_nDatabaseType = DatabaseType.Access Then
+                            sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd2.Item("EndBudget", i).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                        ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                            sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd2.Item("EndBudget", i).Value.ToString))), g_sDateFormat) & "')"
                         End If
                         arrField(nField).Value = sDate
                     Else
@@ -1429,10 +1429,10 @@ Public Class frmGantt
                                 ReDim Preserve arrField(nField)
                                 arrField(nField).Name = "EntryDate"
                                 sPreInfo = Now.ToString
-                                If g_nDatabaseType = 0 Then
-                                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sPreInfo)))), "MM\/dd\/yyyy") & "#"
-                                ElseIf g_nDatabaseType = 1 Then
-                                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sPreInfo)))), g_sDateFormat) & "')"
+                                If g_nDatabaseType = DatabaseType.Access Then
+                                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(sPreInfo))), "MM\/dd\/yyyy") & "#"
+                                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(sPreInfo))), g_sDateFormat) & "')"
                                 End If
                                 arrField(nField).Value = sDate
                                 arrField(nField).Validate = False
@@ -1483,10 +1483,10 @@ Public Class frmGantt
                             ReDim Preserve arrField(nField)
                             arrField(nField).Name = "EntryDate"
                             sPreInfo = Now.ToString
-                            If g_nDatabaseType = 0 Then
-                                sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sPreInfo)))), "MM\/dd\/yyyy") & "#"
-                            ElseIf g_nDatabaseType = 1 Then
-                                sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sPreInfo)))), g_sDateFormat) & "')"
+                            If g_nDatabaseType = DatabaseType.Access Then
+                                sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(sPreInfo))), "MM\/dd\/yyyy") & "#"
+                            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                                sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(sPreInfo))), g_sDateFormat) & "')"
                             End If
                             arrField(nField).Value = sDate
                             arrField(nField).Validate = False
@@ -1587,12 +1587,12 @@ Public Class frmGantt
             sSQL = sSQL & "AND ([" & m_sTable & "].EndBudget IS NOT NULL) "
             ' Blank text, index 0 or a blank code from Get100Code adds no filter. The code is
             ' placed into the SQL without quotes.
-            If Trim(cbo1.Text.ToString) <> "" And cbo1.SelectedIndex <> 0 Then
-                sInfo = Get100Code(Trim(cbo1.Text.ToString))
+            If Trim(cbo1.Text) <> "" And cbo1.SelectedIndex <> 0 Then
+                sInfo = Get100Code(Trim(cbo1.Text))
                 If sInfo <> "" Then sSQL = sSQL & "AND ([" & m_sTable & "].Category = " & sInfo & ") "
             End If
-            If Trim(cbo0.Text.ToString) <> "" And cbo0.SelectedIndex <> 0 Then
-                sInfo = Get100Code(Trim(cbo0.Text.ToString))
+            If Trim(cbo0.Text) <> "" And cbo0.SelectedIndex <> 0 Then
+                sInfo = Get100Code(Trim(cbo0.Text))
                 If sInfo <> "" Then sSQL = sSQL & "AND ([" & m_sTable & "].Phase = " & sInfo & ") "
             End If
             ' This ORDER BY fixes the row order of both the chart and grd2. BeforeDelete reads
@@ -1794,7 +1794,7 @@ Public Class frmGantt
             arrGrdCol(i).ColumnName = "Nr"
             arrGrdCol(i).ColumnDatafield = "Nr"
             arrGrdCol(i).ColumnWidth = 100
-            arrGrdCol(i).ColumnAlignment = 16
+            arrGrdCol(i).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
 
 
             i = i + 1
@@ -1802,7 +1802,7 @@ Public Class frmGantt
             arrGrdCol(i).ColumnName = "StartDate"
             arrGrdCol(i).ColumnDatafield = "StartDate"
             arrGrdCol(i).ColumnWidth = 100
-            arrGrdCol(i).ColumnAlignment = 16
+            arrGrdCol(i).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
 
 
             i = i + 1
@@ -1810,14 +1810,14 @@ Public Class frmGantt
             arrGrdCol(i).ColumnName = "Ref Nr"
             arrGrdCol(i).ColumnDatafield = "RefNr"
             arrGrdCol(i).ColumnWidth = 100
-            arrGrdCol(i).ColumnAlignment = 16
+            arrGrdCol(i).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
 
             i = i + 1
             ReDim Preserve arrGrdCol(i)
             arrGrdCol(i).ColumnName = "Text"
             arrGrdCol(i).ColumnDatafield = "Text"
             arrGrdCol(i).ColumnWidth = 100
-            arrGrdCol(i).ColumnAlignment = 16
+            arrGrdCol(i).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
 
         Catch ex As Exception
         End Try
@@ -1901,7 +1901,7 @@ Public Class frmGantt
     ''' Every task whose Nr is still blank gets nNewNr, the last Nr Save2Table read back. If more
     ''' than one task lacks an Nr, they all get the same value.
     ''' </summary>
-    Private Sub UpodateGantt1_Nr()
+    Private Sub UpdateGantt1_Nr()
         Dim sNr As String
         Dim item As KS.Gantt.TaskItem
 

@@ -177,13 +177,13 @@ Partial Public Class frmTask
                     txt0.Text = .Item("Description").ToString()
                     '*** working cell combo
                     If (.Item("Responsible").ToString() <> "") And (.Item("Responsible").ToString <> "0") Then
-                        sText = Get4Combo(.Item("Responsible".ToString()), 1)
+                        sText = Get4Combo(.Item("Responsible"), 1)
                         cbo2.Text = sText
                     End If
 
                     '*** Requestor
                     If (.Item("Requestor").ToString <> "") And (.Item("Requestor").ToString <> "0") Then
-                        sText = Get4Combo(.Item("Requestor".ToString()), 1)
+                        sText = Get4Combo(.Item("Requestor"), 1)
                         cbo4.Text = sText
                     End If
 

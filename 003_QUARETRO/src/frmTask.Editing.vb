@@ -2,7 +2,7 @@ Partial Public Class frmTask
     Inherits System.Windows.Forms.Form
 
     Private Sub SavedataOnLeave_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt0.Leave, txt1.Leave, txt2.Leave, txt3.Leave, txt4.Leave, txt5.Leave, txt6.Leave, cbo2.Leave, cbo3.Leave, cbo4.Leave, cbo5.Leave, cbo6.Leave, rtf0.Leave, msk0.Leave, msk1.Leave, msk2.Leave, msk3.Leave, msk4.Leave, msk5.Leave, msk6.Leave, msk7.Leave, msk8.Leave, msk9.Leave
-        Dim ua As Short
+        Dim nDotPos As Short
         Dim nval As Short
         Dim sVal As String
         Dim sTmp As String
@@ -71,8 +71,8 @@ Partial Public Class frmTask
                         ' Only text with no "." is rebuilt by joining a "." between two parts of
                         ' itself. Text that already has one goes straight to the "Standard"
                         ' format.
-                        ua = InStr(sTmp, ".")
-                        If ua <= 0 Then
+                        nDotPos = InStr(sTmp, ".")
+                        If nDotPos <= 0 Then
                             sVal = F.Left(sTmp, sTmp.Length - 2)
                             sVal = sVal & "."
                             sVal = sVal & F.Right(sTmp, 2)
@@ -84,8 +84,8 @@ Partial Public Class frmTask
 
                     sTmp = txt4.Text
                     If sTmp.Length > 0 Then
-                        ua = InStr(sTmp, ".")
-                        If ua <= 0 Then
+                        nDotPos = InStr(sTmp, ".")
+                        If nDotPos <= 0 Then
                             sVal = F.Left(sTmp, sTmp.Length - 2)
                             sVal = sVal & "."
                             sVal = sVal & F.Right(sTmp, 2)
@@ -96,8 +96,8 @@ Partial Public Class frmTask
                 Case 6
                     sTmp = txt6.Text
                     If sTmp.Length > 0 Then
-                        ua = InStr(sTmp, ".")
-                        If ua <= 0 Then
+                        nDotPos = InStr(sTmp, ".")
+                        If nDotPos <= 0 Then
                             sVal = F.Left(sTmp, sTmp.Length - 2)
                             sVal = sVal & "."
                             sVal = sVal & F.Right(sTmp, 2)
@@ -484,7 +484,6 @@ Partial Public Class frmTask
         End Try
     End Sub
     Private Sub UpdateMskDate(ByVal nTemp As Integer)
-        Dim ua As Integer
 
         Try
             If Not g_sDateFromTool = "" Then
@@ -561,15 +560,13 @@ Partial Public Class frmTask
     End Sub
     Private Sub SetGrdWidth()
         Dim sValue As String
-        Dim sType As String = String.Empty
         Dim sTemp() As String
         Dim ro As Double
         Dim co As Double
         Dim indx As Integer
 
         Try
-            sType = "GrdWidthT"
-            sValue = GetGrdWidth(sType)
+            sValue = GetGrdWidth("GrdWidthT")
             If Not sValue = "" Then
                 ' The scroll position is captured before widths change and restored afterwards.
                 ro = grd.FirstDisplayedScrollingColumnIndex
@@ -658,7 +655,7 @@ Partial Public Class frmTask
         End Try
     End Sub
 
-    Private Sub DataGridView1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles grd.CellPainting
+    Private Sub grd_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles grd.CellPainting
         Dim W As Integer = 0
         Dim X As Integer = 0
 

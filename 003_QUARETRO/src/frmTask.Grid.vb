@@ -22,7 +22,7 @@ Partial Public Class frmTask
         Dim sSQL_Resp As String
         Dim sCode As String = String.Empty
         sResp = String.Empty
-        Dim NOW_DOC As String = String.Empty
+        Dim sSearchFilter As String = String.Empty
         Dim sTCode As String
         Dim sSearch As String
 
@@ -80,16 +80,16 @@ Partial Public Class frmTask
             '21/08/2007
             'do search
             '20.06.2008
-            If Trim(cbo0.Text.ToString) <> "" And cbo0.SelectedIndex <> 0 Then
+            If Trim(cbo0.Text) <> "" And cbo0.SelectedIndex <> 0 Then
                 ' Index 0 of cbo0 means no responsible filter. The code is placed unquoted, so the
                 ' Responsible column is compared as a number.
-                sCode = Get100Code(Trim(cbo0.Text.ToString))
+                sCode = Get100Code(Trim(cbo0.Text))
                 If sCode <> "" Then
                     sSQL = sSQL & "AND ([" & m_sTable & "].Responsible = " & sCode & ") "
                 End If
             End If
-            If Trim(cbo1.Text.ToString) <> "" Then
-                sCode = Get100Code(Trim(cbo1.Text.ToString))
+            If Trim(cbo1.Text) <> "" Then
+                sCode = Get100Code(Trim(cbo1.Text))
                 If sCode <> "" Then
                     ' Visibility code "0" selects tasks whose Show is not '1', including NULL.
                     ' Code "1" selects Show = '1'. Any other code adds no condition.
@@ -124,18 +124,18 @@ Partial Public Class frmTask
                         Next
                     End If
                     If sResp.Length > 0 Then
-                        NOW_DOC = "AND (([" & m_sTable & "].Responsible IN (" & sResp & ")) OR "
+                        sSearchFilter = "AND (([" & m_sTable & "].Responsible IN (" & sResp & ")) OR "
                     Else
                         ' With no matching employees the IN term is dropped, but the opening
                         ' parenthesis is kept so the closing one appended below still balances.
-                        NOW_DOC = "AND ("
+                        sSearchFilter = "AND ("
                     End If
-                    NOW_DOC = NOW_DOC & "([" & m_sTable & "].Description LIKE '" & sSearch & "%') OR "
-                    NOW_DOC = NOW_DOC & "([" & m_sTable & "].Nr LIKE '" & sSearch & "%')) "
+                    sSearchFilter = sSearchFilter & "([" & m_sTable & "].Description LIKE '" & sSearch & "%') OR "
+                    sSearchFilter = sSearchFilter & "([" & m_sTable & "].Nr LIKE '" & sSearch & "%')) "
                 End If
             End If
-            If NOW_DOC.Length > 0 Then
-                sSQL = sSQL & NOW_DOC
+            If sSearchFilter.Length > 0 Then
+                sSQL = sSQL & sSearchFilter
             End If
 
             ' The sort numbers match the column positions in arrGrdCol: 0 Nr, 2 Description, 3
@@ -399,7 +399,7 @@ Partial Public Class frmTask
         Dim row As String()
         Dim loads1 As DataView = Nothing
         Dim loads2 As DataView = Nothing
-        Dim NOW_DOC As Boolean = False
+        Dim bDocuments As Boolean = False
         Dim sSQL As String
         Dim nResp As Integer
         Dim sResp As String = String.Empty
@@ -420,7 +420,7 @@ Partial Public Class frmTask
                 EnabledGrp()
 
                 For i = 0 To loads1.Count - 1
-                    NOW_DOC = CBool(loads1.Item(i).Item("Documents"))
+                    bDocuments = CBool(loads1.Item(i).Item("Documents"))
 
                     ' An empty date stays as an empty cell. Otherwise the value is parsed and
                     ' shown in g_sDateFormat.
@@ -473,7 +473,7 @@ Partial Public Class frmTask
                                         "", _
                                         sEndDate, _
                                         "", _
-                                        CStr(NOW_DOC)}
+                                        CStr(bDocuments)}
 
                     ' A row is added only when the responsible employee resolves and is active
                     ' (Inactive = 0). Tasks whose Responsible is empty or "0" never appear.

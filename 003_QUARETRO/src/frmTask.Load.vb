@@ -161,14 +161,14 @@ Partial Public Class frmTask
             '
 
             Dim sEmp As String = ""
-            If Trim(cbo0.Text.ToString) <> "" And cbo0.SelectedIndex <> 0 Then
-                sEmp = Get100Code(Trim(cbo0.Text.ToString))
+            If Trim(cbo0.Text) <> "" And cbo0.SelectedIndex <> 0 Then
+                sEmp = Get100Code(Trim(cbo0.Text))
                 ' The number is placed without quotes, so it is added only when numeric.
                 If sEmp <> "" And IsNumeric(sEmp) Then sSQL = sSQL & "AND ([" & m_sTable & "].Responsible = " & sEmp & ") "
             End If
             '
-            If Trim(cbo1.Text.ToString) <> "" Then
-                Dim sShow As String = Get100Code(Trim(cbo1.Text.ToString))
+            If Trim(cbo1.Text) <> "" Then
+                Dim sShow As String = Get100Code(Trim(cbo1.Text))
                 If sShow <> "" Then
                     If sShow = "0" Then
                         ' The NULL test is needed because NULL <> '1' is not true in SQL, so rows

@@ -20,7 +20,6 @@ Partial Public Class frmTask
         Dim iIndex As Integer
         Dim sDataString As String = String.Empty
         Dim iCounter As Integer
-        Dim dateNow As Date
         Dim sTemp As String = String.Empty
         Dim sCommaAmount As String = String.Empty
         Dim vRecordsAffected As Object
@@ -167,7 +166,7 @@ Partial Public Class frmTask
             ' A mask equal to sBLMSK counts as no date and stores NULL. The other date fields
             ' below follow the same rules.
             If Not msk4.Text = sBLMSK Then
-                If g_nDatabaseType = 0 Then
+                If g_nDatabaseType = DatabaseType.Access Then
                     ' Type 0 writes a #MM/dd/yyyy# literal, and the escaped slashes keep the
                     ' culture's date separator out. A day 3 of month 2 becomes #02/03/yyyy# with
                     ' the year filled in. Type 1 wraps g_sDateFormat output in
@@ -175,9 +174,9 @@ Partial Public Class frmTask
                     ' half-filled mask, which ends the save through the Catch. For any other
                     ' g_nDatabaseType, sDataString keeps the previous date field's text, or is
                     ' empty.
-                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk4.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk4.Text)))), g_sDateFormat) & "')"
+                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk4.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk4.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(iCounter).Value = sDataString
             Else
@@ -196,10 +195,10 @@ Partial Public Class frmTask
             ReDim Preserve arrField(iCounter)
             arrField(iCounter).Name = "StartActual"
             If Not msk5.Text = sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk5.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk5.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk5.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk5.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(iCounter).Value = sDataString
             Else
@@ -215,10 +214,10 @@ Partial Public Class frmTask
             ReDim Preserve arrField(iCounter)
             arrField(iCounter).Name = "StartRev"
             If Not msk6.Text = sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk6.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk6.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk6.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk6.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(iCounter).Value = sDataString
             Else
@@ -234,10 +233,10 @@ Partial Public Class frmTask
             ReDim Preserve arrField(iCounter)
             arrField(iCounter).Name = "EndBudget"
             If Not msk7.Text = sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk7.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk7.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk7.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk7.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(iCounter).Value = sDataString
             Else
@@ -253,10 +252,10 @@ Partial Public Class frmTask
             ReDim Preserve arrField(iCounter)
             arrField(iCounter).Name = "EndActual"
             If Not msk8.Text = sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk8.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk8.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk8.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk8.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(iCounter).Value = sDataString
             Else
@@ -272,10 +271,10 @@ Partial Public Class frmTask
             ReDim Preserve arrField(iCounter)
             arrField(iCounter).Name = "EndRev"
             If Not msk9.Text = sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk9.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk9.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk9.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk9.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(iCounter).Value = sDataString
             Else
@@ -407,20 +406,19 @@ Partial Public Class frmTask
             ' New records ignore msk0 and stamp the current time. The ToString/Date.Parse round
             ' trip uses the current culture both ways, and type 0 keeps only the date part.
             If IsNothing(grd("Nr", iIndex).Value) Then
-                dateNow = Now()
-                sTemp = dateNow.ToString
-                If g_nDatabaseType = 0 Then
-                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sTemp)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sTemp)))), g_sDateFormat) & "')"
+                sTemp = Now.ToString
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(sTemp))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(sTemp))), g_sDateFormat) & "')"
                 End If
                 arrField(iCounter).Value = sDataString
             Else
                 If Not msk0.Text = sBLMSK Then
-                    If g_nDatabaseType = 0 Then
-                        sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), "MM\/dd\/yyyy") & "#"
-                    ElseIf g_nDatabaseType = 1 Then
-                        sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), g_sDateFormat) & "')"
+                    If g_nDatabaseType = DatabaseType.Access Then
+                        sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk0.Text))), "MM\/dd\/yyyy") & "#"
+                    ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                        sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk0.Text))), g_sDateFormat) & "')"
                     End If
                     arrField(iCounter).Value = sDataString
                 Else
@@ -437,10 +435,10 @@ Partial Public Class frmTask
             ReDim Preserve arrField(iCounter)
             arrField(iCounter).Name = "Deadline"
             If Not msk1.Text = sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk1.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk1.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(iCounter).Value = sDataString
             Else
@@ -456,10 +454,10 @@ Partial Public Class frmTask
             ReDim Preserve arrField(iCounter)
             arrField(iCounter).Name = "PlannedEndDate"
             If Not msk2.Text = sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk2.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk2.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(iCounter).Value = sDataString
             Else
@@ -475,10 +473,10 @@ Partial Public Class frmTask
             ReDim Preserve arrField(iCounter)
             arrField(iCounter).Name = "ActualEndDate"
             If Not msk3.Text = sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDataString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk3.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDataString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk3.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(iCounter).Value = sDataString
             Else

@@ -15,7 +15,7 @@ Partial Public Class frmTask
             With Me.gCo
                 ' The header text comes from the language profile key "grd_col3", falling back to
                 ' the column name. Name is always the column name so lookups by name keep working.
-                sHeader = profile.ReadProfileString(Me.Name, "grd_col" & CStr(3), g_sFrmLngFile)
+                sHeader = profile.ReadProfileString(Me.Name, "grd_col3", g_sFrmLngFile)
                 If sHeader = "" Then sHeader = arrGrdCol(3).ColumnName
                 .Name = arrGrdCol(3).ColumnName
                 .HeaderText = sHeader
@@ -28,7 +28,7 @@ Partial Public Class frmTask
             ShowDatagridviewCombo(gCo, 1, True)
 
             With Me.gC
-                sHeader = profile.ReadProfileString(Me.Name, "grd_col" & CStr(10), g_sFrmLngFile)
+                sHeader = profile.ReadProfileString(Me.Name, "grd_col10", g_sFrmLngFile)
                 If sHeader = "" Then sHeader = arrGrdCol(10).ColumnName
                 .Name = arrGrdCol(10).ColumnName
                 .HeaderText = sHeader
@@ -254,15 +254,15 @@ lkp1.Click, lkp2.Click, lkp3.Click, lkp4.Click, lkp5.Click, lkp6.Click, lkp7.Cli
 
             If Not IsNothing(Me.grd.Item("Entry Date", nRow).Value) Then
                 If Not Me.grd.Item("Entry Date", nRow).Value.ToString = "" Then
-                    If g_nDatabaseType = 0 Then
+                    If g_nDatabaseType = DatabaseType.Access Then
                         ' Type 0 uses a #MM/dd/yyyy# literal. The escaped slashes stay '/'
                         ' whatever the culture's date separator is, so 5 March 2024 becomes
                         ' #03/05/2024#.
-                        SQLEntryDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(Me.grd.Item("Entry Date", nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                    ElseIf g_nDatabaseType = 1 Then
+                        SQLEntryDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Me.grd.Item("Entry Date", nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                    ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                         ' Type 1 passes the date as text to CONVERT(DATETIME, ...), so
                         ' g_sDateFormat must match what the server expects.
-                        SQLEntryDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(Me.grd.Item("Entry Date", nRow).Value.ToString)))), g_sDateFormat) & "')"
+                        SQLEntryDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Me.grd.Item("Entry Date", nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
                     I += 1
                     ReDim Preserve arrField(I)
@@ -276,10 +276,10 @@ lkp1.Click, lkp2.Click, lkp3.Click, lkp4.Click, lkp5.Click, lkp6.Click, lkp7.Cli
             End If
             If Not IsNothing(Me.grd.Item("Deadline", nRow).Value) Then
                 If Not Me.grd.Item("Deadline", nRow).Value.ToString = "" Then
-                    If g_nDatabaseType = 0 Then
-                        SQLEntryDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(Me.grd.Item("Deadline", nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                    ElseIf g_nDatabaseType = 1 Then
-                        SQLEntryDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(Me.grd.Item("Deadline", nRow).Value.ToString)))), g_sDateFormat) & "')"
+                    If g_nDatabaseType = DatabaseType.Access Then
+                        SQLEntryDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Me.grd.Item("Deadline", nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                    ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                        SQLEntryDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Me.grd.Item("Deadline", nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
                     I += 1
                     ReDim Preserve arrField(I)
@@ -293,10 +293,10 @@ lkp1.Click, lkp2.Click, lkp3.Click, lkp4.Click, lkp5.Click, lkp6.Click, lkp7.Cli
             End If
             If Not IsNothing(Me.grd.Item("End Date", nRow).Value) Then
                 If Not Me.grd.Item("End Date", nRow).Value.ToString = "" Then
-                    If g_nDatabaseType = 0 Then
-                        SQLEntryDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(Me.grd.Item("End Date", nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                    ElseIf g_nDatabaseType = 1 Then
-                        SQLEntryDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(Me.grd.Item("End Date", nRow).Value.ToString)))), g_sDateFormat) & "')"
+                    If g_nDatabaseType = DatabaseType.Access Then
+                        SQLEntryDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Me.grd.Item("End Date", nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                    ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                        SQLEntryDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Me.grd.Item("End Date", nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
                     I += 1
                     ReDim Preserve arrField(I)

@@ -63,12 +63,12 @@ Public Class frmTaskD
     Private Sub NumericMasks_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt3.KeyDown, txt2.KeyDown, txt5.KeyDown, txt4.KeyDown, txt6.KeyDown, txt7.KeyDown, msk1.KeyDown, msk0.KeyDown, msk3.KeyDown, msk2.KeyDown
         Try
             ' Key codes are checked on KeyDown, so Shift does not change them.
-            If (e.KeyValue >= 48 And e.KeyValue <= 57) _
-            Or (e.KeyValue >= 96 And e.KeyValue <= 105) _
-            Or e.KeyCode = 35 Or e.KeyCode = 36 _
-            Or e.KeyCode = 37 Or e.KeyCode = 39 _
-            Or e.KeyCode = 8 Or e.KeyCode = 46 _
-            Or e.KeyCode = 190 Or e.KeyCode = 110 Then
+            If (e.KeyValue >= Keys.D0 And e.KeyValue <= Keys.D9) _
+            Or (e.KeyValue >= Keys.NumPad0 And e.KeyValue <= Keys.NumPad9) _
+            Or e.KeyCode = Keys.End Or e.KeyCode = Keys.Home _
+            Or e.KeyCode = Keys.Left Or e.KeyCode = Keys.Right _
+            Or e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete _
+            Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Then
                 'do nothing, allow use of backspace, delete, end, home, left and right arrow keys, numeric keypad numbers and standard numbers on keyboard as well as period
             Else
                 ' The keystroke is suppressed before the lookup below runs, so the filter still
@@ -76,7 +76,7 @@ Public Class frmTaskD
                 e.SuppressKeyPress = True
             End If
 
-            Select Case CShort(F.Right(CType(sender, System.Windows.Forms.MaskedTextBox).Name.ToString, 1))
+            Select Case CShort(F.Right(CType(sender, System.Windows.Forms.MaskedTextBox).Name, 1))
                 Case 0
                     DateLookup(msk0)
                 Case 1
@@ -104,7 +104,7 @@ Public Class frmTaskD
         Try
             ' msk4 and msk5 are not in the numeric filter handler, so every key pressed in them
             ' opens the date lookup unfiltered.
-            n = F.Right(CType(sender, System.Windows.Forms.MaskedTextBox).Name.ToString, 1)
+            n = F.Right(CType(sender, System.Windows.Forms.MaskedTextBox).Name, 1)
             Select Case n
                 Case 4
                     DateLookup(msk4)
@@ -268,14 +268,14 @@ Public Class frmTaskD
             ReDim Preserve arrField(i)
             arrField(i).Name = "EntryDate"
             If msk0.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then 'access
+                If g_nDatabaseType = DatabaseType.Access Then
                     ' The backslash makes the slashes literal, so the Access literal keeps its
                     ' slashes whatever the culture's date separator is.
-                    sDate01 = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then '1 = MSSQL
+                    sDate01 = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk0.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                     ' g_sDateFormat is also the display format in ShowData, so the text written
                     ' here has the same layout as the text loaded into the boxes.
-                    sDate01 = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), g_sDateFormat) & "')"
+                    sDate01 = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk0.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(i).Value = sDate01
             Else
@@ -290,10 +290,10 @@ Public Class frmTaskD
             ReDim Preserve arrField(i)
             arrField(i).Name = "PlannedEndDate"
             If msk1.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then 'access
-                    sDate01 = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then '1 = MSSQL
-                    sDate01 = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDate01 = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk1.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate01 = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk1.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(i).Value = sDate01
             Else
@@ -309,10 +309,10 @@ Public Class frmTaskD
             ReDim Preserve arrField(i)
             arrField(i).Name = "ActualEndDate"
             If msk2.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then 'access
-                    sDate01 = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then '1 = MSSQL
-                    sDate01 = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDate01 = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk2.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate01 = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk2.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(i).Value = sDate01
             Else
@@ -327,10 +327,10 @@ Public Class frmTaskD
             ReDim Preserve arrField(i)
             arrField(i).Name = "Deadline"
             If msk3.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then 'access
-                    sDate01 = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then '1 = MSSQL
-                    sDate01 = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDate01 = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk3.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate01 = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk3.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(i).Value = sDate01
             Else
@@ -345,10 +345,10 @@ Public Class frmTaskD
             ReDim Preserve arrField(i)
             arrField(i).Name = "RevisedDueDate"
             If msk4.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then 'access
-                    sDate01 = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk4.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then '1 = MSSQL
-                    sDate01 = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk4.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDate01 = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk4.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate01 = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk4.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(i).Value = sDate01
             Else
@@ -363,10 +363,10 @@ Public Class frmTaskD
             ReDim Preserve arrField(i)
             arrField(i).Name = "DateEdited"
             If msk5.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then 'access
-                    sDate01 = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk5.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then '1 = MSSQL
-                    sDate01 = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk5.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDate01 = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk5.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate01 = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk5.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(i).Value = sDate01
             Else
@@ -641,15 +641,15 @@ Public Class frmTaskD
                     If .Item("Responsible").ToString <> "" And .Item("Responsible").ToString <> "0" Then
                         ' Get4Combo turns the stored number into combo text. SaveData turns that
                         ' text back into a number with Get100Code.
-                        sCde = Get4Combo(.Item("Responsible".ToString), 1)
+                        sCde = Get4Combo(.Item("Responsible"), 1)
                         cbo0.Text = sCde
                     End If
                     If .Item("EnteredBy").ToString <> "" And .Item("EnteredBy").ToString <> "0" Then
-                        sCde = Get4Combo(.Item("EnteredBy".ToString), 1)
+                        sCde = Get4Combo(.Item("EnteredBy"), 1)
                         cbo1.Text = sCde
                     End If
                     If .Item("EditedBy").ToString <> "" And .Item("EditedBy").ToString <> "0" Then
-                        sCde = Get4Combo(.Item("EditedBy".ToString), 1)
+                        sCde = Get4Combo(.Item("EditedBy"), 1)
                         cbo2.Text = sCde
                     End If
                     If .Item("Show").ToString <> "" And .Item("Show").ToString <> "0" Then

@@ -77,7 +77,7 @@ Partial Public Class frmTestProcess
                     rowindex = CType(m_nRow, Short)
                 End If
             Else
-                rowindex = CType(0, Short)
+                rowindex = 0
             End If
 
             ' When m_bFlagRght is set, rowindex equals m_nRow, so this branch always runs.
@@ -190,19 +190,19 @@ Partial Public Class frmTestProcess
                         End If
                         'Combobox
                         If .Item("PResponsible").ToString <> "" And .Item("PResponsible").ToString <> "0" Then
-                            sData = Get4Combo(.Item("PResponsible".ToString), 1)
+                            sData = Get4Combo(.Item("PResponsible"), 1)
                             cbo3.Text = sData
                         Else
                             cbo3.SelectedIndex = -1
                         End If
                         If .Item("TResponsible").ToString <> "" And .Item("TResponsible").ToString <> "0" Then
-                            sData = Get4Combo(.Item("TResponsible".ToString), 1)
+                            sData = Get4Combo(.Item("TResponsible"), 1)
                             cbo4.Text = sData
                         Else
                             cbo4.SelectedIndex = -1
                         End If
                         If .Item("Version").ToString <> "" Then
-                            sData = Get4Combo(.Item("Version".ToString), 11)
+                            sData = Get4Combo(.Item("Version"), 11)
                             cbo7.Text = sData
                         Else
                             cbo7.SelectedIndex = -1

@@ -312,15 +312,13 @@ Partial Public Class frmTestProcess
     Private Sub SetGrdWidth()
         Dim nStartNthColumn As Double
         Dim nStartNthRow As Double
-        Dim sCode As String = String.Empty
         Dim strTemp As String
         Dim ArrData() As String
         Dim ContOK As Integer
 
         Try
             ' set grd 's width
-            sCode = "GrdWidthTP"
-            strTemp = GetGrdWidth(sCode)
+            strTemp = GetGrdWidth("GrdWidthTP")
 
             If strTemp <> "" Then
                 nStartNthColumn = grd.FirstDisplayedScrollingColumnIndex

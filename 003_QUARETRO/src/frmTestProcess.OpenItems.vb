@@ -42,7 +42,7 @@ Partial Public Class frmTestProcess
         Dim aWhere(0) As inntactDeclares.innGlobal.utField
         Try
             If msk2.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then
+                If g_nDatabaseType = DatabaseType.Access Then
                     sDueDate = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(msk2.Text))), "MM\/dd\/yyyy") & "#"
                 Else
                     sDueDate = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(msk2.Text))), g_sDateFormat) & "')"

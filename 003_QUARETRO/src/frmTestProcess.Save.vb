@@ -102,15 +102,15 @@ Partial Public Class frmTestProcess
             ' throws on text it cannot read, and the Catch then ends the save with nothing
             ' written.
             If msk0.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then
+                If g_nDatabaseType = DatabaseType.Access Then
                     ' Database type 0 gets a #-delimited literal in fixed month/day order, e.g. 3
                     ' Feb 2024 gives #02/03/2024#. The escaped slash stops the culture's date
                     ' separator from replacing it.
-                    sDate = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
+                    sDate = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(msk0.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                     ' Database type 1 wraps the date in CONVERT(DATETIME,...) using g_sDateFormat
                     ' instead of the fixed pattern.
-                    sDate = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), g_sDateFormat) & "')"
+                    sDate = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(msk0.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(j).Value = sDate
             Else
@@ -125,10 +125,10 @@ Partial Public Class frmTestProcess
             ReDim Preserve arrField(j)
             arrField(j).Name = "PDateDone"
             If msk1.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDate = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDate = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDate = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(msk1.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(msk1.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(j).Value = sDate
             Else
@@ -143,10 +143,10 @@ Partial Public Class frmTestProcess
             ReDim Preserve arrField(j)
             arrField(j).Name = "TDueDate"
             If msk2.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDate = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDate = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDate = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(msk2.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(msk2.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(j).Value = sDate
             Else
@@ -161,10 +161,10 @@ Partial Public Class frmTestProcess
             ReDim Preserve arrField(j)
             arrField(j).Name = "TDateDone"
             If msk3.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDate = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDate = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDate = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(msk3.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(msk3.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(j).Value = sDate
             Else

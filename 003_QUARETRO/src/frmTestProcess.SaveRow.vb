@@ -43,7 +43,7 @@ Partial Public Class frmTestProcess
                 Dim nValue As Integer = arrStr(1)
                 arrField(nVBound).Value = CStr(nValue)
             Else
-                arrField(nVBound).Value = CStr(0)
+                arrField(nVBound).Value = "0"
             End If
             arrField(nVBound).Validate = False
             arrField(nVBound).bNum = False
@@ -60,7 +60,7 @@ Partial Public Class frmTestProcess
                 Dim nValue As Integer = arrStr(1)
                 arrField(nVBound).Value = CStr(nValue)
             Else
-                arrField(nVBound).Value = CStr(0)
+                arrField(nVBound).Value = "0"
             End If
             arrField(nVBound).Validate = False
             arrField(nVBound).bNum = False
@@ -77,9 +77,9 @@ Partial Public Class frmTestProcess
                     ' whatever the culture's date separator is. SQL Server gets a CONVERT using
                     ' g_sDateFormat. Date.Parse reads the cell with the current culture.
                     If g_nDatabaseType = SQLDMO_SERVER_TYPE.SQL_MDB Then
-                        sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item(5, nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
+                        sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item(5, nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
                     ElseIf g_nDatabaseType = SQLDMO_SERVER_TYPE.SQL_SERVER Then
-                        sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item(5, nRow).Value.ToString)))), g_sDateFormat) & "')"
+                        sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item(5, nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
 
                     nVBound = nVBound + 1
@@ -98,9 +98,9 @@ Partial Public Class frmTestProcess
             If Not IsNothing(grd.Item(7, nRow).Value) And grd.Item(7, nRow).Value <> "  .  ." And grd.Item(7, nRow).Value <> "  /  /" Then
                 If grd.Item(7, nRow).Value <> "" Then
                     If g_nDatabaseType = SQLDMO_SERVER_TYPE.SQL_MDB Then
-                        sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item(7, nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
+                        sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item(7, nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
                     ElseIf g_nDatabaseType = SQLDMO_SERVER_TYPE.SQL_SERVER Then
-                        sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item(7, nRow).Value.ToString)))), g_sDateFormat) & "')"
+                        sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item(7, nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
 
                     nVBound = nVBound + 1
@@ -119,9 +119,9 @@ Partial Public Class frmTestProcess
             If Not IsNothing(grd.Item(10, nRow).Value) And grd.Item(10, nRow).Value <> "  .  ." And grd.Item(10, nRow).Value <> "  /  /" Then
                 If grd.Item(10, nRow).Value.ToString <> "" Then
                     If g_nDatabaseType = SQLDMO_SERVER_TYPE.SQL_MDB Then
-                        sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item(10, nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
+                        sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item(10, nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
                     ElseIf g_nDatabaseType = SQLDMO_SERVER_TYPE.SQL_SERVER Then
-                        sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item(10, nRow).Value.ToString)))), g_sDateFormat) & "')"
+                        sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item(10, nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
 
                     nVBound = nVBound + 1
@@ -140,9 +140,9 @@ Partial Public Class frmTestProcess
                 If grd.Item(12, nRow).Value.ToString <> "" Then
                     sValue = grd.Item(12, nRow).Value.ToString
                     If g_nDatabaseType = SQLDMO_SERVER_TYPE.SQL_MDB Then
-                        sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item(12, nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
+                        sValue = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item(12, nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
                     ElseIf g_nDatabaseType = SQLDMO_SERVER_TYPE.SQL_SERVER Then
-                        sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd.Item(12, nRow).Value.ToString)))), g_sDateFormat) & "')"
+                        sValue = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd.Item(12, nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
 
                     nVBound = nVBound + 1

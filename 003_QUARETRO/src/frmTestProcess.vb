@@ -72,7 +72,6 @@ Partial Public Class frmTestProcess
             sFOpen = String.Empty
             sFOpen = My.Settings.FOpenItem.ToString
             If sFOpen <> "" Then
-                nItem = Nothing
                 nItem = sFOpen.Split(";")
             End If
             ' cbo1 shows the current employee when one is set in frmMain; otherwise index 0
@@ -189,46 +188,46 @@ Partial Public Class frmTestProcess
 
             ' Index 0 of these filter combos means no filter, so it never adds a condition; the
             ' status list (cbo2) has no such entry.
-            If Trim(cbo0.Text.ToString) <> "" And cbo0.SelectedIndex <> 0 Then
-                sCode = Get100Code(Trim(cbo0.Text.ToString))
+            If Trim(cbo0.Text) <> "" And cbo0.SelectedIndex <> 0 Then
+                sCode = Get100Code(Trim(cbo0.Text))
                 If sCode <> "" Then
                     sSQL &= "AND ([" & m_sTable & "].PResponsible = " & SqlNumber(sCode) & ") "
                 End If
             End If
-            If Trim(cbo1.Text.ToString) <> "" And cbo1.SelectedIndex <> 0 Then        'RESPONSIBLE for task
-                sCode = Get100Code(Trim(cbo1.Text.ToString))
+            If Trim(cbo1.Text) <> "" And cbo1.SelectedIndex <> 0 Then        'RESPONSIBLE for task
+                sCode = Get100Code(Trim(cbo1.Text))
                 If sCode <> "" Then
                     sSQL &= "AND ([" & m_sTable & "].TResponsible = " & SqlNumber(sCode) & ") "
                 End If
             End If
-            If Trim(cbo2.Text.ToString) <> "" Then
-                sCode = Get100Code(Trim(cbo2.Text.ToString))
+            If Trim(cbo2.Text) <> "" Then
+                sCode = Get100Code(Trim(cbo2.Text))
                 If sCode <> "" Then
                     sSQL &= "AND ([" & m_sTable & "].TStatus2 = '" & Replace(sCode, "'", "''") & "') "
                 End If
             End If
             ' cbo6 has no index-0 check; only the codes "N" and "Y" add an OIOK condition, and any
             ' other code leaves it unfiltered.
-            If Trim(cbo6.Text.ToString) <> "" Then
-                sCode = Get100Code(Trim(cbo6.Text.ToString))
+            If Trim(cbo6.Text) <> "" Then
+                sCode = Get100Code(Trim(cbo6.Text))
                 If sCode <> "" Then
                     If sCode = "N" Then sSQL &= "AND ([" & m_sTable & "].OIOK=0) " Else If sCode = "Y" Then sSQL &= "AND ([" & m_sTable & "].OIOK <> 0) "
                 End If
             End If
-            If Trim(cbo8.Text.ToString) <> "" And cbo8.SelectedIndex <> 0 Then
-                sCode = Get100Code(Trim(cbo8.Text.ToString))
+            If Trim(cbo8.Text) <> "" And cbo8.SelectedIndex <> 0 Then
+                sCode = Get100Code(Trim(cbo8.Text))
                 If sCode <> "" Then
                     sSQL &= "AND ([" & m_sTable & "].Category = " & SqlNumber(sCode) & ") "
                 End If
             End If
-            If Trim(cbo9.Text.ToString) <> "" And cbo9.SelectedIndex <> 0 Then
-                sCode = Get100Code(Trim(cbo9.Text.ToString))
+            If Trim(cbo9.Text) <> "" And cbo9.SelectedIndex <> 0 Then
+                sCode = Get100Code(Trim(cbo9.Text))
                 If sCode <> "" Then
                     sSQL &= "AND ([" & m_sTable & "].Phase = " & SqlNumber(sCode) & ") "
                 End If
             End If
-            If Trim(cbo10.Text.ToString) <> "" And cbo10.SelectedIndex <> 0 Then        'Version
-                sCode = Get100Code(Trim(cbo10.Text.ToString))
+            If Trim(cbo10.Text) <> "" And cbo10.SelectedIndex <> 0 Then        'Version
+                sCode = Get100Code(Trim(cbo10.Text))
                 If sCode <> "" Then
                     sSQL &= "AND ([" & m_sTable & "].Version = '" & Replace(sCode, "'", "''") & "') "
                 End If

@@ -126,13 +126,13 @@ Public Class frmTestProcessD
                 ' Type 0 gets an Access #...# literal and type 1 a SQL Server CONVERT using
                 ' g_sDateFormat. The escaped slashes keep "/" even where the culture's date
                 ' separator differs.
-                If g_nDatabaseType = 0 Then
+                If g_nDatabaseType = DatabaseType.Access Then
                     ' Date.Parse reads the text in the current culture. Text it cannot parse
                     ' throws, the Catch below shows the error, no row is written and the form
                     ' stays open.
-                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), g_sDateFormat) & "')"
+                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk0.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk0.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(lCounter).Value = sDate
             Else
@@ -147,10 +147,10 @@ Public Class frmTestProcessD
             ReDim Preserve arrField(lCounter)
             arrField(lCounter).Name = "PDateDone"
             If msk1.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk1.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk1.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(lCounter).Value = sDate
             Else
@@ -165,10 +165,10 @@ Public Class frmTestProcessD
             ReDim Preserve arrField(lCounter)
             arrField(lCounter).Name = "TDueDate"
             If msk2.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk2.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk2.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(lCounter).Value = sDate
             Else
@@ -183,10 +183,10 @@ Public Class frmTestProcessD
             ReDim Preserve arrField(lCounter)
             arrField(lCounter).Name = "TDateDone"
             If msk3.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk3.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk3.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(lCounter).Value = sDate
             Else
