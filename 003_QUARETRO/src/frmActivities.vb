@@ -165,9 +165,9 @@ Public Class frmActivities
         If msk0.Text <> sBLMSK Then
             sString = "NULL"
             If g_nDatabaseType = enm_nDatabaseType.ACCESS Then
-                sString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), "MM\/dd\/yyyy") & "#"
+                sString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk0.Text))), "MM\/dd\/yyyy") & "#"
             ElseIf g_nDatabaseType = enm_nDatabaseType.SQL2000 Then
-                sString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), g_sDateFormat) & "')"
+                sString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk0.Text))), g_sDateFormat) & "')"
             End If
             arrField(lC).Value = sString
         Else
@@ -184,9 +184,9 @@ Public Class frmActivities
         If msk1.Text <> sBLMSK Then
             sString = "NULL"
             If g_nDatabaseType = enm_nDatabaseType.ACCESS Then
-                sString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), "MM\/dd\/yyyy") & "#"
+                sString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk1.Text))), "MM\/dd\/yyyy") & "#"
             ElseIf g_nDatabaseType = enm_nDatabaseType.SQL2000 Then
-                sString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), g_sDateFormat) & "')"
+                sString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk1.Text))), g_sDateFormat) & "')"
             End If
             arrField(lC).Value = sString
         Else
@@ -203,9 +203,9 @@ Public Class frmActivities
         If msk2.Text <> sBLMSK Then
             sString = "NULL"
             If g_nDatabaseType = enm_nDatabaseType.ACCESS Then
-                sString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), "MM\/dd\/yyyy") & "#"
+                sString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk2.Text))), "MM\/dd\/yyyy") & "#"
             ElseIf g_nDatabaseType = enm_nDatabaseType.SQL2000 Then
-                sString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), g_sDateFormat) & "')"
+                sString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk2.Text))), g_sDateFormat) & "')"
             End If
             arrField(lC).Value = sString
         Else
@@ -222,9 +222,9 @@ Public Class frmActivities
         If msk3.Text <> sBLMSK Then
             sString = "NULL"
             If g_nDatabaseType = enm_nDatabaseType.ACCESS Then
-                sString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), "MM\/dd\/yyyy") & "#"
+                sString = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk3.Text))), "MM\/dd\/yyyy") & "#"
             ElseIf g_nDatabaseType = enm_nDatabaseType.SQL2000 Then
-                sString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), g_sDateFormat) & "')"
+                sString = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk3.Text))), g_sDateFormat) & "')"
             End If
             arrField(lC).Value = sString
         Else
@@ -358,10 +358,10 @@ Public Class frmActivities
                     Me.txt0.Text = .Item("ResultNr").ToString
                     lblDesc.Text = ShowTitle("Result", .Item("ResultNr").ToString)
                     Me.lblRefNr.Tag = .Item("Nr").ToString
-                    If .Item("StartDateTarget").ToString <> "" Then msk0.Text = CStr(Format(CDate(.Item("StartDateTarget").ToString), g_sDateFormat))
-                    If .Item("EndDateTarget").ToString <> "" Then msk1.Text = CStr(Format(CDate(.Item("EndDateTarget").ToString), g_sDateFormat))
-                    If .Item("StartDateIS").ToString <> "" Then msk2.Text = CStr(Format(CDate(.Item("StartDateIS").ToString), g_sDateFormat))
-                    If .Item("EndDateIS").ToString <> "" Then msk3.Text = CStr(Format(CDate(.Item("EndDateIS").ToString), g_sDateFormat))
+                    If .Item("StartDateTarget").ToString <> "" Then msk0.Text = Format(CDate(.Item("StartDateTarget").ToString), g_sDateFormat)
+                    If .Item("EndDateTarget").ToString <> "" Then msk1.Text = Format(CDate(.Item("EndDateTarget").ToString), g_sDateFormat)
+                    If .Item("StartDateIS").ToString <> "" Then msk2.Text = Format(CDate(.Item("StartDateIS").ToString), g_sDateFormat)
+                    If .Item("EndDateIS").ToString <> "" Then msk3.Text = Format(CDate(.Item("EndDateIS").ToString), g_sDateFormat)
                     If .Item("ProgressMemo").ToString <> "" Then rtf0.Text = .Item("ProgressMemo").ToString
                     ' Zero is shown as an empty box. Saving an empty box gives Val 0, so zero
                     ' round-trips.

@@ -72,7 +72,7 @@ Public Class frmAddRoot
 
         ReDim Preserve arrField(nField)
         arrField(nField).Name = "Kind"
-        arrField(nField).Value = CStr(0)
+        arrField(nField).Value = "0"
         arrField(nField).Validate = False
         arrField(nField).bNum = False
         arrField(nField).Label = Nothing

@@ -24,7 +24,7 @@ Public Class frmCompanies
         On Error GoTo LoadErr
         ' Server mode opens connection 2 on master for the sysdatabases check; file mode needs the
         ' catalog folder to resolve relative paths.
-        If g_nDatabaseType = 1 Then
+        If g_nDatabaseType = DatabaseType.SQLServer2000 Then
             bIs2000 = BLLDF.InitDB(2, Factory, g_sServer, "master", g_sLoginName, g_sPassword, g_bWindowsAuthentication)
         Else
             sTmp = F.GetPath(g_sInntactCatalog)
@@ -41,7 +41,7 @@ Public Class frmCompanies
 
             For i = 0 To dv.Count - 1
                 sError = dv(i)("Cpymdb").ToString
-                If g_nDatabaseType = 0 Then
+                If g_nDatabaseType = DatabaseType.Access Then
 
                     ' A path with no colon and no leading \\ is relative and gets the catalog
                     ' folder prefixed.

@@ -193,14 +193,14 @@ Public Class frmCopyAgenda
             sSQL = sSQL & "WHERE (Code <> '0') "
             ' An empty text or the first list entry means no type filter. The code is inserted
             ' without quotes, so Get100Code must return numeric text.
-            If Trim(cbo0.Text.ToString) <> "" And cbo0.SelectedIndex <> 0 Then
-                sWhatCode = Get100Code(Trim(cbo0.Text.ToString))
+            If Trim(cbo0.Text) <> "" And cbo0.SelectedIndex <> 0 Then
+                sWhatCode = Get100Code(Trim(cbo0.Text))
                 If sWhatCode <> "" Then
                     sSQL = sSQL & "AND ([" & m_sTable & "].MeetingType = " & sWhatCode & ") "
                 End If
             End If
-            If Trim(cbo1.Text.ToString) <> "" And cbo1.SelectedIndex <> 0 Then
-                sWhatCode = Get100Code(Trim(cbo1.Text.ToString))
+            If Trim(cbo1.Text) <> "" And cbo1.SelectedIndex <> 0 Then
+                sWhatCode = Get100Code(Trim(cbo1.Text))
                 If sWhatCode <> "" Then
                     sSQL = sSQL & "AND ([" & m_sTable & "].MeetingLeader = " & sWhatCode & ") "
                 End If
@@ -666,7 +666,7 @@ Public Class frmCopyAgenda
                     ' An empty TDueDate is copied as Null. The escaped slashes keep "/" literal
                     ' whatever the culture's date separator is.
                     sDate = ""
-                    If IsDate(drv("TDueDate")) Then sDate = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(drv("TDueDate").ToString)))), "MM\/dd\/yyyy") & "#"
+                    If IsDate(drv("TDueDate")) Then sDate = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(drv("TDueDate").ToString))), "MM\/dd\/yyyy") & "#"
                     If sDate.Length > 0 Then
                         arrField(j).Value = sDate
                     Else

@@ -31,14 +31,14 @@ Public Class frmDatabaseInfo
         arrGrdCol(i).ColumnName = "Table Name"
         arrGrdCol(i).ColumnDatafield = "Table Name"
         arrGrdCol(i).ColumnWidth = 200
-        arrGrdCol(i).ColumnAlignment = 16
+        arrGrdCol(i).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
 
         i = i + 1
         ReDim Preserve arrGrdCol(i)
         arrGrdCol(i).ColumnName = "Records"
         arrGrdCol(i).ColumnDatafield = "Records"
         arrGrdCol(i).ColumnWidth = 100
-        arrGrdCol(i).ColumnAlignment = 64
+        arrGrdCol(i).ColumnAlignment = DataGridViewContentAlignment.MiddleRight
     End Sub
 
     Private Sub ShowData()
@@ -54,7 +54,7 @@ Public Class frmDatabaseInfo
 
         ' Type 0 keeps each catalog as a file path, shown split into file name and folder;
         ' otherwise the catalog and server names are shown as they are.
-        If g_nDatabaseType = 0 Then
+        If g_nDatabaseType = DatabaseType.Access Then
             info0.Text = F.GetFilename(g_sCompanyCatalog)
             info1.Text = F.GetPath(g_sCompanyCatalog)
             info2.Text = F.GetFilename(g_sInntactCatalog)

@@ -197,7 +197,6 @@ Public Class frmDocuments01
         Dim sStr1 As String = String.Empty
         Try
             'Determine a test for existence of actually folder and not paths ended with: "\"
-            '27/04/2007 - BT 442 :
             Folder.Description = ShowMessage(1361) & " " & sStr1
             DialogResult = Folder.ShowDialog()
 
@@ -274,7 +273,7 @@ Public Class frmDocuments01
     Private Sub Upload()
         Dim DialogResult As System.Windows.Forms.DialogResult
         Dim sonlyFName As String = String.Empty
-        Dim E_OMP_PRJ_DOC As String = String.Empty
+        Dim sTargetFile As String = String.Empty
         Dim orignalFileName As String = String.Empty
         Dim sfn As String = String.Empty
         Dim data As DataView = Nothing
@@ -306,9 +305,9 @@ Public Class frmDocuments01
                         ' get the full path of the selected file without the file name. 
                         sfn = Trim(openFile.FileName.Replace(orignalFileName, ""))
                         If F.Right(sFullPath, 1) <> "\" Then
-                            E_OMP_PRJ_DOC = sFullPath & "\" & orignalFileName
+                            sTargetFile = sFullPath & "\" & orignalFileName
                         Else
-                            E_OMP_PRJ_DOC = sFullPath & orignalFileName
+                            sTargetFile = sFullPath & orignalFileName
                         End If
                         sonlyFName = sfn & orignalFileName
 
@@ -320,10 +319,10 @@ Public Class frmDocuments01
                             If System.IO.File.Exists(sonlyFName) Then
                                 ' File.Copy without overwrite throws when the target exists, so
                                 ' any existing copy is deleted first.
-                                If System.IO.File.Exists(E_OMP_PRJ_DOC) Then
-                                    System.IO.File.Delete(E_OMP_PRJ_DOC)
+                                If System.IO.File.Exists(sTargetFile) Then
+                                    System.IO.File.Delete(sTargetFile)
                                 End If
-                                System.IO.File.Copy(sonlyFName, E_OMP_PRJ_DOC)
+                                System.IO.File.Copy(sonlyFName, sTargetFile)
                             End If
                         End If
                         TreeLoad()

@@ -595,13 +595,11 @@ Public Class frmEmployee
         Dim nFirstDispColInd As Double
         Dim nFirstDispRowInd As Double
         Dim i As Integer
-        Dim sSection As String = String.Empty
         Dim sColOrder As String
         Dim sColOrder1 As String
         Dim sColOrderArray() As String
         Try
-            sSection = "GrdWidthEmpOIs"
-            sColOrder = GetGrdWidth(sSection)
+            sColOrder = GetGrdWidth("GrdWidthEmpOIs")
 
             If sColOrder <> "" Then
                 nFirstDispColInd = grd.FirstDisplayedScrollingColumnIndex

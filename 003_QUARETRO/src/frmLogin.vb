@@ -16,7 +16,7 @@ Public Class frmLogin
                 Dim sName As String
 
                 ' For database type 0 the file path is passed on as read.
-                If g_nDatabaseType = 0 Then
+                If g_nDatabaseType = DatabaseType.Access Then
                 Else
                     sName = F.GetFilename(sFile)
                     ' The database name is the file name minus its last four characters, e.g.

@@ -891,8 +891,7 @@ Public Class frmOpen
 
     Private Sub grd_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grd.KeyDown
         Try
-            ' 13 is the Enter key.
-            If e.KeyCode = 13 Then
+            If e.KeyCode = Keys.Enter Then
                 bOpen = False
                 Contmain()
             End If

@@ -438,7 +438,7 @@ Public Class frmOptions
 
     End Sub
 
-    Private Sub chk0_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chk6.CheckedChanged
+    Private Sub chk6_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chk6.CheckedChanged
         Try
             If chk6.Checked = True Then
                 txt5.Enabled = True
@@ -528,7 +528,7 @@ Public Class frmOptions
 
         Try
             If e.KeyCode = Keys.F4 Then
-                I = F.Right(CType(sender, TextBox).Name.ToString, 1)
+                I = F.Right(CType(sender, TextBox).Name, 1)
                 Select Case I
                     Case 2 : cmd2_Click(cmd3, Nothing)
                     Case 4 : cmd2_Click(cmd2, Nothing)

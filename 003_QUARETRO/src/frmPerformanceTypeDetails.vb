@@ -101,9 +101,9 @@ Public Class frmPerformanceTypeDetails
         ReDim Preserve arrField(i_Renamed)
         arrField(i_Renamed).Name = "Expense"
         If chk0.Checked = True Then
-            arrField(i_Renamed).Value = CStr(1)
+            arrField(i_Renamed).Value = "1"
         Else
-            arrField(i_Renamed).Value = CStr(0)
+            arrField(i_Renamed).Value = "0"
         End If
         arrField(i_Renamed).Validate = False
         arrField(i_Renamed).bNum = False

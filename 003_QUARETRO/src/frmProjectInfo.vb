@@ -6,7 +6,7 @@ Public Class frmProjectInfo
     ''' </summary>
     Private Sub txt0_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt0.Leave, txt1.Leave, txt2.Leave, txt3.Leave
         Try
-            Dim x As Short = F.Right(CType(sender, TextBox).Name.ToString, 1)
+            Dim x As Short = F.Right(CType(sender, TextBox).Name, 1)
             SaveData(x)
         Catch ex As Exception
         End Try
@@ -17,7 +17,7 @@ Public Class frmProjectInfo
     Private Sub msk0_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles msk0.KeyDown, msk1.KeyDown
         Try
             If e.KeyCode = Keys.F4 Then
-                Select Case CType(F.Right(CType(sender, MaskedTextBox).Name.ToString, 1), Short)
+                Select Case CType(F.Right(CType(sender, MaskedTextBox).Name, 1), Short)
                     Case 0
                         DateLookup(msk0)
                     Case 1
@@ -31,7 +31,7 @@ Public Class frmProjectInfo
         Try
             ' Nothing is written when both date boxes are empty.
             If msk0.Text.Length > 0 Or msk1.Text.Length > 0 Then
-                Select Case CType(F.Right(CType(sender, MaskedTextBox).Name.ToString, 1), Short)
+                Select Case CType(F.Right(CType(sender, MaskedTextBox).Name, 1), Short)
                     Case 0
                         SaveData(4)
                     Case 1
@@ -98,7 +98,7 @@ Public Class frmProjectInfo
     End Sub
     Private Sub lkp0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lkp0.Click, lkp1.Click
         Try
-            Select Case CType(F.Right(CType(sender, Button).Name.ToString, 1), Short)
+            Select Case CType(F.Right(CType(sender, Button).Name, 1), Short)
                 Case 0
                     DateLookup(msk0)
                 Case 1

@@ -66,19 +66,19 @@ Public Class frmResultOI
         arrGrdCol(i).ColumnName = "Ref Nr"
         arrGrdCol(i).ColumnDatafield = "RefNr"
         arrGrdCol(i).ColumnWidth = 80
-        arrGrdCol(i).ColumnAlignment = 16
+        arrGrdCol(i).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
         i = i + 1
         ReDim Preserve arrGrdCol(i)
         arrGrdCol(i).ColumnName = "Title"
         arrGrdCol(i).ColumnDatafield = "Title"
         arrGrdCol(i).ColumnWidth = 320
-        arrGrdCol(i).ColumnAlignment = 16
+        arrGrdCol(i).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
         i = i + 1
         ReDim Preserve arrGrdCol(i)
         arrGrdCol(i).ColumnName = "Responsible"
         arrGrdCol(i).ColumnDatafield = "Responsible"
         arrGrdCol(i).ColumnWidth = 150
-        arrGrdCol(i).ColumnAlignment = 16
+        arrGrdCol(i).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
         i = i + 1
         ReDim Preserve arrGrdCol(i)
         ' Hidden key column holding the ResultOI row's Nr, not the open item's; Remove deletes by
@@ -86,7 +86,7 @@ Public Class frmResultOI
         arrGrdCol(i).ColumnName = "Nr"
         arrGrdCol(i).ColumnDatafield = "Nr"
         arrGrdCol(i).ColumnWidth = 0
-        arrGrdCol(i).ColumnAlignment = 16
+        arrGrdCol(i).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
     End Sub
     Public Sub ShowData()
         Dim iCol As Short

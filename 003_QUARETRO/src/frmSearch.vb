@@ -121,10 +121,10 @@ Public Class frmSearch
       sSQLCmd &= "WHERE (Nr <> 0) "
 
       ' Index 0 of cbo0 means no responsible filter.
-      If Trim(cbo0.Text.ToString) <> "" And _
+      If Trim(cbo0.Text) <> "" And _
         cbo0.SelectedIndex <> 0 Then
 
-        sCode = Get100Code(Trim(cbo0.Text.ToString))
+        sCode = Get100Code(Trim(cbo0.Text))
 
         If sCode <> "" Then
           sSQLCmd &= "AND (Responsible = " & sCode & ") "
@@ -132,9 +132,9 @@ Public Class frmSearch
 
       End If
 
-      If Trim(cbo1.Text.ToString) <> "" Then
+      If Trim(cbo1.Text) <> "" Then
 
-        sCode = Get100Code(Trim(cbo1.Text.ToString))
+        sCode = Get100Code(Trim(cbo1.Text))
 
         If sCode <> "" Then
 
@@ -180,8 +180,7 @@ Public Class frmSearch
     ' With width 0 and the column hidden in ShowData, this column holds the Nr key that the select
     ' handlers read.
     arrGrdCol(idx).ColumnWidth = 0
-    ' When cast to DataGridViewContentAlignment, 16 is MiddleLeft.
-    arrGrdCol(idx).ColumnAlignment = 16
+    arrGrdCol(idx).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
 
     If m_sWhat = "frmActivities" Then
 
@@ -190,7 +189,7 @@ Public Class frmSearch
       arrGrdCol(idx).ColumnName = "EntryDate"
       arrGrdCol(idx).ColumnDatafield = "EntryDate"
       arrGrdCol(idx).ColumnWidth = 80
-      arrGrdCol(idx).ColumnAlignment = 16
+      arrGrdCol(idx).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
 
     Else
 
@@ -199,7 +198,7 @@ Public Class frmSearch
       arrGrdCol(idx).ColumnName = "OpenItem"
       arrGrdCol(idx).ColumnDatafield = "OpenItem"
       arrGrdCol(idx).ColumnWidth = 80
-      arrGrdCol(idx).ColumnAlignment = 16
+      arrGrdCol(idx).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
 
     End If
 
@@ -208,14 +207,14 @@ Public Class frmSearch
     arrGrdCol(idx).ColumnName = "Title"
     arrGrdCol(idx).ColumnDatafield = "Title"
     arrGrdCol(idx).ColumnWidth = 300
-    arrGrdCol(idx).ColumnAlignment = 16
+    arrGrdCol(idx).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
 
     idx += 1
     ReDim Preserve arrGrdCol(idx)
     arrGrdCol(idx).ColumnName = "Responsible"
     arrGrdCol(idx).ColumnDatafield = "Responsible"
     arrGrdCol(idx).ColumnWidth = 130
-    arrGrdCol(idx).ColumnAlignment = 16
+    arrGrdCol(idx).ColumnAlignment = DataGridViewContentAlignment.MiddleLeft
 
   End Sub
 

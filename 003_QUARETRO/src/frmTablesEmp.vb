@@ -502,7 +502,7 @@ SaveError:
     Public Sub ShowDataLink()
         Dim sSql As String = String.Empty
         Dim sTemp As String = String.Empty
-        Dim COmgTextBox As DataGridViewTextBoxColumn = Nothing
+        Dim oCol As DataGridViewTextBoxColumn = Nothing
 
         Try
             Me.Cursor = Cursors.WaitCursor
@@ -522,9 +522,9 @@ SaveError:
             For nCount = 0 To 4
                 If nCount <> 3 Then
                     'create a text box column 
-                    COmgTextBox = New DataGridViewTextBoxColumn
+                    oCol = New DataGridViewTextBoxColumn
                     'text box column properties 
-                    With COmgTextBox
+                    With oCol
                         sTemp = profile.ReadProfileString(Me.Name, "grd0_col" & nCount, g_sFrmLngFile)
                         If sTemp = "" Then
                             sTemp = arrGrdCol(nCount).ColumnName
@@ -538,7 +538,7 @@ SaveError:
                         .Width = CInt(arrGrdCol(nCount).ColumnWidth)
                     End With
                     'add the text box column to the datagridview 
-                    grd0.Columns.Add(COmgTextBox)
+                    grd0.Columns.Add(oCol)
 
                     ' Column indexes equal nCount because the columns are added in order. The
                     ' hidden columns 0 and 4 carry the link Nr and the user number.
@@ -742,7 +742,7 @@ SaveError:
         Try
             ' The action is chosen from the button's Name (cmd2 opens, cmd3 deletes). Renaming
             ' either button makes its click do nothing.
-            nCount = F.Right(CType(sender, Button).Name.ToString, 1)
+            nCount = F.Right(CType(sender, Button).Name, 1)
 
             If nCount = 2 Then
                 OpenProjectLink()
@@ -822,9 +822,9 @@ SaveError:
                 Else
                     nPrjUserNr = 0
                 End If
-                arrField(nTemp).Value = CStr(Val(Trim(CStr(nPrjUserNr))))
+                arrField(nTemp).Value = CStr(nPrjUserNr)
             Else
-                arrField(nTemp).Value = CStr(0)
+                arrField(nTemp).Value = "0"
             End If
 
             arrField(nTemp).Validate = False
@@ -868,10 +868,10 @@ SaveError:
                 Erase arrWhere
                 ReDim Preserve arrWhere(0)
                 arrWhere(0).Name = "Nr"
-                arrWhere(0).Value = " = " & CInt(Val(Trim(CStr(nNr))))
+                arrWhere(0).Value = " = " & nNr
 
                 sSql = "SELECT * FROM ProjectLink "
-                sSql = sSql & "WHERE ProjectLink.[Nr]=" & CInt(Val(Trim(CStr(nNr)))) & " "
+                sSql = sSql & "WHERE ProjectLink.[Nr]=" & nNr & " "
 
                 BLLDF.UpdateData(1, arrField, "ProjectLink", arrWhere)
 

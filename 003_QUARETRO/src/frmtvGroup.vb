@@ -296,9 +296,7 @@ Public Class frmtvGroup
         Dim sGroup3 As String = ""
         Dim sName As String = ""
         Dim sCombo As String = String.Empty
-        'Code changed on 12-01-09 based on FB # 235
         Dim sTempValue As String = String.Empty
-        'End code change 12-01-09 
 
         On Error Resume Next
 
@@ -453,13 +451,11 @@ Public Class frmtvGroup
         Else
             ReDim Preserve arrWhere(shCount)
             arrWhere(shCount).Name = "Nr"
-            arrWhere(shCount).Value = " = " & CInt(Val(Trim(CStr(Me.m_lNr))))
+            arrWhere(shCount).Value = " = " & Me.m_lNr
             sSQL = "SELECT "
             sSQL = sSQL & "[" & m_sTable & "].[Nr] "
             sSQL = sSQL & "FROM [" & m_sTable & "] "
-            'Code changed on 12-01-09 based on FB # 235
-            sSQL = sSQL & "WHERE (([" & m_sTable & "].[Nr]=" & CInt(Val(Trim(CStr(Me.m_lNr)))) & ")) "
-            'End code change 12-01-09 
+            sSQL = sSQL & "WHERE (([" & m_sTable & "].[Nr]=" & Me.m_lNr & ")) "
 
             If BLLDF.UpdateDataWithValidation(1, arrField, m_sTable, arrWhere, sSQL) Then
             Else

@@ -264,7 +264,7 @@ Public Class frmtvGroup1
     ''' </summary>
     Private Sub AddLeiferumfangDel(ByVal bAdd As Boolean)
 
-        Dim rsOCMENU As DataView
+        Dim dvParent As DataView
         Dim x As Short
         Dim sCode As String
         Dim sSQL As String
@@ -316,13 +316,13 @@ Public Class frmtvGroup1
         sName = Trim(Me.txt0.Text)
 
         sDsc = ReturnSQL(Trim(sFilter))
-        rsOCMENU = BLLDF.ExecuteDataTable(1, sDsc).DefaultView
+        dvParent = BLLDF.ExecuteDataTable(1, sDsc).DefaultView
 
         ' When no parent row matches, Group, SubGroup and Element stay empty and are left out of
         ' the field list below. System stays 0 unless m_nSys is set.
-        If rsOCMENU.Count <> 0 Then
-            shOldKind = Val(rsOCMENU(0)("Kind"))
-            nSys = Val(rsOCMENU(0)("System"))
+        If dvParent.Count <> 0 Then
+            shOldKind = Val(dvParent(0)("Kind"))
+            nSys = Val(dvParent(0)("System"))
             ' Example: the parent is sub-group SG1 (kind 2) in group G1 and the new code is E7.
             ' The result is Group G1, SubGroup SG1, Element E7 and Kind 3. With group G1 as parent
             ' and new code S2, it is Group G1 and SubGroup S2.
@@ -333,14 +333,14 @@ Public Class frmtvGroup1
                     sSubGroup = ""
                     sElement = ""
                 Case 1
-                    i = Val(rsOCMENU(0)("System"))
-                    sGroup = Trim(rsOCMENU(0)("Code").ToString)
+                    i = Val(dvParent(0)("System"))
+                    sGroup = Trim(dvParent(0)("Code").ToString)
                     sSubGroup = ""
                     sElement = ""
                 Case 2
-                    i = Val(rsOCMENU(0)("System"))
-                    sGroup = Trim(rsOCMENU(0)("Group").ToString)
-                    sSubGroup = Trim(rsOCMENU(0)("Code").ToString)
+                    i = Val(dvParent(0)("System"))
+                    sGroup = Trim(dvParent(0)("Group").ToString)
+                    sSubGroup = Trim(dvParent(0)("Code").ToString)
                     sElement = ""
             End Select
             If shNewKind = 1 Then
@@ -487,7 +487,7 @@ Public Class frmtvGroup1
     ''' </summary>
     Private Sub AddLeiferumfangDelEdit(ByVal bAdd As Boolean)
 
-        Dim rsOCMENU As DataView
+        Dim dvParent As DataView
         Dim x As Short
         Dim sCode As String
         Dim sSQL As String
@@ -542,12 +542,12 @@ Public Class frmtvGroup1
         sName = Trim(Me.txt0.Text)
 
         sDsc = ReturnSQL(Trim(sFilter))
-        rsOCMENU = BLLDF.ExecuteDataTable(1, sDsc).DefaultView
+        dvParent = BLLDF.ExecuteDataTable(1, sDsc).DefaultView
 
-        If rsOCMENU.Count <> 0 Then
-            sFilter = rsOCMENU(0)("Code") & " - " & rsOCMENU(0)("Description")
-            shOldKind = Val(rsOCMENU(0)("Kind"))
-            nSys = Val(rsOCMENU(0)("System"))
+        If dvParent.Count <> 0 Then
+            sFilter = dvParent(0)("Code") & " - " & dvParent(0)("Description")
+            shOldKind = Val(dvParent(0)("Kind"))
+            nSys = Val(dvParent(0)("System"))
             Select Case shOldKind
                 Case 0
                     ' GetCode strips the description, and the result is stored in a Short, so the
@@ -700,7 +700,7 @@ Public Class frmtvGroup1
     ''' </summary>
     Private Sub AddRoot(ByVal bAdd As Boolean, ByVal sWhatCode As String)
 
-        Dim rsOCMENU As Boolean
+        Dim bExists As Boolean
         Dim rsDataView As DataView
         Dim x As Short
         Dim lNr As Long
@@ -720,14 +720,14 @@ Public Class frmtvGroup1
             rsDataView = BLLDF.ExecuteDataTable(1, sDsc).DefaultView
 
             If rsDataView.Count > 0 Then
-                rsOCMENU = True
+                bExists = True
             Else
-                rsOCMENU = False
+                bExists = False
             End If
 
             ' The duplicate check applies only while grp0 is enabled. On a duplicate the method
             ' returns before bCloseFlag is set, so the dialog stays open.
-            If rsOCMENU = True And Me.grp0.Enabled = True Then
+            If bExists = True And Me.grp0.Enabled = True Then
                 sMsg = ShowMessage(3)
                 MsgBox(sMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.DefaultButton1 + MsgBoxStyle.ApplicationModal, Me.Text)
                 Me.txt0.Focus()
@@ -780,7 +780,7 @@ Public Class frmtvGroup1
 
         ReDim Preserve arrField(x)
         arrField(x).Name = "Kind"
-        arrField(x).Value = CStr(0)
+        arrField(x).Value = "0"
         arrField(x).Validate = False
         arrField(x).bNum = False
         arrField(x).Label = Nothing
