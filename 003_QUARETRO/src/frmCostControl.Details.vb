@@ -28,7 +28,7 @@ Partial Public Class frmCostControl
             If dv.Count Then
                 With dv(0)
                     If .Item("Employee").ToString <> "" Then
-                        sItem = Get4Combo(.Item("Employee".ToString), 1)
+                        sItem = Get4Combo(.Item("Employee"), 1)
                         ' The style is switched to DropDown first because a DropDownList combo
                         ' ignores Text that matches none of its items.
                         cbo0.DropDownStyle = ComboBoxStyle.DropDown

@@ -40,8 +40,8 @@ Partial Public Class frmCostControl
             End If
 
             'Employees
-            If Trim(cbo4.Text.ToString) <> "" And cbo4.SelectedIndex <> 0 Then
-                strTemp = Get100Code(Trim(cbo4.Text.ToString))
+            If Trim(cbo4.Text) <> "" And cbo4.SelectedIndex <> 0 Then
+                strTemp = Get100Code(Trim(cbo4.Text))
                 If strTemp <> "" Then
                     If bWhere = True Then
                         sSQL = sSQL & "AND ([" & m_sTable & "].Employee = " & strTemp & ") "
@@ -52,8 +52,8 @@ Partial Public Class frmCostControl
                 End If
             End If
             'Categories
-            If Trim(cbo5.Text.ToString) <> "" And cbo5.SelectedIndex <> 0 Then
-                strTemp = Get100Code(Trim(cbo5.Text.ToString))
+            If Trim(cbo5.Text) <> "" And cbo5.SelectedIndex <> 0 Then
+                strTemp = Get100Code(Trim(cbo5.Text))
                 If strTemp <> "" Then
                     If bWhere = True Then
                         sSQL = sSQL & "AND ([" & m_sTable & "].Category = " & strTemp & ") "
@@ -64,8 +64,8 @@ Partial Public Class frmCostControl
                 End If
             End If
             'Phases
-            If Trim(cbo6.Text.ToString) <> "" And cbo6.SelectedIndex <> 0 Then
-                strTemp = Get100Code(Trim(cbo6.Text.ToString))
+            If Trim(cbo6.Text) <> "" And cbo6.SelectedIndex <> 0 Then
+                strTemp = Get100Code(Trim(cbo6.Text))
                 If strTemp <> "" Then
                     If bWhere = True Then
                         sSQL = sSQL & "AND ([" & m_sTable & "].Phase = " & strTemp & ") "
@@ -85,8 +85,8 @@ Partial Public Class frmCostControl
                 bWhere = True
             End If
             'PerformanceTypes
-            If Trim(cbo7.Text.ToString) <> "" And cbo7.SelectedIndex <> 0 Then
-                strTemp = Get100Code(Trim(cbo7.Text.ToString))
+            If Trim(cbo7.Text) <> "" And cbo7.SelectedIndex <> 0 Then
+                strTemp = Get100Code(Trim(cbo7.Text))
                 If strTemp <> "" Then
                     ' This is the last filter, so bWhere is not updated after it.
                     If bWhere = True Then

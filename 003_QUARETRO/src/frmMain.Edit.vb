@@ -158,7 +158,7 @@ Partial Public Class frmMain
                     ' arrWhere is cleared and rebuilt with exactly one element, so no condition
                     ' from an earlier call remains.
                     Erase arrWhere
-                    intI = CInt(0)
+                    intI = 0
                     ReDim arrWhere(intI)
                     arrWhere(intI).Name = "Nr"
                     ' Value carries both the operator and the operand, so Nr 17 gives the
@@ -277,7 +277,7 @@ Partial Public Class frmMain
         Try
             ' This view number is what EditData, DeleteData and the Add menu read to choose the
             ' tree and table.
-            lblNum.Text = CStr(1)
+            lblNum.Text = "1"
             lbl0.Text = ShowMessage(413)
             ' cmd30 is only switched when an MDI child is open, and otherwise it keeps its earlier
             ' state.
@@ -302,7 +302,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub navcmd1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nav1.Click
-        lblNum.Text = CStr(2)
+        lblNum.Text = "2"
         lbl1.Text = ShowMessage(413)
         cmd30.Enabled = False
         If MdiChildren.Length <> 0 Then
@@ -325,7 +325,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub navcmd2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nav2.Click
-        lblNum.Text = CStr(3)
+        lblNum.Text = "3"
         lbl4.Text = ShowMessage(413)
         cmd30.Enabled = False
         cmd20.Enabled = False
@@ -350,7 +350,7 @@ Partial Public Class frmMain
 
     Private Sub navcmd5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nav5.Click
         ' This handler selects view 4, the task view.
-        lblNum.Text = CStr(4)
+        lblNum.Text = "4"
         lbl1.Text = ShowMessage(413)
         cmd30.Enabled = False
         cmd21.Enabled = False

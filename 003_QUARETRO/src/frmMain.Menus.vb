@@ -169,9 +169,9 @@ Partial Public Class frmMain
                                     If .Item("TDueDate").ToString <> "" Then
                                         sDateNow = "NULL"
                                         If g_nDatabaseType = DatabaseType.Access Then
-                                            sDateNow = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(.Item("TDueDate").ToString)))), "MM\/dd\/yyyy") & "#"
+                                            sDateNow = "#" & Format(Date.Parse(F.CheckForQuote(Trim(.Item("TDueDate").ToString))), "MM\/dd\/yyyy") & "#"
                                         ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
-                                            sDateNow = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(.Item("TDueDate").ToString)))), g_sDateFormat) & "')"
+                                            sDateNow = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(.Item("TDueDate").ToString))), g_sDateFormat) & "')"
                                         End If
                                         arrField(nArrayCount).Value = sDateNow
                                     Else

@@ -218,8 +218,7 @@ Partial Public Class frmMain
         Dim sBreak As String
         Dim tView As System.Windows.Forms.TreeView = Nothing
         Dim sCC As String = String.Empty
-        Dim sZmp As String = String.Empty
-        Dim sXyz As String = String.Empty
+        Dim sChildTable As String = String.Empty
         Dim sForm As String = String.Empty
 
         Try
@@ -230,7 +229,7 @@ Partial Public Class frmMain
             Select Case ActiveMdiChild.Name
                 Case "frmCostControl"
                     i = frmCostControl.grd.CurrentRow.Index
-                    sForm = ActiveMdiChild.Name.ToString
+                    sForm = ActiveMdiChild.Name
             End Select
 
             ' The previous selection is kept before the settings are overwritten with the current
@@ -249,10 +248,10 @@ Partial Public Class frmMain
                     ' phases below; anything else swaps them.
                     If sBreak = "True" Then
                         m_sTableCC = "Category"
-                        sZmp = "Phase"
+                        sChildTable = "Phase"
                     Else
                         m_sTableCC = "Phase"
-                        sZmp = "Category"
+                        sChildTable = "Category"
                     End If
                     tView = tViewCC
                     sSql = "SELECT * FROM " & m_sTableCC & ""
@@ -270,7 +269,7 @@ Partial Public Class frmMain
 
             If Not Table.Count = 0 Then
                 For Row As Short = 0 To Table.Count - 1
-                    Dim Record As DataRowView = Table(CShort(Row))
+                    Dim Record As DataRowView = Table(Row)
 
                     sVal = Record("Nr").ToString
                     ' Node text is "Nr - Description". tViewCC_AfterSelect reads the codes back
@@ -279,12 +278,12 @@ Partial Public Class frmMain
                     tRoot = tView.Nodes(0).Nodes.Add(s, s)
                     ' The same full child table is queried once per top-level row, so every parent
                     ' gets every child. For example, 3 categories and 4 phases give 12 leaf nodes.
-                    sSql = "SELECT * FROM " & sZmp & ""
+                    sSql = "SELECT * FROM " & sChildTable & ""
                     Table1 = BLLDF.ExecuteDataTable(1, sSql).DefaultView
                     If Not Table1.Count = 0 Then
                         For i1 As Short = 0 To Table1.Count - 1
-                            s2 = Table1(CShort(i1))("Nr").ToString()
-                            s = s2 & " - " & Table1(CShort(i1))("Description").ToString
+                            s2 = Table1(i1)("Nr").ToString()
+                            s = s2 & " - " & Table1(i1)("Description").ToString
                             ' Nodes(Row) matches the parent just added, because top-level nodes
                             ' are appended in table order under an empty root.
                             tRoot = tView.Nodes(0).Nodes(Row).Nodes.Add(s)
@@ -353,8 +352,8 @@ Partial Public Class frmMain
 
             Else
                 frmCostControl.nTCode = "0"
-                frmCostControl.nTCode2 = CInt("0")
-                frmCostControl.nTCode1 = CInt("0")
+                frmCostControl.nTCode2 = 0
+                frmCostControl.nTCode1 = 0
             End If
 
             ' bShowcombo stays True only when the form has to be newly shown. An already active

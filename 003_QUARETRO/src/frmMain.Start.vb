@@ -49,17 +49,13 @@ Partial Public Class frmMain
         Dim sSubGroup As String
         Dim sElement As String
         Dim sSearchText As String
-        Dim nSearchDX As Int16
         Dim nSearchGX As Int16
         Dim nSearchSGX As Int16
         Dim nSearchEX As Int16
-        Dim nup As Int16
         Dim z As Int16
         Dim nRow As Int32
         Dim oGX As System.Windows.Forms.TreeNodeCollection
-        Dim oEX As System.Windows.Forms.TreeNodeCollection
         Dim oD As System.Windows.Forms.TreeNodeCollection
-        Dim oSGX As System.Windows.Forms.TreeNodeCollection
         Dim oResult() As TreeNode = Nothing
         Dim oNode1 As TreeNode
         Dim id As Int16
@@ -79,16 +75,16 @@ Partial Public Class frmMain
         Select Case ActiveMdiChild.Name
             Case "frmOpenItem"
                 nRow = frmOpenItem.grd.CurrentRow.Index
-                sActiveForm = ActiveMdiChild.Name.ToString
+                sActiveForm = ActiveMdiChild.Name
             Case "frmMeeting"
                 nRow = frmMeeting.grd.CurrentRow.Index
-                sActiveForm = ActiveMdiChild.Name.ToString
+                sActiveForm = ActiveMdiChild.Name
             Case "frmResult"
                 nRow = frmResult.grd.CurrentRow.Index
-                sActiveForm = ActiveMdiChild.Name.ToString
+                sActiveForm = ActiveMdiChild.Name
             Case "frmTask"
                 nRow = frmTask.grd.CurrentRow.Index
-                sActiveForm = ActiveMdiChild.Name.ToString
+                sActiveForm = ActiveMdiChild.Name
         End Select
         ' The previous selection is read before the settings are overwritten with the current grid
         ' row and form name.
@@ -152,7 +148,7 @@ Partial Public Class frmMain
                 If sDescription.Length > 0 Then
                     ' For example, code "A1" with description "Pumps" gives "A1 - Pumps"; an empty
                     ' description leaves just the code.
-                    sVal = CStr(sVal) & " - " & CStr(sDescription)
+                    sVal = sVal & " - " & sDescription
                 End If
                 If nKindMenu = 0 Then
                     ' Each node's key is its display text ("Code - Description"), which is what

@@ -248,7 +248,7 @@ Partial Public Class frmMain
     Private Sub tViewMeet_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles tViewMeet.DragDrop, tViewOI.DragDrop, tViewTask.DragDrop, tViewResult.DragDrop, tViewTP.DragDrop
 
         Dim sSplit() As String = Nothing
-        Dim tnCp As TreeNode
+        Dim tnTarget As TreeNode
         Dim tv As TreeView
         Dim pt As Point
         Dim sStatus As String = String.Empty
@@ -259,10 +259,10 @@ Partial Public Class frmMain
             pt = New Point(e.X, e.Y)
             ' DragEventArgs gives screen coordinates, and GetNodeAt needs client coordinates.
             pt = tv.PointToClient(pt)
-            tnCp = tv.GetNodeAt(pt)
-            If Not IsNothing(tnCp) Then
+            tnTarget = tv.GetNodeAt(pt)
+            If Not IsNothing(tnTarget) Then
                 sCode = e.Data.GetData(DataFormats.StringFormat).ToString()
-                sStatus = modMiscFunction01.GetCode(tnCp.Text.ToString)
+                sStatus = modMiscFunction01.GetCode(tnTarget.Text.ToString)
                 ' The drag text is "Nr;FormName". Element 0 is the record number and element 1 is
                 ' the source page. Text without ";" throws and is swallowed by the Catch below.
                 sSplit = sCode.Split(";")
@@ -314,15 +314,15 @@ Partial Public Class frmMain
     ''' accepted on any node. Only the direct parent is checked, not the root.
     ''' </summary>
     Private Sub tViewMeet_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles tViewMeet.DragOver, tViewOI.DragOver, tViewTask.DragOver, tViewResult.DragOver, tViewTP.DragOver
-        Dim tnCp As TreeNode
+        Dim tnTarget As TreeNode
         Dim tv As TreeView
         Dim pt As Point
         Try
             tv = CType(sender, TreeView)
             pt = New Point(e.X, e.Y)
             pt = tv.PointToClient(pt)
-            tnCp = tv.GetNodeAt(pt)
-            If Not IsNothing(tnCp) Then
+            tnTarget = tv.GetNodeAt(pt)
+            If Not IsNothing(tnTarget) Then
                 Dim sSplit() As String = Nothing
                 Dim sCode As String
                 Dim sName As String, sStatus As String = String.Empty
@@ -331,10 +331,10 @@ Partial Public Class frmMain
                     sSplit = sCode.Split(";")
                     sName = sSplit(1).ToString.Trim
                     If sName = "frmTask" Then
-                        If tnCp.Text.Substring(0, 3) = "2 -" Then
+                        If tnTarget.Text.Substring(0, 3) = "2 -" Then
                             sStatus = "2"
                         Else
-                            sStatus = tnCp.Parent.Text
+                            sStatus = tnTarget.Parent.Text
                         End If
 
                         If sStatus.Substring(0, 1) = "2" Then
@@ -343,10 +343,10 @@ Partial Public Class frmMain
                             e.Effect = DragDropEffects.None
                         End If
                     ElseIf sName = "frmOpenItem" Then
-                        If tnCp.Text.Substring(0, 3) = "1 -" Then
+                        If tnTarget.Text.Substring(0, 3) = "1 -" Then
                             sStatus = "1"
                         Else
-                            sStatus = tnCp.Parent.Text
+                            sStatus = tnTarget.Parent.Text
                         End If
                         If sStatus.Substring(0, 1) = "1" Then
                             e.Effect = DragDropEffects.Copy

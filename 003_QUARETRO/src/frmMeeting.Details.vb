@@ -219,7 +219,7 @@ Partial Public Class frmMeeting
                     ' "0" and empty both mean no leader or type. The combo stays cleared from
                     ' ClearDetails.
                     If .Item("MeetingLeader").ToString <> "" And .Item("MeetingLeader").ToString <> "0" Then
-                        sInitials = Get4Combo(.Item("MeetingLeader".ToString), 1)
+                        sInitials = Get4Combo(.Item("MeetingLeader"), 1)
                         cbo2.Text = sInitials
                     End If
 

@@ -529,7 +529,7 @@ Partial Public Class frmMeeting
         End Try
 
     End Sub
-    Private Sub DataGridView1_CellPainting(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles grd.CellPainting
+    Private Sub grd_CellPainting(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles grd.CellPainting
         Dim imageCellLocation As System.Drawing.Point = _
         e.CellBounds.Location
         ' The arrow sits 4 pixels in from the right edge. For example, a 100-pixel-wide cell with
@@ -591,27 +591,27 @@ Partial Public Class frmMeeting
         grp4.Enabled = True
     End Sub
     Private Sub grd_UserAddedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles grd.UserAddedRow
-        Dim nrb As String = String.Empty
+        Dim sComboText As String = String.Empty
         Dim aWord() As String
         Dim bWas As Boolean = bChanged
         Dim nWas As Integer = nIndex
         Try
             ' A new row is filled with the main employee as leader and today's date in
             ' g_sDateFormat.
-            nrb = Get4Combo(frmMain.EmpNrMain, 1)
-            grd("Meeting Leader", grd.CurrentRow.Index).Value = nrb
+            sComboText = Get4Combo(frmMain.EmpNrMain, 1)
+            grd("Meeting Leader", grd.CurrentRow.Index).Value = sComboText
             grd("Meeting Date", grd.CurrentRow.Index).Value = Format(Now, g_sDateFormat)
 
-            nrb = Get4Combo(frmMain.EmpMainNr, 1)
-            cbo2.Text = nrb
+            sComboText = Get4Combo(frmMain.EmpMainNr, 1)
+            cbo2.Text = sComboText
             ' cbo0 text holds two parts separated by 100 spaces. The second part is looked up as
             ' the meeting type. Without that separator, the type cell is left unset.
             aWord = Split(cbo0.Text, Space(100))
             If aWord.Length > 1 Then
-                nrb = aWord(1)
-                nrb = Get4Combo(nrb, 2)
-                grd("Meeting Type", grd.CurrentRow.Index).Value = nrb
-                cbo3.Text = nrb
+                sComboText = aWord(1)
+                sComboText = Get4Combo(sComboText, 2)
+                grd("Meeting Type", grd.CurrentRow.Index).Value = sComboText
+                cbo3.Text = sComboText
             End If
         Catch ex As Exception
 

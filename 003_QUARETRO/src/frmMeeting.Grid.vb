@@ -50,8 +50,8 @@ Partial Public Class frmMeeting
             If bFlag Then
                 sSQL = "SELECT * FROM [" & m_sTable & "] "
             Else
-                sSQL = CStr("SELECT Meeting.Nr, Meeting.MeetingLeader, Meeting.MeetingType, " & _
-                    "Meeting.Title, Meeting.Initials, Meeting.MeetingDate, Meeting.Documents ")
+                sSQL = "SELECT Meeting.Nr, Meeting.MeetingLeader, Meeting.MeetingType, " & _
+                    "Meeting.Title, Meeting.Initials, Meeting.MeetingDate, Meeting.Documents "
             End If
 
             ' Sorts 2, 4 and 5 need a second join. The opening parenthesis here is closed after
@@ -88,16 +88,16 @@ Partial Public Class frmMeeting
             End If
 
             'søk spesielle type møter
-            If Trim(cbo0.Text.ToString()) <> "" And cbo0.SelectedIndex <> 0 Then
-                sCode = Get100Code(Trim(cbo0.Text.ToString))
+            If Trim(cbo0.Text) <> "" And cbo0.SelectedIndex <> 0 Then
+                sCode = Get100Code(Trim(cbo0.Text))
                 If sCode <> "" Then
                     sSQL = sSQL + "AND (" & "[" & m_sTable & "].MeetingType = " & sCode & ") "
                 End If
             End If
 
             'søk spesielle møte ledere
-            If Trim(cbo1.Text.ToString()) <> "" And cbo1.SelectedIndex <> 0 Then
-                sCode = Get100Code(Trim(cbo1.Text.ToString))
+            If Trim(cbo1.Text) <> "" And cbo1.SelectedIndex <> 0 Then
+                sCode = Get100Code(Trim(cbo1.Text))
                 If sCode <> "" Then
                     sSQL = sSQL + "AND (" & "[" & m_sTable & "].MeetingLeader = " & sCode & ") "
                 End If
@@ -384,7 +384,7 @@ Partial Public Class frmMeeting
         Dim i As Integer = 0
         Dim MeetingDate As String = String.Empty
         Dim sEMPnr As String = String.Empty
-        Dim MeetingLeader, MeetingType, skriv1 As String
+        Dim MeetingLeader, MeetingType As String
         MeetingLeader = String.Empty
         MeetingType = String.Empty
         Dim aid As Integer
@@ -444,7 +444,7 @@ Partial Public Class frmMeeting
                         ' Meetings whose leader is blank, 0 or not an active employee are never
                         ' added to the grid, even though the query returned them.
                         If MeetingLeader <> "" Then
-                            skriv1 = CStr(grd.Rows.Add(row))
+                            grd.Rows.Add(row)
                             grd.ContextMenuStrip = MenuStrip
                         End If
                     End With

@@ -221,15 +221,15 @@ Partial Public Class frmMeeting
 
             ' The first entry of the type list adds no filter. An empty Get100Code result also
             ' adds no filter; any other result is inserted unquoted as a number.
-            If Not (Trim(cbo0.Text.ToString) = "") And Not (cbo0.SelectedIndex = 0) Then
-                sSearch = Get100Code(Trim(cbo0.Text.ToString))
+            If Not (Trim(cbo0.Text) = "") And Not (cbo0.SelectedIndex = 0) Then
+                sSearch = Get100Code(Trim(cbo0.Text))
                 If Not (sSearch = "") Then
                     sSQL = sSQL & "AND ([" & m_sTable & "].MeetingType = " & sSearch & ") "
                 End If
             End If
 
-            If Not (Trim(cbo1.Text.ToString) = "") And Not (cbo1.SelectedIndex = 0) Then
-                sSearch = Get100Code(Trim(cbo1.Text.ToString))
+            If Not (Trim(cbo1.Text) = "") And Not (cbo1.SelectedIndex = 0) Then
+                sSearch = Get100Code(Trim(cbo1.Text))
                 If Not (sSearch = "") Then
                     sSQL = sSQL & "AND ([" & m_sTable & "].MeetingLeader = " & sSearch & ") "
                 End If

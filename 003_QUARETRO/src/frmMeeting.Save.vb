@@ -125,20 +125,20 @@ Partial Public Class frmMeeting
                 ' Database type 0 takes a #MM/dd/yyyy# literal, and type 1 takes CONVERT with
                 ' g_sDateFormat. The escaped slash keeps a literal "/" whatever the culture's date
                 ' separator is. For example, 5 March 2024 gives #03/05/2024#.
-                If g_nDatabaseType = 0 Then
-                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sGet)))), "MM\/dd\/yyyy") & "#"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(sGet))), "MM\/dd\/yyyy") & "#"
 
-                ElseIf g_nDatabaseType = 1 Then
-                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(sGet)))), g_sDateFormat) & "')"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(sGet))), g_sDateFormat) & "')"
                 End If
                 arrField(nC).Value = sDate
             Else
                 If msk0.Text <> sBLMSK Then
-                    If g_nDatabaseType = 0 Then
-                        sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), "MM\/dd\/yyyy") & "#"
+                    If g_nDatabaseType = DatabaseType.Access Then
+                        sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(msk0.Text))), "MM\/dd\/yyyy") & "#"
 
-                    ElseIf g_nDatabaseType = 1 Then
-                        sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), g_sDateFormat) & "')"
+                    ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                        sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(msk0.Text))), g_sDateFormat) & "')"
                     End If
                     arrField(nC).Value = sDate
                 Else

@@ -361,11 +361,11 @@ Partial Public Class frmMeeting
                             ' Access needs a #MM/dd/yyyy# literal, e.g. 7 Jan 2024 becomes
                             ' #01/07/2024#. The backslash keeps the slash literal regardless of
                             ' the culture's date separator.
-                            sText = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(grd("Meeting Date", nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
+                            sText = "#" & Format(DateTime.Parse(F.CheckForQuote(Trim(grd("Meeting Date", nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
                         ElseIf g_nDatabaseType = DATABASE_TYPE.MSSQL Then
                             ' For SQL Server, the date is formatted with g_sDateFormat and wrapped
                             ' in CONVERT(DATETIME, ...).
-                            sText = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(Trim(grd("Meeting Date", nRow).Value.ToString)))), g_sDateFormat) & "')"
+                            sText = "CONVERT(DATETIME,'" & Format(DateTime.Parse(F.CheckForQuote(Trim(grd("Meeting Date", nRow).Value.ToString))), g_sDateFormat) & "')"
                         End If
                         nIndex = nIndex + 1
                         ReDim Preserve arrField(nIndex)

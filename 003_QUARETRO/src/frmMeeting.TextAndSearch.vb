@@ -249,7 +249,7 @@ Partial Public Class frmMeeting
       frmDocument.ShowDialog()
       frmDocument.Dispose()
 
-      If Me.grd.Rows.Count > 1 Then ShowDetails(CInt(Val(Me.grd.CurrentRow.Index)))
+      If Me.grd.Rows.Count > 1 Then ShowDetails(Me.grd.CurrentRow.Index)
 
     Catch ex As Exception
 

@@ -54,7 +54,7 @@ Public Class frmMeetingP
         Dim sTable As String = String.Empty
         Dim sSQL As String
         Dim nCol As Short = 0
-        Dim dvDxc2 As DataView
+        Dim dvEmployees As DataView
         Dim grdRow As DataGridViewRow
         Dim bFound As Boolean = False
         Dim arrRowData() As String
@@ -68,10 +68,10 @@ Public Class frmMeetingP
             ' Only employees with Nr of 0 or more and Inactive = 0 are offered.
             sSQL = sSQL & "WHERE (([" & sTable & "].[Nr]>=0) AND ([" & sTable & "].Inactive = 0)) "
             sSQL = sSQL & "ORDER BY [LastName]"
-            dvDxc2 = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
-            If dvDxc2.Count > 0 Then
-                With dvDxc2
-                    For nCol = 0 To dvDxc2.Count - 1
+            dvEmployees = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
+            If dvEmployees.Count > 0 Then
+                With dvEmployees
+                    For nCol = 0 To dvEmployees.Count - 1
                         bFound = False
                         With .Item(nCol)
                             sName = .Item("LastName").ToString & " " & .Item("FirstName").ToString
@@ -602,7 +602,7 @@ ExitTrap:
             sSQL = "SELECT * "
             sSQL = sSQL & "FROM [" & m_sTable & "] "
             sSQL = sSQL & "WHERE ([" & m_sTable & "].[Meeting]=" & _
-                    CInt(Val(nNr)) & ")"
+                    nNr & ")"
             dvState1 = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
             If dvState1.Count > 0 Then
                 For nJ = 0 To dvState1.Count - 1
@@ -611,7 +611,7 @@ ExitTrap:
                     '1: Meeting
                     ReDim Preserve arrWhere(nK)
                     arrWhere(nK).Name = "Meeting"
-                    arrWhere(nK).Value = " = " & CInt(Val(nNr))
+                    arrWhere(nK).Value = " = " & nNr
                     '2: Participant
                     nK = nK + 1
                     ReDim Preserve arrWhere(nK)
@@ -651,7 +651,7 @@ ExitTrap:
                     sSQL = "SELECT * FROM [" & m_sTable & "] "
                     sSQL = sSQL & "WHERE (([" & m_sTable & _
                             "].[Meeting]=" & _
-                            CInt(Val(nNr)) & _
+                            nNr & _
                             ") AND ([" & m_sTable & _
                            "].Participant = " & _
                            Val(grd0.Item("Nr", nJ).Value) & "))"

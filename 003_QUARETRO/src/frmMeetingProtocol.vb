@@ -175,7 +175,6 @@ Public Class frmMeetingProtocol
     Dim dvSearch As DataView
     Dim bverr As Boolean
     Dim bMissingField As Boolean
-    Dim sOu As String = String.Empty
     Dim sSQL As String
     Dim sNr As String
     Dim sMessage As String
@@ -421,7 +420,7 @@ Public Class frmMeetingProtocol
     Try
       sSQL = "SELECT * "
       sSQL &= "FROM [Participant] "
-      sSQL &= "WHERE ([Participant].[Meeting]=" & CInt(Val(nNr)) & ")"
+      sSQL &= "WHERE ([Participant].[Meeting]=" & nNr & ")"
 
       dv = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
       If dv.Count > 0 Then
@@ -432,7 +431,7 @@ Public Class frmMeetingProtocol
           i = 0
           ReDim Preserve arrWhere(i)
           arrWhere(i).Name = "Meeting"
-          arrWhere(i).Value = " = " & CInt(Val(nNr))
+          arrWhere(i).Value = " = " & nNr
           i += 1
 
           ReDim Preserve arrWhere(i)
@@ -458,7 +457,7 @@ Public Class frmMeetingProtocol
 
           'both Where and Field must be set before calling this method
           sSQL = "SELECT * FROM [Participant] "
-          sSQL &= "WHERE (([Participant].[Meeting]=" & CInt(Val(nNr)) & ") AND "
+          sSQL &= "WHERE (([Participant].[Meeting]=" & nNr & ") AND "
           sSQL &= "([Participant].Participant = " & Val(Get100Code(Trim(chkLstbox.Items(j).ToString))) & "))"
           BLLDF.UpdateDataWithValidation(1, arrField, "Participant", arrWhere, sSQL)
         Next j

@@ -263,19 +263,19 @@ Partial Public Class frmOpenItem
                 ' For Responsible, Requestor, Category and Phase, both "" and "0" mean no value.
                 ' Status, Version and Priority accept "0".
                 If dvRow("Responsible").ToString <> "" And dvRow("Responsible").ToString <> "0" Then
-                    sData = Get4Combo(dvRow("Responsible".ToString), 1)
+                    sData = Get4Combo(dvRow("Responsible"), 1)
                     cbo5.Text = sData
                 End If
                 If dvRow("Requestor").ToString <> "" And dvRow("Requestor").ToString <> "0" Then
-                    sData = Get4Combo(dvRow("Requestor".ToString), 1)
+                    sData = Get4Combo(dvRow("Requestor"), 1)
                     cbo10.Text = sData
                 End If
                 If dvRow("Status").ToString <> "" Then
-                    sData = Get4Combo(dvRow("Status".ToString), 12)
+                    sData = Get4Combo(dvRow("Status"), 12)
                     cbo11.Text = sData
                 End If
                 If dvRow("Version").ToString <> "" Then
-                    sData = Get4Combo(dvRow("Version".ToString), 11)
+                    sData = Get4Combo(dvRow("Version"), 11)
                     cbo13.Text = sData
                 End If
                 If dvRow("Category").ToString <> "" And dvRow("Category").ToString <> "0" Then

@@ -67,7 +67,7 @@ Partial Public Class frmOpenItem
                 frmResult.sEmpNum = strData
                 frmResult.nTCode = "1"
                 ' cbo1 must be read before Me.Dispose below.
-                strEmpNum = Get100Code(Trim(cbo1.Text.ToString))
+                strEmpNum = Get100Code(Trim(cbo1.Text))
                 frmResult.sEmpTempCR = strEmpNum
                 ' The form is disposed before the result screen is shown, so nothing on it may be
                 ' used after this line.
@@ -190,7 +190,7 @@ Partial Public Class frmOpenItem
             nCR = Val(grd("CR Number", If(nIndex >= 0, nIndex, grd.CurrentRow.Index)).Value)
             If nCR > 0 And IsDate(sDone) Then
                 aField(0).Name = "DateDone"
-                If g_nDatabaseType = 0 Then
+                If g_nDatabaseType = DatabaseType.Access Then
                     aField(0).Value = "#" & Format(CDate(sDone), "MM\/dd\/yyyy") & "#"
                 Else
                     aField(0).Value = "CONVERT(DATETIME,'" & Format(CDate(sDone), g_sDateFormat) & "')"

@@ -106,8 +106,8 @@ Partial Public Class frmOpenItem
             End If
 
             ' Meeting Type
-            If (Trim(cbo0.Text.ToString) <> "") And (cbo0.SelectedIndex <> 0) Then
-                s100Code = Get100Code(Trim(cbo0.Text.ToString))
+            If (Trim(cbo0.Text) <> "") And (cbo0.SelectedIndex <> 0) Then
+                s100Code = Get100Code(Trim(cbo0.Text))
                 If s100Code <> "" Then
                     sSql = sSql & "AND ([" & m_sTable & "].MeetingType = " & s100Code & ") "
                 End If

@@ -374,8 +374,8 @@ Partial Public Class frmOpenItem
 
             End If
 
-            If Trim(cbo0.Text.ToString) <> "" And cbo0.SelectedIndex <> 0 Then
-                sDummy = Get100Code(Trim(cbo0.Text.ToString))
+            If Trim(cbo0.Text) <> "" And cbo0.SelectedIndex <> 0 Then
+                sDummy = Get100Code(Trim(cbo0.Text))
                 If sDummy <> "" Then
                     ' The code goes in unquoted, so MeetingType, Responsible, Category and Phase
                     ' are compared as numbers. Index 0 of each combo adds no filter, and neither
@@ -384,15 +384,15 @@ Partial Public Class frmOpenItem
                 End If
             End If
 
-            If Trim(cbo1.Text.ToString) <> "" And cbo1.SelectedIndex <> 0 Then
-                sDummy = Get100Code(Trim(cbo1.Text.ToString))
+            If Trim(cbo1.Text) <> "" And cbo1.SelectedIndex <> 0 Then
+                sDummy = Get100Code(Trim(cbo1.Text))
                 If sDummy <> "" Then
                     sSQL = sSQL & "AND (" & "[" & m_sTable & "].Responsible = " & sDummy & ") "
                 End If
             End If
 
-            If Trim(cbo2.Text.ToString) <> "" And cbo2.SelectedIndex <> 0 Then
-                sDummy = Get100Code(Trim(cbo2.Text.ToString))
+            If Trim(cbo2.Text) <> "" And cbo2.SelectedIndex <> 0 Then
+                sDummy = Get100Code(Trim(cbo2.Text))
                 If sDummy <> "" Then
                     sSQL = sSQL & "AND (" & "[" & m_sTable & "].Category = " & sDummy & ") "
                 End If
@@ -400,8 +400,8 @@ Partial Public Class frmOpenItem
 
             ' Unlike the other filters, index 0 is not skipped here. Only code "0" or "1" adds a
             ' condition; any other code leaves the done status unfiltered.
-            If Trim(cbo3.Text.ToString) <> "" Then
-                sDummy = Get100Code(Trim(cbo3.Text.ToString))
+            If Trim(cbo3.Text) <> "" Then
+                sDummy = Get100Code(Trim(cbo3.Text))
                 If sDummy <> "" Then
                     If sDummy = "0" Then 'made 0 means inactive
                         sSQL = sSQL & "AND (" & "[" & m_sTable & "].DateDone IS NULL) "
@@ -412,22 +412,22 @@ Partial Public Class frmOpenItem
             End If
 
 
-            If Trim(cbo4.Text.ToString) <> "" And cbo4.SelectedIndex <> 0 Then
-                sDummy = Get100Code(Trim(cbo4.Text.ToString))
+            If Trim(cbo4.Text) <> "" And cbo4.SelectedIndex <> 0 Then
+                sDummy = Get100Code(Trim(cbo4.Text))
                 If sDummy <> "" Then
                     sSQL = sSQL & "AND (" & "[" & m_sTable & "].Phase = " & sDummy & ") "
                 End If
             End If
 
-            If Trim(cbo12.Text.ToString) <> "" And cbo12.SelectedIndex <> 0 Then
-                sDummy = Get100Code(Trim(cbo12.Text.ToString))
+            If Trim(cbo12.Text) <> "" And cbo12.SelectedIndex <> 0 Then
+                sDummy = Get100Code(Trim(cbo12.Text))
                 If sDummy <> "" Then
                     sSQL = sSQL & "AND (" & "[" & m_sTable & "].Version = '" & Replace(sDummy, "'", "''") & "') "
                 End If
             End If
 
-            If Trim(cbo14.Text.ToString) <> "" And cbo14.SelectedIndex <> 0 Then
-                sDummy = Get100Code(Trim(cbo14.Text.ToString))
+            If Trim(cbo14.Text) <> "" And cbo14.SelectedIndex <> 0 Then
+                sDummy = Get100Code(Trim(cbo14.Text))
                 If sDummy <> "" Then
                     ' Val turns the code into a number before it goes into the text: "12" gives
                     ' 12, and a non-numeric code gives 0 rather than raw text in the statement.
@@ -435,16 +435,16 @@ Partial Public Class frmOpenItem
                 End If
             End If
 
-            If Trim(cbo15.Text.ToString) <> "" And cbo15.SelectedIndex <> 0 Then
-                sDummy = Get100Code(Trim(cbo15.Text.ToString))
+            If Trim(cbo15.Text) <> "" And cbo15.SelectedIndex <> 0 Then
+                sDummy = Get100Code(Trim(cbo15.Text))
                 If sDummy <> "" Then
                     ' Same Val handling as Requestor, so a non-numeric status code filters on 0.
                     sSQL = sSQL & "AND (" & "[" & m_sTable & "].Status = " & Val(sDummy) & ") "
                 End If
             End If
 
-            If Trim(cbo16.Text.ToString) <> "" And cbo16.SelectedIndex <> 0 Then
-                sDummy = Get100Code(Trim(cbo16.Text.ToString))
+            If Trim(cbo16.Text) <> "" And cbo16.SelectedIndex <> 0 Then
+                sDummy = Get100Code(Trim(cbo16.Text))
                 If sDummy <> "" Then
                     sSQL = sSQL & "AND (" & "[" & m_sTable & "].Priority = '" & Replace(sDummy, "'", "''") & "') "
                 End If

@@ -19,7 +19,7 @@ Partial Public Class frmOpenItem
   Private Function CreateSQLPrint2(ByVal bFlag As Boolean) As String
     Dim SQL As String = String.Empty
     Dim t_cStr As String
-    Dim lowT As String = String.Empty
+    Dim sInList As String = String.Empty
     Dim tStr As String = ""      ' String used to get & store data
     Dim sCode As String
     Dim vFlag As Boolean
@@ -110,8 +110,8 @@ Partial Public Class frmOpenItem
 
       ' A blank entry or index 0 adds no type filter. The type code is inserted unquoted, so
       ' MeetingType is compared as a number.
-      If Not Trim(cbo0.Text.ToString) = "" And Not cbo0.SelectedIndex = 0 Then
-        tStr = Get100Code(Trim(cbo0.Text.ToString))      ' Get Type Code
+      If Not Trim(cbo0.Text) = "" And Not cbo0.SelectedIndex = 0 Then
+        tStr = Get100Code(Trim(cbo0.Text))      ' Get Type Code
         ' Find Type Code
         If Not tStr = "" Then
           ' Add Type to query
@@ -147,7 +147,7 @@ Partial Public Class frmOpenItem
 
       If Not IsNothing(sChckCbo2) Then
         If sChckCbo2.Length > 0 Then
-          lowT = ""
+          sInList = ""
           ' Each description is looked up and only the first matching Nr is used. Names that match
           ' nothing are dropped, and if none match, no category filter is added at all.
           sValues = Split(sChckCbo2, ", ")
@@ -159,24 +159,24 @@ Partial Public Class frmOpenItem
               dView = Nothing : dView = New DataView
               dView = BLLDF.ExecuteDataTable(1, t_cStr).DefaultView
               If dView.Count > 0 Then
-                If lowT.Length = 0 Then
-                  lowT = dView(0).Item("Nr").ToString()
+                If sInList.Length = 0 Then
+                  sInList = dView(0).Item("Nr").ToString()
                 Else
-                  lowT = lowT & "," & dView(0).Item("Nr").ToString()
+                  sInList = sInList & "," & dView(0).Item("Nr").ToString()
                 End If
               End If
             Next
           End If
-          If Not lowT = "" Then
-            lowT = "(" & lowT & ")"
-            SQL = SQL & "AND ([" & m_sTable & "].Category IN " & lowT & ") "
+          If Not sInList = "" Then
+            sInList = "(" & sInList & ")"
+            SQL = SQL & "AND ([" & m_sTable & "].Category IN " & sInList & ") "
           End If
         End If
       End If
 
       If Not IsNothing(sChckCbo3) Then
         If sChckCbo3.Length > 0 Then
-          lowT = ""
+          sInList = ""
           sValues = Split(sChckCbo3, ", ")
           If sValues.Length > 0 Then
             For i = 0 To sValues.Length - 1
@@ -186,24 +186,24 @@ Partial Public Class frmOpenItem
               dView = Nothing : dView = New DataView
               dView = BLLDF.ExecuteDataTable(1, t_cStr).DefaultView
               If dView.Count > 0 Then
-                If lowT.Length = 0 Then
-                  lowT = dView(0).Item("Nr").ToString()
+                If sInList.Length = 0 Then
+                  sInList = dView(0).Item("Nr").ToString()
                 Else
-                  lowT = lowT & "," & dView(0).Item("Nr").ToString()
+                  sInList = sInList & "," & dView(0).Item("Nr").ToString()
                 End If
               End If
             Next
           End If
-          If Not lowT = "" Then
-            lowT = "(" & lowT & ")"
-            SQL = SQL & "AND ([" & m_sTable & "].Phase IN " & lowT & ") "
+          If Not sInList = "" Then
+            sInList = "(" & sInList & ")"
+            SQL = SQL & "AND ([" & m_sTable & "].Phase IN " & sInList & ") "
           End If
         End If
       End If
 
       If Not IsNothing(sChckCbo4) Then
         If sChckCbo4.Length > 0 Then
-          lowT = ""
+          sInList = ""
           sValues = Split(sChckCbo4, ", ")
           If sValues.Length > 0 Then
             For i = 0 To sValues.Length - 1
@@ -213,18 +213,18 @@ Partial Public Class frmOpenItem
               dView = Nothing : dView = New DataView
               dView = BLLDF.ExecuteDataTable(1, t_cStr).DefaultView
               If dView.Count > 0 Then
-                If lowT.Length = 0 Then
+                If sInList.Length = 0 Then
                   ' Version numbers are quoted, so the list compares as text, e.g. ('3', '4').
-                  lowT = "'" & dView(0).Item("Nr").ToString() & "'"
+                  sInList = "'" & dView(0).Item("Nr").ToString() & "'"
                 Else
-                  lowT = lowT & ", '" & dView(0).Item("Nr").ToString() & "'"
+                  sInList = sInList & ", '" & dView(0).Item("Nr").ToString() & "'"
                 End If
               End If
             Next
           End If
-          If Not lowT = "" Then
-            lowT = "(" & lowT & ")"
-            SQL = SQL & "AND ([" & m_sTable & "].Version IN " & lowT & ") "
+          If Not sInList = "" Then
+            sInList = "(" & sInList & ")"
+            SQL = SQL & "AND ([" & m_sTable & "].Version IN " & sInList & ") "
           End If
         End If
       End If
@@ -247,7 +247,7 @@ Partial Public Class frmOpenItem
 
       If Not IsNothing(sChckCbo6) Then
         If sChckCbo6.Length > 0 Then
-          lowT = ""
+          sInList = ""
           sValues = Split(sChckCbo6, ", ")
           If sValues.Length > 0 Then
             For i = 0 To sValues.Length - 1
@@ -258,40 +258,40 @@ Partial Public Class frmOpenItem
               dView = Nothing : dView = New DataView
               dView = BLLDF.ExecuteDataTable(1, t_cStr).DefaultView
               If dView.Count > 0 Then
-                If lowT.Length = 0 Then
-                  lowT = dView(0).Item("Nr").ToString()
+                If sInList.Length = 0 Then
+                  sInList = dView(0).Item("Nr").ToString()
                 Else
-                  lowT = lowT & ", " & dView(0).Item("Nr").ToString()
+                  sInList = sInList & ", " & dView(0).Item("Nr").ToString()
                 End If
               End If
             Next
           End If
-          If Not lowT = "" Then
-            lowT = "(" & lowT & ")"
-            SQL = SQL & "AND ([" & m_sTable & "].Status IN " & lowT & ") "
+          If Not sInList = "" Then
+            sInList = "(" & sInList & ")"
+            SQL = SQL & "AND ([" & m_sTable & "].Status IN " & sInList & ") "
           End If
         End If
       End If
 
       If Not IsNothing(sChckCbo7) Then
         If sChckCbo7.Length > 0 Then
-          lowT = ""
+          sInList = ""
           ' Priorities are used as given, without a lookup, e.g. "A, B" becomes ('A', 'B').
           sValues = Split(sChckCbo7, ", ")
           If sValues.Length > 0 Then
             For i = 0 To sValues.Length - 1
               ' Loop around Groups
               tStr = sValues(i)
-              If lowT.Length = 0 Then
-                lowT = "'" & Replace(tStr, "'", "''") & "'"
+              If sInList.Length = 0 Then
+                sInList = "'" & Replace(tStr, "'", "''") & "'"
               Else
-                lowT = lowT & ", '" & Replace(tStr, "'", "''") & "'"
+                sInList = sInList & ", '" & Replace(tStr, "'", "''") & "'"
               End If
             Next
           End If
-          If Not lowT = "" Then
-            lowT = "(" & lowT & ")"
-            SQL = SQL & "AND ([" & m_sTable & "].Priority IN " & lowT & ") "
+          If Not sInList = "" Then
+            sInList = "(" & sInList & ")"
+            SQL = SQL & "AND ([" & m_sTable & "].Priority IN " & sInList & ") "
           End If
         End If
       End If

@@ -99,23 +99,23 @@ Partial Public Class frmOpenItem
 
                 ' Index 0 is skipped as the no-filter entry, and an empty looked-up code adds
                 ' nothing.
-                If Trim(cbo0.Text.ToString()) <> "" And cbo0.SelectedIndex <> 0 Then
-                    sTemp = Get100Code(Trim(cbo0.Text.ToString()))
+                If Trim(cbo0.Text) <> "" And cbo0.SelectedIndex <> 0 Then
+                    sTemp = Get100Code(Trim(cbo0.Text))
                     If sTemp <> "" Then sSQL = sSQL & "AND ([" & m_sTable & "].MeetingType = " & sTemp & ") "
                 End If
-                If Trim(cbo1.Text.ToString()) <> "" And cbo1.SelectedIndex <> 0 Then
+                If Trim(cbo1.Text) <> "" And cbo1.SelectedIndex <> 0 Then
                     ' With bMeetingS set, the responsible filter is never applied.
-                    If bMeetingS = True Then sTemp = "" Else sTemp = Get100Code(Trim(cbo1.Text.ToString()))
+                    If bMeetingS = True Then sTemp = "" Else sTemp = Get100Code(Trim(cbo1.Text))
                     If sTemp <> "" Then sSQL = sSQL & "AND ([" & m_sTable & "].Responsible = " & sTemp & ") "
                 End If
-                If Trim(cbo2.Text.ToString()) <> "" And cbo2.SelectedIndex <> 0 Then
-                    sTemp = Get100Code(Trim(cbo2.Text.ToString()))
+                If Trim(cbo2.Text) <> "" And cbo2.SelectedIndex <> 0 Then
+                    sTemp = Get100Code(Trim(cbo2.Text))
                     If sTemp <> "" Then sSQL = sSQL & "AND ([" & m_sTable & "].Category = " & sTemp & ") "
                 End If
                 ' This box has no index 0 skip. Code 0 keeps open items, code 1 keeps done items,
                 ' and any other code adds nothing.
-                If Trim(cbo3.Text.ToString()) <> "" Then
-                    sTemp = Get100Code(Trim(cbo3.Text.ToString()))
+                If Trim(cbo3.Text) <> "" Then
+                    sTemp = Get100Code(Trim(cbo3.Text))
                     If sTemp <> "" Then
                         If sTemp = "0" Then
                             sSQL = sSQL & "AND ([" & m_sTable & "].DateDone IS NULL) "
@@ -124,25 +124,25 @@ Partial Public Class frmOpenItem
                         End If
                     End If
                 End If
-                If Trim(cbo4.Text.ToString()) <> "" And cbo4.SelectedIndex <> 0 Then
-                    sTemp = Get100Code(Trim(cbo4.Text.ToString()))
+                If Trim(cbo4.Text) <> "" And cbo4.SelectedIndex <> 0 Then
+                    sTemp = Get100Code(Trim(cbo4.Text))
                     If sTemp <> "" Then sSQL = sSQL & "AND ([" & m_sTable & "].Phase = " & sTemp & ") "
                 End If
-                If (Trim(cbo12.Text.ToString()) <> "") And cbo12.SelectedIndex <> 0 Then
-                    sTemp = Get100Code(Trim(cbo12.Text.ToString()))
+                If (Trim(cbo12.Text) <> "") And cbo12.SelectedIndex <> 0 Then
+                    sTemp = Get100Code(Trim(cbo12.Text))
                     ' Version is compared as text, so it is quoted and its quotes are doubled.
                     If sTemp <> "" Then sSQL = sSQL & "AND ([" & m_sTable & "].Version = '" & sTemp.Replace("'", "''") & "') "
                 End If
-                If (Trim(cbo14.Text.ToString()) <> "") And cbo14.SelectedIndex <> 0 Then
-                    sTemp = Get100Code(Trim(cbo14.Text.ToString()))
+                If (Trim(cbo14.Text) <> "") And cbo14.SelectedIndex <> 0 Then
+                    sTemp = Get100Code(Trim(cbo14.Text))
                     If sTemp <> "" Then sSQL = sSQL & "AND ([" & m_sTable & "].Requestor = " & sTemp & ") "
                 End If
-                If (Trim(cbo15.Text.ToString()) <> "") And cbo15.SelectedIndex <> 0 Then
-                    sTemp = Get100Code(Trim(cbo15.Text.ToString()))
+                If (Trim(cbo15.Text) <> "") And cbo15.SelectedIndex <> 0 Then
+                    sTemp = Get100Code(Trim(cbo15.Text))
                     If sTemp <> "" Then sSQL = sSQL & "AND ([" & m_sTable & "].Status = " & sTemp & ") "
                 End If
-                If (Trim(cbo16.Text.ToString()) <> "") And cbo16.SelectedIndex <> 0 Then
-                    sTemp = Get100Code(Trim(cbo16.Text.ToString()))
+                If (Trim(cbo16.Text) <> "") And cbo16.SelectedIndex <> 0 Then
+                    sTemp = Get100Code(Trim(cbo16.Text))
                     If (sTemp <> "" And sTemp <> "Z") Then sSQL = sSQL & "AND ([" & m_sTable & "].Priority = '" & sTemp.Replace("'", "''") & "') "
                 End If
                 If bSearch = True Then

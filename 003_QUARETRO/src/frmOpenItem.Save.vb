@@ -251,10 +251,10 @@ Partial Public Class frmOpenItem
                 Dim dt As DateTime = Now
                 vText = dt.ToString()
 
-                If g_nDatabaseType = 0 Then
-                    vSQL = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(vText)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    vSQL = "CONVERT(DATETIME,'" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(vText)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    vSQL = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(vText))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    vSQL = "CONVERT(DATETIME,'" & Format$(DateTime.Parse(F.CheckForQuote(Trim(vText))), g_sDateFormat) & "')"
                 End If
 
                 arrField(nField).Value = vSQL
@@ -263,10 +263,10 @@ Partial Public Class frmOpenItem
                 ' reaches DateTime.Parse, which throws and ends the save through the Catch.
                 If msk0.Text <> sBLMSK Then
 
-                    If g_nDatabaseType = 0 Then
-                        vSQL = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), "MM\/dd\/yyyy") & "#"
-                    ElseIf g_nDatabaseType = 1 Then
-                        vSQL = "CONVERT(DATETIME,'" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk0.Text)))), g_sDateFormat) & "')"
+                    If g_nDatabaseType = DatabaseType.Access Then
+                        vSQL = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(msk0.Text))), "MM\/dd\/yyyy") & "#"
+                    ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                        vSQL = "CONVERT(DATETIME,'" & Format$(DateTime.Parse(F.CheckForQuote(Trim(msk0.Text))), g_sDateFormat) & "')"
                     End If
 
                     arrField(nField).Value = vSQL
@@ -284,10 +284,10 @@ Partial Public Class frmOpenItem
             ReDim Preserve arrField(nField)
             arrField(nField).Name = "DueDate"
             If msk1.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    vSQL = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    vSQL = "CONVERT(DATETIME,'" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk1.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    vSQL = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(msk1.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    vSQL = "CONVERT(DATETIME,'" & Format$(DateTime.Parse(F.CheckForQuote(Trim(msk1.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(nField).Value = vSQL
             Else
@@ -307,10 +307,10 @@ Partial Public Class frmOpenItem
 
             If msk2.Text <> sBLMSK Then
 
-                If g_nDatabaseType = 0 Then
-                    vSQL = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    vSQL = "CONVERT(DATETIME,'" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk2.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    vSQL = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(msk2.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    vSQL = "CONVERT(DATETIME,'" & Format$(DateTime.Parse(F.CheckForQuote(Trim(msk2.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(nField).Value = vSQL
             Else
@@ -345,10 +345,10 @@ Partial Public Class frmOpenItem
             ReDim Preserve arrField(nField)
             arrField(nField).Name = "OriginalDDate"
             If msk3.Text <> sBLMSK Then
-                If g_nDatabaseType = 0 Then
-                    vSQL = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), "MM\/dd\/yyyy") & "#"
-                ElseIf g_nDatabaseType = 1 Then
-                    vSQL = "CONVERT(DATETIME,'" & Format$(DateTime.Parse(F.CheckForQuote(Trim(Trim(msk3.Text)))), g_sDateFormat) & "')"
+                If g_nDatabaseType = DatabaseType.Access Then
+                    vSQL = "#" & Format$(DateTime.Parse(F.CheckForQuote(Trim(msk3.Text))), "MM\/dd\/yyyy") & "#"
+                ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                    vSQL = "CONVERT(DATETIME,'" & Format$(DateTime.Parse(F.CheckForQuote(Trim(msk3.Text))), g_sDateFormat) & "')"
                 End If
                 arrField(nField).Value = vSQL
             Else

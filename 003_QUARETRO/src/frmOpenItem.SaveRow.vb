@@ -124,10 +124,10 @@ Partial Public Class frmOpenItem
                     ' Type 0 takes a #MM/dd/yyyy# literal. The escaped slash stays a slash
                     ' whatever the culture's date separator is. Type 1 wraps the date in
                     ' CONVERT(DATETIME, ...) using g_sDateFormat.
-                    If g_nDatabaseType = 0 Then
-                        sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd("Entry Date", nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                    ElseIf g_nDatabaseType = 1 Then
-                        sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd("Entry Date", nRow).Value.ToString)))), g_sDateFormat) & "')"
+                    If g_nDatabaseType = DatabaseType.Access Then
+                        sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd("Entry Date", nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                    ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                        sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd("Entry Date", nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
                     ' The date column is added only when the cell has text. An empty date leaves
                     ' the column out of arrField.
@@ -145,10 +145,10 @@ Partial Public Class frmOpenItem
             'Due Date
             If Not IsNothing(grd("Due Date", nRow).Value) Then
                 If grd("Due Date", nRow).Value.ToString <> "" Then
-                    If g_nDatabaseType = 0 Then
-                        sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd("Due Date", nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                    ElseIf g_nDatabaseType = 1 Then
-                        sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd("Due Date", nRow).Value.ToString)))), g_sDateFormat) & "')"
+                    If g_nDatabaseType = DatabaseType.Access Then
+                        sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd("Due Date", nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                    ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                        sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd("Due Date", nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
                     nCount = nCount + 1
                     ReDim Preserve arrField(nCount)
@@ -165,10 +165,10 @@ Partial Public Class frmOpenItem
             'Date Done
             If Not IsNothing(grd("Date Done", nRow).Value) Then
                 If grd("Date Done", nRow).Value.ToString <> "" Then
-                    If g_nDatabaseType = 0 Then
-                        sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd("Date Done", nRow).Value.ToString)))), "MM\/dd\/yyyy") & "#"
-                    ElseIf g_nDatabaseType = 1 Then
-                        sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(grd("Date Done", nRow).Value.ToString)))), g_sDateFormat) & "')"
+                    If g_nDatabaseType = DatabaseType.Access Then
+                        sDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(grd("Date Done", nRow).Value.ToString))), "MM\/dd\/yyyy") & "#"
+                    ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+                        sDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(grd("Date Done", nRow).Value.ToString))), g_sDateFormat) & "')"
                     End If
                     nCount = nCount + 1
                     ReDim Preserve arrField(nCount)

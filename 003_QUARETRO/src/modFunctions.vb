@@ -18,14 +18,14 @@ Module modFunctions
         If bColumnMissing = True Then
             ' Type 0 uses Jet/Access DDL (ADD COLUMN, MEMO). Type 1 uses SQL Server DDL under dbo.
             ' Any other value adds nothing.
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 SQL = "ALTER TABLE MLOBJ01 ADD COLUMN Objmemo MEMO;"
                 BLLDF.ExecuteSQL(1, SQL)
                 ' The probe's failure is the expected signal that the column is missing, so the
                 ' error is discarded. An ALTER that fails is also ignored, and the function still
                 ' returns True.
                 Err.Clear()
-            ElseIf g_nDatabaseType = 1 Then
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 SQL = "ALTER TABLE dbo.MLOBJ01 ADD Objmemo nText"
                 BLLDF.ExecuteSQL(1, SQL)
                 Err.Clear()
@@ -51,11 +51,11 @@ Module modFunctions
 
         If bColumnMissing = True Then
             ' The column type differs by backend: SMALLINT on Jet, INT on SQL Server.
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 SQL = "ALTER TABLE [Object Documents] ADD COLUMN Doctype SMALLINT;"
                 BLLDF.ExecuteSQL(1, SQL)
                 Err.Clear()
-            ElseIf g_nDatabaseType = 1 Then
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 SQL = "ALTER TABLE dbo.[Object Documents] ADD Doctype INT"
                 BLLDF.ExecuteSQL(1, SQL)
                 Err.Clear()
@@ -79,11 +79,11 @@ Module modFunctions
         Err.Clear()
 
         If bColumnMissing = True Then
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 SQL = "ALTER TABLE MLOBJ01 ADD COLUMN ObjSerialNo TEXT (50);"
                 BLLDF.ExecuteSQL(1, SQL)
                 Err.Clear()
-            ElseIf g_nDatabaseType = 1 Then
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 SQL = "ALTER TABLE dbo.MLOBJ01 ADD ObjSerialNo VARCHAR(50)"
                 BLLDF.ExecuteSQL(1, SQL)
                 Err.Clear()

@@ -48,7 +48,7 @@ Partial Module modMain
         ' together, or none are. If Company exists, the other six are never checked.
         If l_booResult = True Then
             'Create field
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 ' Access syntax, which needs ADD COLUMN. LONG and DOUBLE here correspond to INT
                 ' and FLOAT in the SQL Server branch.
                 l_sSQL = "ALTER TABLE Employees ADD COLUMN Company LONG;"
@@ -77,7 +77,7 @@ Partial Module modMain
 
             Else
                 'Create field in SQL Server
-                If g_nDatabaseType = 1 Then
+                If g_nDatabaseType = DatabaseType.SQLServer2000 Then
                     ' SQL Server syntax takes no COLUMN keyword and uses the dbo schema.
                     l_sSQL = "ALTER TABLE dbo.Employees ADD Company INT"
                     BLLDF.ExecuteSQL(1, l_sSQL)
@@ -118,7 +118,7 @@ Partial Module modMain
         ' Every non-zero database type goes to the Else branch here.
         If l_booResult = True Then
             'Create field
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 l_sSQL = "ALTER TABLE Employees ADD COLUMN Pword VARCHAR(20);"
                 BLLDF.ExecuteSQL(1, l_sSQL)
                 Err.Clear()
@@ -148,7 +148,7 @@ Partial Module modMain
 
         If l_booResult = True Then
             'Create field
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 l_sSQL = "ALTER TABLE Employees ADD COLUMN NavWidth DOUBLE;"
                 BLLDF.ExecuteSQL(1, l_sSQL)
                 Err.Clear()
@@ -177,7 +177,7 @@ Partial Module modMain
 
         If l_booResult = True Then
             'Create fields
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 l_sSQL = "ALTER TABLE Employees ADD COLUMN GrdHeightM DOUBLE;"
                 BLLDF.ExecuteSQL(1, l_sSQL)
                 Err.Clear()
@@ -223,7 +223,7 @@ Partial Module modMain
 
         If l_booResult = True Then
             'Create fields
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 ' Width settings are stored as text up to 100 characters. Sort settings below are
                 ' limited to 20.
                 l_sSQL = "ALTER TABLE Employees ADD COLUMN GrdWidthM VARCHAR(100);"
@@ -307,7 +307,7 @@ Partial Module modMain
 
         If l_booResult = True Then
             'Create fields
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 l_sSQL = "ALTER TABLE Employees ADD COLUMN EmpSort VARCHAR(20);"
                 BLLDF.ExecuteSQL(1, l_sSQL)
                 Err.Clear()
@@ -365,7 +365,7 @@ Partial Module modMain
 
         If l_booResult = True Then
             'Create fields
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 l_sSQL = "ALTER TABLE Employees ADD COLUMN GrdWidthEmpOIs VARCHAR(100);"
                 BLLDF.ExecuteSQL(1, l_sSQL)
                 Err.Clear()

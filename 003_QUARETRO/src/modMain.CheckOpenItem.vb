@@ -24,11 +24,11 @@ Module modMain
             ' 0 selects Access syntax (ADD COLUMN, LONG) and 1 selects SQL Server syntax (dbo.,
             ' INT). Any other value adds nothing here, unlike Status and Version, which treat
             ' every non-zero value as SQL Server.
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 strSQL = "ALTER TABLE [Open Item] ADD COLUMN MeetingDNr LONG;"
                 BLLDF.ExecuteSQL(1, strSQL)
                 Err.Clear()
-            ElseIf g_nDatabaseType = 1 Then
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 strSQL = "ALTER TABLE dbo.[Open Item] ADD MeetingDNr INT"
                 BLLDF.ExecuteSQL(1, strSQL)
                 Err.Clear()
@@ -46,11 +46,11 @@ Module modMain
         Err.Clear()
 
         If bAdd Then
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 strSQL = "ALTER TABLE [Open Item] ADD COLUMN CRNumber LONG;"
                 BLLDF.ExecuteSQL(1, strSQL)
                 Err.Clear()
-            ElseIf g_nDatabaseType = 1 Then
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 strSQL = "ALTER TABLE dbo.[Open Item] ADD CRNumber INT"
                 BLLDF.ExecuteSQL(1, strSQL)
                 Err.Clear()
@@ -66,7 +66,7 @@ Module modMain
         Err.Clear()
 
         If bAdd Then
-            If g_nDatabaseType = 1 Then
+            If g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 strSQL = "ALTER TABLE dbo.[Open Item] ADD EmailSent BIT"
             Else
                 strSQL = "ALTER TABLE [Open Item] ADD COLUMN EmailSent BIT;"
@@ -84,11 +84,11 @@ Module modMain
         Err.Clear()
 
         If bAdd Then
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 strSQL = "ALTER TABLE [Open Item] ADD COLUMN TPNumber LONG;"
                 BLLDF.ExecuteSQL(1, strSQL)
                 Err.Clear()
-            ElseIf g_nDatabaseType = 1 Then
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
 
                 strSQL = "ALTER TABLE dbo.[Open Item] ADD TPNumber INT"
                 BLLDF.ExecuteSQL(1, strSQL)
@@ -105,11 +105,11 @@ Module modMain
         Err.Clear()
 
         If bAdd Then
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 strSQL = "ALTER TABLE [Open Item] ADD COLUMN Requestor LONG;"
                 BLLDF.ExecuteSQL(1, strSQL)
                 Err.Clear()
-            ElseIf g_nDatabaseType = 1 Then
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 strSQL = "ALTER TABLE dbo.[Open Item] ADD Requestor INT"
                 BLLDF.ExecuteSQL(1, strSQL)
                 Err.Clear()
@@ -125,7 +125,7 @@ Module modMain
         Err.Clear()
 
         If bAdd Then
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 strSQL = "ALTER TABLE [Open Item] ADD COLUMN Status LONG;"
                 BLLDF.ExecuteSQL(1, strSQL)
                 Err.Clear()
@@ -144,7 +144,7 @@ Module modMain
         Err.Clear()
 
         If bAdd Then
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 strSQL = "ALTER TABLE [Open Item] ADD COLUMN Version VARCHAR(30);"
                 BLLDF.ExecuteSQL(1, strSQL)
                 Err.Clear()
@@ -165,7 +165,7 @@ Module modMain
         If bAdd Then
             ' Values go into Dummy before Status is dropped and are copied back after Status is
             ' re-added as a whole number. Changing this order loses data.
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 strSQL = "ALTER TABLE [Open Item] ADD COLUMN [Dummy] LONG;"
                 BLLDF.ExecuteSQL(1, strSQL)
                 ' DISTINCTROW is Access syntax; the SQL Server branch leaves it out.

@@ -26,14 +26,14 @@ Partial Module modMain
         If bool = True Then
             ' Type 0 takes Access syntax (ADD COLUMN, LONG, DOUBLE) and type 1 takes SQL Server
             ' syntax (ADD, INT, FLOAT).
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 sSQL = "ALTER TABLE Task ADD COLUMN Requestor LONG;"
 
                 BLLDF.ExecuteSQL(1, sSQL)
                 ' Clearing after each statement keeps one failed ALTER from affecting the next
                 ' check.
                 Err.Clear()
-            ElseIf g_nDatabaseType = 1 Then
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 sSQL = "ALTER TABLE dbo.[Task] ADD Requestor INT"
 
                 BLLDF.ExecuteSQL(1, sSQL)
@@ -53,7 +53,7 @@ Partial Module modMain
         Err.Clear()
 
         If bool = True Then
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 sSQL = "ALTER TABLE Task ADD COLUMN [StartBudget] DATE;"
 
                 BLLDF.ExecuteSQL(1, sSQL)
@@ -78,7 +78,7 @@ Partial Module modMain
 
                 BLLDF.ExecuteSQL(1, sSQL)
                 Err.Clear()
-            ElseIf g_nDatabaseType = 1 Then
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 sSQL = "ALTER TABLE dbo.Task ADD [StartBudget] DATE;"
 
                 BLLDF.ExecuteSQL(1, sSQL)
@@ -120,7 +120,7 @@ Partial Module modMain
 
         If bool = True Then
             ' Here any type other than 0 gets SQL Server syntax, not just type 1.
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
 
                 sSQL = "ALTER TABLE Task ADD COLUMN Category LONG;"
                 BLLDF.ExecuteSQL(1, sSQL)
@@ -151,7 +151,7 @@ Partial Module modMain
         Err.Clear()
 
         If bool = True Then
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 sSQL = "ALTER TABLE Task ADD COLUMN Predecessor Varchar(100);"
 
                 BLLDF.ExecuteSQL(1, sSQL)
@@ -210,7 +210,7 @@ Partial Module modMain
         Err.Clear()
 
         If bool = True Then
-            If g_nDatabaseType = 0 Then
+            If g_nDatabaseType = DatabaseType.Access Then
                 sSQL = "ALTER TABLE ProjectLink ADD COLUMN PrjUserNr LONG;"
                 BLLDF.ExecuteSQL(1, sSQL)
                 Err.Clear()
@@ -221,7 +221,7 @@ Partial Module modMain
                 BLLDF.ExecuteSQL(1, sSQL)
                 sSQL = "ALTER TABLE ProjectLink ADD COLUMN PrjUserINI Varchar(6);"
                 BLLDF.ExecuteSQL(1, sSQL)
-            ElseIf g_nDatabaseType = 1 Then
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 sSQL = "ALTER TABLE dbo.ProjectLink ADD PrjUserNr INT;"
                 BLLDF.ExecuteSQL(1, sSQL)
                 Err.Clear()

@@ -62,7 +62,7 @@ Partial Module modMain
         'If true then users database not updated.  Add records
         If bConverted Then
             ' Access and SQL Server need different ALTER syntax and type names.
-            If g_nDatabaseType = 0 Then    'access
+            If g_nDatabaseType = DatabaseType.Access Then
                 'Check for Category field
                 szSQL = "ALTER TABLE TestProcess ADD COLUMN Category LONG;"
                 BLLDF.ExecuteSQL(1, szSQL)

@@ -23,11 +23,11 @@ Partial Module modMain
         ' next check.
         Err.Clear()
         If bErr = True Then
-            If g_nDatabaseType = 0 Then     'ACCESS
+            If g_nDatabaseType = DatabaseType.Access Then
                 sSQL = "ALTER TABLE PlanSchedule ADD COLUMN LinkNr LONG;"
                 BLLDF.ExecuteSQL(1, sSQL)
                 Err.Clear()
-            ElseIf g_nDatabaseType = 1 Then     'SQL Server
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 sSQL = "ALTER TABLE dbo.PlanSchedule ADD LinkNr INT"
                 BLLDF.ExecuteSQL(1, sSQL)
                 Err.Clear()
@@ -41,11 +41,11 @@ Partial Module modMain
         sSQL = ""
         Err.Clear()
         If bErr = True Then
-            If g_nDatabaseType = 0 Then     'ACCESS
+            If g_nDatabaseType = DatabaseType.Access Then
                 sSQL = "ALTER TABLE PlanSchedule ADD COLUMN LinkRec INT;"
                 BLLDF.ExecuteSQL(1, sSQL)
                 Err.Clear()
-            ElseIf g_nDatabaseType = 1 Then     'SQL Server
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 sSQL = "ALTER TABLE dbo.PlanSchedule ADD LinkRec INT"
                 BLLDF.ExecuteSQL(1, sSQL)
                 Err.Clear()
@@ -233,11 +233,11 @@ Partial Module modMain
         ' Retypes Effort only when the column exists, and does so on every call; if the table or
         ' column is missing nothing is added. Other values of g_nDatabaseType change nothing.
         If bErr = False Then
-            If g_nDatabaseType = 0 Then     'ACCESS
+            If g_nDatabaseType = DatabaseType.Access Then
                 sSQL = "ALTER TABLE CostControl ALTER COLUMN Effort DOUBLE;"
                 BLLDF.ExecuteSQL(1, sSQL)
                 Err.Clear()
-            ElseIf g_nDatabaseType = 1 Then     'SQL Server
+            ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
                 sSQL = "ALTER TABLE dbo.CostControl ALTER COLUMN Effort FLOAT"
                 BLLDF.ExecuteSQL(1, sSQL)
                 Err.Clear()

@@ -80,7 +80,7 @@ Partial Module modMain
             g_sAppTitle = sVersion & " v1.0"
         End If
 
-        g_nDatabaseType = 0
+        g_nDatabaseType = DatabaseType.Access
         BLLDF = New DatabaseFunctionBL(g_nDatabaseType)
         BLLDF1 = New DatabaseFunctionBL(g_nDatabaseType)
 
@@ -170,9 +170,9 @@ Partial Module modMain
         sVersion = (profile.ReadProfileString("Options", "SQL_Ready", g_sLICName))
         ' Only the exact text "-1" enables SQL mode.
         If sVersion = "-1" Then
-            g_bSQLReady = CStr(True)
+            g_bSQLReady = "True"
         Else
-            g_bSQLReady = CStr(False)
+            g_bSQLReady = "False"
         End If
         If g_bSQLReady Then
             sVersion = profile.ReadProfileString("Inntact Database Settings", "Database", "")

@@ -112,7 +112,6 @@ Module modMiscFunction01
         Dim dDecPart As Double
         Dim dIntPart As Double
         Dim iTotSign As Integer
-        Dim iTwoSign As Integer
         Dim nNewOption As Integer
 
         On Error Resume Next
@@ -446,7 +445,6 @@ Module modMiscFunction01
     End Function
     Public Function ReturnNr(ByVal sWhatCode As String, ByVal m_sTable As String) As String
         Dim sSql As String
-        Dim sTemp As String
         Dim DataView1 As DataView
 
         On Error Resume Next
@@ -459,8 +457,7 @@ Module modMiscFunction01
         DataView1 = BLLDF.ExecuteDataTable(1, sSql).DefaultView
 
         If Not DataView1.Count = 0 Then
-            sTemp = DataView1.Item(0).Item("Nr").ToString
-            ReturnNr = sTemp
+            ReturnNr = DataView1.Item(0).Item("Nr").ToString
         Else
             ReturnNr = ""
         End If
@@ -468,7 +465,6 @@ Module modMiscFunction01
     End Function
     Public Function ReturnKind(ByVal sWhatCode As String, ByVal m_sTable As String) As String
         Dim sSql As String
-        Dim sTemp As String
         Dim DataView1 As DataView
 
         On Error Resume Next
@@ -481,8 +477,7 @@ Module modMiscFunction01
         DataView1 = BLLDF.ExecuteDataTable(1, sSql).DefaultView
 
         If Not DataView1.Count = 0 Then
-            sTemp = DataView1.Item(0).Item("Kind").ToString
-            ReturnKind = sTemp
+            ReturnKind = DataView1.Item(0).Item("Kind").ToString
         Else
             ReturnKind = ""
         End If
@@ -491,7 +486,6 @@ Module modMiscFunction01
     End Function
     Public Function ReturnSystem(ByVal sWhatCode As String, ByVal m_stable As String) As String
         Dim sSql As String
-        Dim sTemp As String
         Dim DataView1 As DataView
 
         On Error Resume Next
@@ -504,8 +498,7 @@ Module modMiscFunction01
         DataView1 = BLLDF.ExecuteDataTable(1, sSql).DefaultView
 
         If Not DataView1.Count = 0 Then
-            sTemp = DataView1.Item(0).Item("System").ToString
-            ReturnSystem = sTemp
+            ReturnSystem = DataView1.Item(0).Item("System").ToString
         Else
             ReturnSystem = ""
         End If
@@ -514,7 +507,6 @@ Module modMiscFunction01
     End Function
     Public Function ReturnGroup(ByVal sWhatCode As String, ByVal m_stable As String) As String
         Dim sSql As String
-        Dim sTemp As String
         Dim DataView1 As DataView
 
         On Error Resume Next
@@ -527,8 +519,7 @@ Module modMiscFunction01
         DataView1 = BLLDF.ExecuteDataTable(1, sSql).DefaultView
 
         If Not DataView1.Count = 0 Then
-            sTemp = DataView1.Item(0).Item("Group").ToString
-            ReturnGroup = sTemp
+            ReturnGroup = DataView1.Item(0).Item("Group").ToString
         Else
             ReturnGroup = ""
         End If
@@ -554,7 +545,6 @@ Module modMiscFunction01
     End Function
     Public Function ReturnFilter(ByVal sWhatCode As String, ByVal m_stable As String) As String
         Dim sSql As String
-        Dim sTemp As String
         Dim DataView1 As DataView
 
         On Error Resume Next
@@ -567,8 +557,7 @@ Module modMiscFunction01
         DataView1 = BLLDF.ExecuteDataTable(1, sSql).DefaultView
 
         If Not DataView1.Count = 0 Then
-            sTemp = DataView1.Item(0).Item("Code").ToString & " - " & DataView1.Item(0).Item("Description").ToString
-            ReturnFilter = sTemp
+            ReturnFilter = DataView1.Item(0).Item("Code").ToString & " - " & DataView1.Item(0).Item("Description").ToString
         Else
             ReturnFilter = ""
         End If
@@ -761,11 +750,11 @@ Module modMiscFunction01
         nOption = nOption + 1
         ReDim Preserve arrField(nOption)
         arrField(nOption).Name = "EntryDate"
-        If g_nDatabaseType = 0 Then  'access
-            sTempDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(Now.ToShortDateString)))), "MM\/dd\/yyyy") & "#"
+        If g_nDatabaseType = DatabaseType.Access Then
+            sTempDate = "#" & Format(Date.Parse(F.CheckForQuote(Trim(Now.ToShortDateString))), "MM\/dd\/yyyy") & "#"
 
-        ElseIf g_nDatabaseType = 1 Then  'sql
-            sTempDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Trim(Now.ToShortDateString)))), g_sDateFormat) & "')"
+        ElseIf g_nDatabaseType = DatabaseType.SQLServer2000 Then
+            sTempDate = "CONVERT(DATETIME,'" & Format(Date.Parse(F.CheckForQuote(Trim(Now.ToShortDateString))), g_sDateFormat) & "')"
         End If
 
         arrField(nOption).Value = sTempDate
@@ -1008,7 +997,6 @@ Module modMiscFunction01
     End Sub
     Public Function ReturnFilterM(ByVal sWhatCode As String, ByVal sWhatMeeting As String) As String
         Dim sSql As String
-        Dim sTemp As String
         Dim DataView1 As DataView
 
         On Error Resume Next
@@ -1021,8 +1009,7 @@ Module modMiscFunction01
         DataView1 = BLLDF.ExecuteDataTable(1, sSql).DefaultView
 
         If Not DataView1.Count = 0 Then
-            sTemp = DataView1.Item(0).Item("Code").ToString & " - " & DataView1.Item(0).Item("Description").ToString
-            ReturnFilterM = sTemp
+            ReturnFilterM = DataView1.Item(0).Item("Code").ToString & " - " & DataView1.Item(0).Item("Description").ToString
         Else
             ReturnFilterM = ""
         End If
@@ -1030,7 +1017,6 @@ Module modMiscFunction01
     End Function
     Public Function ReturnSystemM(ByVal sWhatCode As String, ByVal sWhatMeeting As String) As String
         Dim sSql As String
-        Dim sTemp As String
         Dim DataView1 As DataView
 
         On Error Resume Next
@@ -1043,8 +1029,7 @@ Module modMiscFunction01
         DataView1 = BLLDF.ExecuteDataTable(1, sSql).DefaultView
 
         If Not DataView1.Count = 0 Then
-            sTemp = DataView1.Item(0).Item("System").ToString
-            ReturnSystemM = sTemp
+            ReturnSystemM = DataView1.Item(0).Item("System").ToString
         Else
             ReturnSystemM = ""
         End If
@@ -1052,7 +1037,6 @@ Module modMiscFunction01
     End Function
     Public Function ReturnKindM(ByVal sWhatCode As String, ByVal sWhatMeeting As String) As String
         Dim sSql As String
-        Dim sTemp As String
         Dim DataView1 As DataView
 
         On Error Resume Next
@@ -1065,8 +1049,7 @@ Module modMiscFunction01
         DataView1 = BLLDF.ExecuteDataTable(1, sSql).DefaultView
 
         If Not DataView1.Count = 0 Then
-            sTemp = DataView1.Item(0).Item("Kind").ToString
-            ReturnKindM = sTemp
+            ReturnKindM = DataView1.Item(0).Item("Kind").ToString
         Else
             ReturnKindM = ""
         End If
@@ -1074,7 +1057,6 @@ Module modMiscFunction01
     End Function
     Public Function ReturnGroupM(ByVal sWhatCode As String, ByVal sWhatMeeting As String) As String
         Dim sSql As String
-        Dim sTemp As String
         Dim DataView1 As DataView
 
         On Error Resume Next
@@ -1087,8 +1069,7 @@ Module modMiscFunction01
         DataView1 = BLLDF.ExecuteDataTable(1, sSql).DefaultView
 
         If Not DataView1.Count = 0 Then
-            sTemp = DataView1.Item(0).Item("Group").ToString
-            ReturnGroupM = sTemp
+            ReturnGroupM = DataView1.Item(0).Item("Group").ToString
         Else
             ReturnGroupM = ""
         End If
@@ -1114,7 +1095,6 @@ Module modMiscFunction01
     End Function
     Public Function ReturnNrM(ByVal sWhatCode As String, ByVal sWhatMeeting As String) As String
         Dim sSql As String
-        Dim sTemp As String
         Dim DataView1 As DataView
 
         On Error Resume Next
@@ -1127,8 +1107,7 @@ Module modMiscFunction01
         DataView1 = BLLDF.ExecuteDataTable(1, sSql).DefaultView
 
         If Not DataView1.Count = 0 Then
-            sTemp = DataView1.Item(0).Item("Nr").ToString
-            ReturnNrM = sTemp
+            ReturnNrM = DataView1.Item(0).Item("Nr").ToString
         Else
             ReturnNrM = ""
         End If

@@ -334,21 +334,19 @@ Partial Module modReportFunctions
             ' Mail takes precedence over preview. With neither flag set, one uncollated copy is
             ' printed, and pages 0 to 0 means all pages.
             If bMail = True Then
-                Dim strPath As String
-                Dim sst As String
-                strPath = g_sAppPath
-                sst = strPath & "Protocol.pdf"
+                Dim sPdfFile As String
+                sPdfFile = g_sAppPath & "Protocol.pdf"
                 Try
                     ' An existing Protocol.pdf is deleted first so the export always writes a
                     ' fresh file. A failed delete or export ends here and returns False.
-                    If sst <> "" And System.IO.File.Exists(sst) Then
-                        If System.IO.File.Exists(sst) Then
-                            File.Delete(sst)
+                    If sPdfFile <> "" And System.IO.File.Exists(sPdfFile) Then
+                        If System.IO.File.Exists(sPdfFile) Then
+                            File.Delete(sPdfFile)
                         End If
 
-                        rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, sst)
+                        rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, sPdfFile)
                     Else
-                        rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, sst)
+                        rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, sPdfFile)
                     End If
                 Catch lErr As Exception
                     MsgBox("Please wait a few seconds till your first mail be sent.", MsgBoxStyle.Information, "Meeting")

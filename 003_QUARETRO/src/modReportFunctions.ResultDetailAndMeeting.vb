@@ -11,7 +11,7 @@ Partial Module modReportFunctions
 		Dim myTable As New DataTable
 		Dim xSQL As String
 		Dim xTable As String
-		Dim myDiff As DataView
+		Dim dvCtfLines As DataView
 		Dim xSort As String
 		Dim FML As CrystalDecisions.CrystalReports.Engine.FormulaFieldDefinition
 		' These start as the CTF codes used in the query below and are then replaced by each row's
@@ -30,14 +30,14 @@ Partial Module modReportFunctions
 				"Code = '" & sLine2 & "') OR (" & _
 				"Code = '" & sLine3 & "') OR (" & _
 				"Code = '" & sLine4 & "')) ORDER BY Code"
-			myDiff = BLLDF.ExecuteDataTable(1, xSQL).DefaultView
+			dvCtfLines = BLLDF.ExecuteDataTable(1, xSQL).DefaultView
 			' When rows exist they are taken by position, so exactly four are expected. Fewer rows
 			' throw here, and the catch below shows the message and ends without a report.
-			If myDiff.Count > 0 Then
-				sLine1 = myDiff(0).Item("Text").ToString
-				sLine2 = myDiff(1).Item("Text").ToString
-				sLine3 = myDiff(2).Item("Text").ToString
-				sLine4 = myDiff(3).Item("Text").ToString
+			If dvCtfLines.Count > 0 Then
+				sLine1 = dvCtfLines(0).Item("Text").ToString
+				sLine2 = dvCtfLines(1).Item("Text").ToString
+				sLine3 = dvCtfLines(2).Item("Text").ToString
+				sLine4 = dvCtfLines(3).Item("Text").ToString
 			Else
 				sLine1 = String.Empty
 				sLine2 = String.Empty
@@ -199,7 +199,7 @@ Partial Module modReportFunctions
 		Dim xSQL As String
 		Dim myData As New DataSet("MyDataset")
 		Dim myTable As New DataTable
-		Dim myDiff As DataView
+		Dim dvCtfLines As DataView
 		Dim xTable As String
 		Dim xSort As String
 		Dim FML As CrystalDecisions.CrystalReports.Engine.FormulaFieldDefinition
@@ -218,13 +218,13 @@ Partial Module modReportFunctions
 				"Code = '" & sLine2 & "') OR (" & _
 				"Code = '" & sLine3 & "') OR (" & _
 				"Code = '" & sLine4 & "')) "
-			myDiff = BLLDF.ExecuteDataTable(1, xSQL).DefaultView
+			dvCtfLines = BLLDF.ExecuteDataTable(1, xSQL).DefaultView
 			' Same four-row rule as in ShowResultD.
-			If myDiff.Count > 0 Then
-				sLine1 = myDiff(0).Item("Text").ToString
-				sLine2 = myDiff(1).Item("Text").ToString
-				sLine3 = myDiff(2).Item("Text").ToString
-				sLine4 = myDiff(3).Item("Text").ToString
+			If dvCtfLines.Count > 0 Then
+				sLine1 = dvCtfLines(0).Item("Text").ToString
+				sLine2 = dvCtfLines(1).Item("Text").ToString
+				sLine3 = dvCtfLines(2).Item("Text").ToString
+				sLine4 = dvCtfLines(3).Item("Text").ToString
 			Else
 				sLine1 = String.Empty
 				sLine2 = String.Empty
