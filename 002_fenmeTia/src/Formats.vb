@@ -418,7 +418,7 @@ Public Class Formats
             sMask = Trim(txtWhat.Tag)
             sChar = UCase(chr)
             If sChar = " " Then
-                If Mid(sMask, 2, 1) <> "1" Then  'insert 20040707-4 allow " " as valid entry
+                If Mid(sMask, 2, 1) <> "1" Then  'allow " " as valid entry
                     CheckAccountKey = CChar(sChar)
                 End If
                 Exit Function
@@ -458,7 +458,7 @@ Public Class Formats
 
             sChar = UCase(chr)
             If sChar = " " Then
-                If Mid(sMask, 2, 1) <> "1" Then  'insert 20040707-4 allow " " as valid entry
+                If Mid(sMask, 2, 1) <> "1" Then  'allow " " as valid entry
                     CheckAccountKey1 = CChar(sChar)
                 End If
                 Exit Function
@@ -488,7 +488,7 @@ Public Class Formats
             sMask = Trim(txtWhat.Tag)
             sChar = chr
             If sChar = " " Then
-                If Mid(sMask, 3, 1) <> "1" Then  'insert 20040707-4 allow " " as valid entry
+                If Mid(sMask, 3, 1) <> "1" Then  'allow " " as valid entry
                     CheckAlphaKey = CChar(sChar)
                 End If
                 Exit Function
@@ -528,7 +528,7 @@ Public Class Formats
             sMask = Trim(txtWhat.Tag)
             sChar = chr
             If sChar = " " Then
-                If Mid(sMask, 3, 1) <> "1" Then  'insert 20040707-4 allow " " as valid entry
+                If Mid(sMask, 3, 1) <> "1" Then  'allow " " as valid entry
                     CheckCharKey = CChar(sChar)
                 End If
                 Exit Function
@@ -815,7 +815,7 @@ Public Class Formats
                 Case Else
                     EditKeyPressControl = chr
             End Select
-            If GVal(EditKeyPressControl) = String.Empty Then  'Insert:20040609-1 no way of deleting if true
+            If GVal(EditKeyPressControl) = String.Empty Then  'no way of deleting if true
                 Beep()
             End If
         Catch ex As Exception
