@@ -110,7 +110,7 @@ Public Class ProjectTests
         MainForm().bLogIn = False
         l.txt0.Text = "JD"
         l.txt1.Text = "secret"
-        Raise(l, "cmd1_Click", l.cmd0)
+        Raise(l, "cmd0_Click", l.cmd0)
         Assert.True(MainForm().bLogIn)
         Assert.Equal(CInt(Rows("SELECT [Nr] FROM [Employees]").Rows(0)(0)), CInt(MainForm().EmpNrMain))
         l.Dispose()
@@ -312,7 +312,7 @@ Public Class ProjectTests
                             If nLogIns > 1 Then o.bloginOpen = True
                             l.txt0.Text = "JD"
                             l.txt1.Text = "pw1"
-                            Raise(l, "cmd1_Click", l.cmd0)
+                            Raise(l, "cmd0_Click", l.cmd0)
                         Else
                             ' "Project already exists in this directory."
                             d.DialogResult = DialogResult.OK
@@ -344,7 +344,7 @@ Public Class ProjectTests
                             opened.Add(d)
                             DirectCast(d, frmOpen).cmd0.PerformClick()
                         ElseIf TypeOf d Is frmEmpLogIn Then
-                            Raise(d, "cmd0_Click", DirectCast(d, frmEmpLogIn).cmd1)
+                            Raise(d, "cmd1_Click", DirectCast(d, frmEmpLogIn).cmd1)
                         Else
                             ' "Select another company?"
                             d.DialogResult = DialogResult.Yes

@@ -133,7 +133,7 @@ Public Class frmEmpLogIn
     End Sub
 
     ' Cancel
-    Private Sub cmd0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd1.Click
+    Private Sub cmd1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd1.Click
 
         Try
             g_lTempUserNr = 0
@@ -189,7 +189,7 @@ Public Class frmEmpLogIn
 
     End Sub
 
-    Private Sub cmd1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd0.Click
+    Private Sub cmd0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd0.Click
         Dim nEvalPointer As Short = 0
         Dim bIsValid As Boolean
         Dim sMsg As String
