@@ -316,6 +316,10 @@ Public Class MeetingTests
         Dim sText As String = File.ReadAllText(g_sAppPath & "Invitation.pdf")
         Assert.StartsWith("Report Adm03zp", sText)
         Assert.Contains("Room 4, 10:00", sText)
+        ' A recipient whose address is no mail address is reported as failed.
+        Forms.frmMeetingI.bInvitation = True
+        SendEmailMessageM("office@example.test", {"Anna Smith"}, "Kickoff", "Room 4", {g_sAppPath & "Invitation.pdf"})
+        Assert.Equal("Anna Smith", Forms.frmMeetingI.sEmailError)
     End Sub
 
     <Fact>

@@ -149,6 +149,27 @@ Public Class OpenItemTests
     End Sub
 
     <Fact>
+    Public Sub ARowWithEmptyCellsIsSavedAsNewAndAFailedSaveIsShown()
+        Login()
+        Dim f As frmOpenItem = OpenItems()
+        Dim r As Integer = f.grd.Rows.Add()
+        f.grd.CurrentCell = f.grd("Title", r)
+        Run(f, "grd_UserAddedRow", f.grd, New DataGridViewRowEventArgs(f.grd.Rows(r)))
+        ' No responsible, and an Nr cell holding empty text: a new item of responsible 0 and item number 1.
+        f.grd("Responsible", r).Value = ""
+        f.grd("Nr", r).Value = ""
+        f.grd("Title", r).Value = "Loose cable"
+        Run(f, "grd_Leave", f.grd, EventArgs.Empty)
+        Dim row As DataRow = Rows("SELECT * FROM [Open Item]").Rows(0)
+        Assert.Equal({"0", "1"}, {row("Responsible").ToString, row("OpenItem").ToString})
+        ' A due date that is no date: the user is told, and nothing is stored.
+        f.grd.CurrentCell = f.grd("Due Date", r)
+        f.grd("Due Date", r).Value = "45/45/2024"
+        Assert.Equal(1, AnswerYes(Sub() Run(f, "grd_Leave", f.grd, EventArgs.Empty)))
+        Assert.Equal("", Item(CInt(row("Nr")))("DueDate").ToString)
+    End Sub
+
+    <Fact>
     Public Sub DeletingTheGroupDeletesItsListedItemsAndTheirDocuments()
         Dim nA As Integer = Login()
         Dim n1 As Integer = AddOI("Wiring", nA)

@@ -96,14 +96,21 @@ Friend Module ProgramFixture
         IsItOkayToEnter(sTable, sNr)
     End Sub
 
-    ''' <summary>A user's action whose message box (MsgBox) is answered Yes.</summary>
-    Friend Sub AnswerYes(ByVal action As Action)
+    ''' <summary>A user's action whose message boxes (MsgBox) are answered Yes; how many there were.</summary>
+    Friend Function AnswerYes(ByVal action As Action) As Integer
+        Dim answered As New HashSet(Of Form)
         Using t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList.ForEach(Sub(f) f.DialogResult = DialogResult.Yes)
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
+                                       answered.Add(f)
+                                       f.DialogResult = DialogResult.Yes
+                                   Next
+                               End Sub
             t.Start()
             action()
         End Using
-    End Sub
+        Return answered.Count
+    End Function
 
     ''' <summary>The index of the combo entry whose code is sCode, or -1.</summary>
     Friend Function Item(ByVal cbo As ComboBox, ByVal sCode As String) As Integer

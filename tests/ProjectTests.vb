@@ -117,6 +117,40 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub AUsersRightsAreReadFromTheLogInDatabase()
+        NewProject()
+        For Each n As Integer In {0, 2}
+            Dim sFile As String = Path.Combine(TestFolder, "Rights" & n & Guid.NewGuid().ToString("N") & ".mdb")
+            CreateDatabase(sFile)
+            BLLDF.InitDB(n, Factory, g_sServer, sFile, g_sLoginName, g_sPassword, g_bWindowsAuthentication)
+        Next
+        ' The log-in database (2) gives user 7 level 1 in module 21, the project has no rights table
+        ' entries, and the main catalog (0) asks level 1 to read process 21.01.
+        For Each n As Integer In {1, 2}
+            BLLDF.ExecuteSQL(n, "CREATE TABLE [MLB003] ([UserPNr] INTEGER, [UserPModNr] INTEGER, [UserPAccess] INTEGER)")
+        Next
+        BLLDF.ExecuteSQL(2, "INSERT INTO [MLB003] VALUES (7, 21, 1)")
+        BLLDF.ExecuteSQL(0, "CREATE TABLE [MLB005] ([AcrProCode] TEXT(20), [AcrRead] INTEGER, [AcrWrite] INTEGER)")
+        BLLDF.ExecuteSQL(0, "INSERT INTO [MLB005] VALUES ('21.01', 1, 1)")
+        Dim bOK As Boolean
+        Assert.Equal(0, AnswerYes(Sub() bOK = AccessRight(7, "21.01", 1, 0)))
+        Assert.True(bOK)
+        BLLDF.InitDB(0, Factory, g_sServer, g_sInntactCatalog, g_sLoginName, g_sPassword, g_bWindowsAuthentication)
+    End Sub
+
+    <Fact>
+    Public Sub AFileThatIsNoProjectIsRefusedAndTheOpenProjectStays()
+        Dim sFile As String = NewProject()
+        Dim sOther As String = Path.Combine(TestFolder, "NoProject.mdb")
+        File.WriteAllText(sOther, "no database")
+        Dim bOK As Boolean = True
+        Assert.Equal(1, AnswerYes(Sub() bOK = OpenDatabase(sOther, False)))
+        Assert.False(bOK)
+        Assert.Equal(sFile, g_sCompanyCatalog)
+        Assert.NotNull(Rows("SELECT * FROM [Employees]"))
+    End Sub
+
+    <Fact>
     Public Sub DatabaseInfoShowsTheFilesAndEachTablesRows()
         Dim sFile As String = NewProject()
         Dim d As frmDatabaseInfo = Forms.frmDatabaseInfo

@@ -255,11 +255,27 @@ Public Class TaskTests
         Gantt().Gantt1.AutoMoveItems()
         Assert.Equal(#1/18/2027#, CDate(Value("SELECT [StartBudget] FROM [Task] WHERE [Nr] = ?", 3)))
         Assert.Equal("2", Value("SELECT [Predecessor] FROM [Task] WHERE [Nr] = ?", 3))
+        ' With the filters on all, the tasks keep their own category.
+        Assert.Equal("4", Value("SELECT COUNT(*) FROM [Task] WHERE [Category] = 1"))
         ' An added bar becomes a task, once.
         Run(Gantt().Gantt1, "AddByUser", #1/25/2027#)
         Gantt().Gantt1.AutoMoveItems()
         Assert.Equal("1", Value("SELECT COUNT(*) FROM [Task] WHERE [Description] = ?", "New task"))
         Assert.Equal(Value("SELECT [Nr] FROM [Task] WHERE [Description] = ?", "New task"), CStr(Bar("New task").GetProperty("Nr")))
+    End Sub
+
+    <Fact>
+    Public Sub AnEditInTheChartsGridKeepsTheLinksAndCategories()
+        OpenTasks()
+        ' Tasks that the chart has saved before, with a status.
+        Sql("UPDATE [Task] SET [GanttStatus] = 0")
+        OpenGantt()
+        Dim g As KS.Gantt.GanttDataGrid = DirectCast(Field(Gantt(), "_ganttDataGrid1"), KS.Gantt.GanttDataGrid)
+        Dim h As IntPtr = g.Handle
+        Dim r As DataGridViewRow = g.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Tag Is Bar("Test parts"))
+        r.Cells(0).Value = "Test all parts"
+        Assert.Equal("2", Value("SELECT [Predecessor] FROM [Task] WHERE [Nr] = ?", 3))
+        Assert.Equal("4", Value("SELECT COUNT(*) FROM [Task] WHERE [Category] = 1"))
     End Sub
 
     <Fact>

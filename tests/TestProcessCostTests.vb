@@ -445,6 +445,38 @@ Public Class TestProcessCostTests
     End Sub
 
     <Fact>
+    Public Sub AFailedEditKeepsTheGridAndTheDetailsJoined()
+        Dim nA As Integer = Login()
+        ' A performance type without an amount per unit.
+        BLLDF.ExecuteSQL(1, "INSERT INTO PerformanceTypeS (Description) VALUES ('Review')")
+        Dim cc As frmCostControl = OpenCostLines(nA, 1)
+        ' An actual that is no number fails in the grid's handler; the phase chosen next still reaches the grid.
+        cc.grd.CurrentCell = cc.grd.Item(7, 0)
+        cc.grd.Item(7, 0).Value = "abc"
+        cc.cbo2.SelectedIndex = Item(cc.cbo2, "1")
+        Assert.Equal(cc.cbo2.Text, cc.grd.Item("Phase", 0).Value)
+        ' The type without an amount fails in the combo's handler; the actual entered next still sets the difference.
+        cc.cbo1.SelectedIndex = Item(cc.cbo1, "1")
+        cc.grd.Item(7, 0).Value = "150"
+        Assert.Equal("50.00", cc.txt5.Text)
+    End Sub
+
+    <Fact>
+    Public Sub LinesWithEmptyColumnsAreListedWithTheirOwnNames()
+        Dim nA As Integer = Login()
+        CostTables()
+        AddLine(nA, 1, 2)
+        ' A line of an unknown performance type, then one with no phase and no amounts.
+        BLLDF.ExecuteSQL(1, "INSERT INTO CostControl (Employee, PerformanceType, Rate, Effort, FixedCost, Total, ISValue, Difference, Phase, Category) VALUES (?, 9, 50, 2, 0, 100, 0, 0, 2, 1)", nA)
+        BLLDF.ExecuteSQL(1, "INSERT INTO CostControl (Employee, PerformanceType, Category) VALUES (?, 1, 1)", nA)
+        SaveCTF("Cost", "True")
+        Dim cc As frmCostControl = OpenCostControl("1 - Build", "")
+        Dim lines = (From r As DataGridViewRow In cc.grd.Rows Where Not r.IsNewRow Order By CInt(r.Cells("Nr").Value)
+                     Select Trim(Split(CStr(r.Cells("Performance Type").Value), Space(100))(0)) & "/" & Trim(Split(CStr(r.Cells("Phase").Value), Space(100))(0)) & "/" & CStr(r.Cells("Rate/hr").Value)).ToArray
+        Assert.Equal({"Testing/Run/50.00", "/Run/50.00", "Testing//0.00"}, lines)
+    End Sub
+
+    <Fact>
     Public Sub TotalIsRateTimesEffortPlusFixedCostAndDifferenceIsTheGap()
         Login()
         Dim cc As New frmCostControl

@@ -514,8 +514,8 @@ Public Class frmCopyAgenda
     Private Sub cmd0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd0.Click
         ' DefaultButton2 makes No the default, so pressing Enter does not start a copy.
         If MsgBox(ShowMessage(443), MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, Me.Text) = MsgBoxResult.Yes Then
-            ' The form closes after the copy whether or not every row was written, because
-            ' CopyMDetails swallows its errors.
+            ' The form closes after the copy whether or not every row was written; CopyMDetails
+            ' reports a failure first.
             CopyMDetails()
             Me.Dispose()
         End If
@@ -702,13 +702,13 @@ Public Class frmCopyAgenda
                     arrField(j).Name = "Meeting"
                     arrField(j).Value = m_nNrCopyA
 
-                    BLLDF.AddData(1, arrField, "MDetails")
+                    If Not BLLDF.AddData(1, arrField, "MDetails") Then Throw New Exception(Err.Description)
 
                 Next
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
 
     End Sub

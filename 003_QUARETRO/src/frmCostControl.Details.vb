@@ -144,8 +144,8 @@ Partial Public Class frmCostControl
         Dim bFoundEmpty As Boolean
         Dim bOneRequired As Boolean
 
-        ' Each failing statement is skipped and the next one runs, so bSaved ends True even when a
-        ' conversion or database call fails.
+        ' Each failing statement is skipped and the next one runs. bSaved ends False, and the error
+        ' is shown, when the insert or update fails.
         On Error Resume Next
         ' Clearing first stops Err flags from an earlier save carrying over into entry 0 when
         ' ReDim Preserve rebuilds the array.
@@ -385,10 +385,12 @@ Partial Public Class frmCostControl
             BLLDF.AddData(1, arrField, m_sTable)
         End If
 
+        ' AddData and UpdateData clear Err before they write, so Err now holds their failure.
+        bSaved = (Err.Number = 0)
+        If Not bSaved Then MsgBox(Err.Description, MsgBoxStyle.Exclamation, Me.Text)
         ' Both arrays are cleared so the next save starts empty.
         arrField = Nothing
         arrWhere = Nothing
-        bSaved = True
     End Sub
 
 End Class

@@ -256,6 +256,7 @@ Partial Public Class frmCostControl
                 BLLDF.AddData(1, arrField, m_sTable)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Text)
         Finally
             ' The shared arrays are cleared even after a failure, so the next save builds them
             ' from scratch.
@@ -301,6 +302,10 @@ Partial Public Class frmCostControl
             If dvDaten.Count Then
                 For i = 0 To dvDaten.Count - 1
                     With dvDaten(i)
+                        ' A lookup that finds nothing leaves its description empty for this row.
+                        sTemp = String.Empty
+                        sTempCode = String.Empty
+                        sError = String.Empty
                         sCode = Get4Combo(.Item("Employee").ToString, 1)
 
                         ' Val turns a missing or non-numeric PerformanceType into 0, and that is
@@ -314,9 +319,8 @@ Partial Public Class frmCostControl
                             sTemp = dvTemp(0)("Description").ToString & Space(100) & dvTemp(0)("Nr").ToString
                         End If
 
-                        ' This is an implicit string-to-Integer conversion. A non-numeric Phase
-                        ' throws and ends the loop, and the rows already added stay in the grid.
-                        iData = .Item("Phase").ToString
+                        ' As with PerformanceType, an empty Phase or Category is looked up as Nr 0.
+                        iData = Val(.Item("Phase").ToString)
                         sSql = "SELECT * FROM Phase Where Nr=" & CType(iData, String) & ""
                         dvTemp = Nothing
                         dvTemp = New System.Data.DataView
@@ -325,7 +329,7 @@ Partial Public Class frmCostControl
                             sTempCode = dvTemp(0)("Description").ToString & Space(100) & dvTemp(0)("Nr").ToString
                         End If
 
-                        iData = .Item("Category").ToString
+                        iData = Val(.Item("Category").ToString)
                         sSql = "SELECT * FROM Category Where Nr=" & CType(iData, String) & ""
                         dvTemp = Nothing
                         dvTemp = New System.Data.DataView
@@ -334,23 +338,23 @@ Partial Public Class frmCostControl
                             sError = dvTemp(0)("Description").ToString & Space(100) & dvTemp(0)("Nr").ToString
                         End If
 
-                        dRate = .Item("Rate").ToString
+                        dRate = If(IsDBNull(.Item("Rate")), 0, .Item("Rate"))
                         ' "#,##0.00" groups thousands, e.g. 1234.5 becomes "1,234.50" in an
                         ' English culture.
                         sRate = dRate.ToString("#,##0.00")
-                        dRate = .Item("FixedCost").ToString
+                        dRate = If(IsDBNull(.Item("FixedCost")), 0, .Item("FixedCost"))
                         sFixed = dRate.ToString("#,##0.00")
-                        dRate = .Item("Effort").ToString
+                        dRate = If(IsDBNull(.Item("Effort")), 0, .Item("Effort"))
                         ' Effort has no grouping, e.g. 1234.5 becomes "1234.50".
                         sEffort = dRate.ToString("##0.00")
 
-                        dRate = .Item("Total").ToString
+                        dRate = If(IsDBNull(.Item("Total")), 0, .Item("Total"))
                         sTotal = dRate.ToString("#,###0.00")
 
-                        dRate = .Item("ISValue").ToString
+                        dRate = If(IsDBNull(.Item("ISValue")), 0, .Item("ISValue"))
                         sISvalue = dRate.ToString("#,###0.00")
 
-                        dRate = .Item("Difference").ToString
+                        dRate = If(IsDBNull(.Item("Difference")), 0, .Item("Difference"))
                         sDifference = dRate.ToString("#,###0.00")
                         ' The array order must match the grid column order: Nr, employee,
                         ' performance type, rate, effort, fixed cost, total, actual value,

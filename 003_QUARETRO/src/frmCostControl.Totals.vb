@@ -232,6 +232,8 @@ Partial Public Class frmCostControl
             End If
 
         Catch ex As Exception
+            ' A failed edit must not leave the combo handler shut off.
+            bGrd = False
         Finally
 
         End Try
@@ -489,6 +491,8 @@ Partial Public Class frmCostControl
                 bCbo = False
             End If
         Catch ex As Exception
+            ' A failed change must not leave the grid handler shut off.
+            bCbo = False
         End Try
     End Sub
 

@@ -325,6 +325,8 @@ Public Class frmGantt
         Try
             If bAdd Then
                 bChanged = True
+                ' Only an Nr that this Save2Table reads back may be stamped on the new task.
+                nNewNr = 0
                 SaveGrdUpdate()
                 Save2Table()
 
@@ -1003,12 +1005,13 @@ Public Class frmGantt
                     ReDim Preserve arrField(nField)
                     arrField(nField).Name = "Category"
                     ' Category and Phase are taken from this form's filters, not from the task.
-                    ' Blank text or index 0 writes 0.
+                    ' With blank text or index 0 (all) the column is left out, so the task keeps
+                    ' its own.
                     If Trim(cbo1.Text) <> "" And cbo1.SelectedIndex <> 0 Then
                         sPreInfo = Get100Code(Trim(cbo1.Text))
                         arrField(nField).Value = Val(Trim(sPreInfo))
                     Else
-                        arrField(nField).Value = 0
+                        arrField(nField).Name = ""
                     End If
                     arrField(nField).Validate = False
                     arrField(nField).bNum = False
@@ -1023,7 +1026,7 @@ Public Class frmGantt
                         sPreInfo = Get100Code(Trim(cbo0.Text))
                         arrField(nField).Value = Val(Trim(sPreInfo))
                     Else
-                        arrField(nField).Value = 0
+                        arrField(nField).Name = ""
                     End If
                     arrField(nField).Validate = False
                     arrField(nField).bNum = False
@@ -1032,7 +1035,7 @@ Public Class frmGantt
 
                     '------------'
                     ' ADD AND/or UPDATE to tables here'
-                    iValue = grd.Item(6, i).Value
+                    iValue = Val(grd.Item(6, i).Value)
                     '--------------
                     'UPDATE
 
@@ -1303,12 +1306,15 @@ Public Class frmGantt
                                         End If
                                     End If
                                 Next j
+                            Else
+                                ' The table's own Nr list, such as "1,2", is kept as it is.
+                                sPreInfo1 = sPreInfo
                             End If
                         Else
                             sPreInfo1 = "0"
                         End If
                     End If
-                    arrField(nField).Value = Val(Trim(sPreInfo1))
+                    arrField(nField).Value = "'" & Trim(sPreInfo1) & "'"
                     arrField(nField).Validate = False
                     arrField(nField).bNum = False
                     arrField(nField).Label = Nothing
@@ -1352,7 +1358,7 @@ Public Class frmGantt
                         sPreInfo = Get100Code(Trim(cbo1.Text))
                         arrField(nField).Value = Val(Trim(sPreInfo))
                     Else
-                        arrField(nField).Value = 0
+                        arrField(nField).Name = ""
                     End If
                     arrField(nField).Validate = False
                     arrField(nField).bNum = False
@@ -1367,7 +1373,7 @@ Public Class frmGantt
                         sPreInfo = Get100Code(Trim(cbo0.Text))
                         arrField(nField).Value = Val(Trim(sPreInfo))
                     Else
-                        arrField(nField).Value = 0
+                        arrField(nField).Name = ""
                     End If
                     arrField(nField).Validate = False
                     arrField(nField).bNum = False
@@ -1898,8 +1904,8 @@ Public Class frmGantt
     End Sub
 
     ''' <summary>
-    ''' Every task whose Nr is still blank gets nNewNr, the last Nr Save2Table read back. If more
-    ''' than one task lacks an Nr, they all get the same value.
+    ''' Every task whose Nr is still blank gets nNewNr, the Nr that the add's Save2Table read back
+    ''' (0 when it read none). If more than one task lacks an Nr, they all get the same value.
     ''' </summary>
     Private Sub UpdateGantt1_Nr()
         Dim sNr As String

@@ -28,8 +28,8 @@ Public Class frmMeetingProtocol
       Case "cmd0"
         Me.Close()
       Case "cmd1"
-        SaveData(True)
-        Me.Close()
+        ' When the save fails the window stays open with the edits.
+        If SaveData(True) Then Me.Close()
       Case "cmd2"
         Try 'printing
           SaveData(False)
@@ -171,7 +171,7 @@ Public Class frmMeetingProtocol
     End Try
   End Sub
   
-  Private Sub SaveData(ByVal bShow As Boolean)
+  Private Function SaveData(ByVal bShow As Boolean) As Boolean
     Dim dvSearch As DataView
     Dim bverr As Boolean
     Dim bMissingField As Boolean
@@ -249,6 +249,7 @@ Public Class frmMeetingProtocol
       sSQL &= "WHERE (([" & m_sTable & "].[Nr]=" & CStr(Val(Trim(CStr(txt0.Tag)))) & ")) "
 
       If BLLDF.UpdateDataWithValidation(1, arrField, m_sTable, arrWhere, sSQL) = True Then
+        SaveData = True
         If bShow Then
           sMessage = ShowMessage(385)
           MsgBox(sMessage, MsgBoxStyle.Information, Me.Text)
@@ -275,28 +276,35 @@ Public Class frmMeetingProtocol
             sMessage = ShowMessage(192)
           End If
           MsgBox(sMessage, MsgBoxStyle.Exclamation, Me.Text)
+        Else
+          ' No field is at fault: the database refused the update.
+          MsgBox(Err.Description, MsgBoxStyle.Exclamation, Me.Text)
         End If
       End If
     Else
-      BLLDF.AddData(1, arrField, m_sTable)
-      ' After the insert, the highest Nr is taken as the new row. It is stored in txt0.Tag so the
-      ' next save updates this row instead of adding another.
-      sSQL = "SELECT TOP 1 [Protocol].Nr FROM [Protocol] ORDER BY [Protocol].Nr DESC;"
-      sNr = String.Empty
-      dvSearch = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
-      If dvSearch.Count <> 0 Then
-        With dvSearch(0)
-          sTmp = .Item("Nr").ToString
-          txt0.Tag = sTmp
-        End With
+      If BLLDF.AddData(1, arrField, m_sTable) Then
+        SaveData = True
+        ' After the insert, the highest Nr is taken as the new row. It is stored in txt0.Tag so the
+        ' next save updates this row instead of adding another.
+        sSQL = "SELECT TOP 1 [Protocol].Nr FROM [Protocol] ORDER BY [Protocol].Nr DESC;"
+        sNr = String.Empty
+        dvSearch = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
+        If dvSearch.Count <> 0 Then
+          With dvSearch(0)
+            sTmp = .Item("Nr").ToString
+            txt0.Tag = sTmp
+          End With
+        End If
+        dvSearch = Nothing
+      Else
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, Me.Text)
       End If
-      dvSearch = Nothing
     End If
     ' Both arrays are emptied so the next routine that builds them does not inherit these entries.
     ReDim arrField(-1)
     ReDim arrWhere(-1)
     UpdateParticipantProtocol()
-  End Sub
+  End Function
 
   Private Sub frmMeetingPortocol_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Call ShowLabels(Me)

@@ -16,7 +16,7 @@ Partial Public Class frmOpenItem
     ''' <summary>
     ''' Builds the list query. bFlag True selects every column of the table; otherwise a fixed
     ''' column list is used. Both take the same joins. nTemp is the meeting number used when sNumOI is set. If any
-    ''' step throws, the text built up to that point is returned.
+    ''' step throws, the error is shown and an empty text is returned.
     ''' </summary>
     Private Function CreateSQL2(ByVal bFlag As Boolean, ByVal nTemp As Integer) As String
         'Creates the SQL statement
@@ -402,6 +402,8 @@ Partial Public Class frmOpenItem
             End Select
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Text)
+            sSql = String.Empty
         Finally
             ' The sort is reset after every build; each call reads the saved setting again.
             m_nSort = Nothing

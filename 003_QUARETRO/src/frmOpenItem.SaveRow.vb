@@ -7,8 +7,8 @@ Partial Public Class frmOpenItem
 
     ''' <summary>
     ''' Saves grid row nRow. A row whose Nr cell is set and non-empty is updated by Nr. Any other
-    ''' row is inserted with the next OpenItem number. bSaved is False when the title is missing and
-    ''' True once a write has been attempted.
+    ''' row is inserted with the next OpenItem number. bSaved is False when the title is missing or
+    ''' a step fails, and True once a write has been attempted.
     ''' </summary>
     Private Sub SaveDataRow(ByVal nRow As Integer)
         Dim sMsg As String, sKey As String
@@ -48,9 +48,9 @@ Partial Public Class frmOpenItem
             nCount = nCount + 1
             ReDim Preserve arrField(nCount)
             arrField(nCount).Name = "Responsible"
-            ' An empty InitialsNr cell stores 0 as the responsible person.
+            ' An empty or null InitialsNr cell stores 0 as the responsible person.
             If Not IsNothing(grd("InitialsNr", nRow).Value) Then
-                arrField(nCount).Value = CInt(F.CheckForQuote(Trim(grd("InitialsNr", nRow).Value.ToString)))
+                arrField(nCount).Value = Val(F.CheckForQuote(Trim(grd("InitialsNr", nRow).Value.ToString)))
             Else
 
                 arrField(nCount).Value = 0
@@ -64,9 +64,10 @@ Partial Public Class frmOpenItem
             nCount = nCount + 1
             ReDim Preserve arrField(nCount)
             arrField(nCount).Name = "Requestor"
-            ' A new row (no Nr) defaults the requestor to the logged-in employee. An existing row
-            ' stores 0 instead. In both cases the first combo entry counts as no selection.
-            If IsNothing(grd("Nr", nRow).Value) Then
+            ' A new row (no Nr, or an empty one) defaults the requestor to the logged-in employee.
+            ' An existing row stores 0 instead. In both cases the first combo entry counts as no
+            ' selection.
+            If IsNothing(grd("Nr", nRow).Value) OrElse grd("Nr", nRow).Value.ToString = "" Then
                 If cbo10.Text <> "" And cbo10.SelectedIndex <> 0 Then
                     ' The combo text holds the display name and the code separated by exactly 100
                     ' spaces, so arrTemp(1) is the code. For example, "Name" & Space(100) & "12"
@@ -255,9 +256,10 @@ Partial Public Class frmOpenItem
             arrField(nCount).Textbox = txt0 'Field Value
 
 
-            ' The OpenItem number is assigned only to new rows. It is the highest existing value
-            ' plus one, so a top value of 41 gives 42, and the first item gets 1.
-            If IsNothing(grd("Nr", nRow).Value) Then
+            ' The OpenItem number is assigned only to new rows, whose Nr is missing or empty. It is
+            ' the highest existing value plus one, so a top value of 41 gives 42, and the first
+            ' item gets 1.
+            If IsNothing(grd("Nr", nRow).Value) OrElse grd("Nr", nRow).Value.ToString = "" Then
                 'Open Item
                 nCount = nCount + 1
                 ReDim Preserve arrField(nCount)
@@ -371,7 +373,8 @@ Partial Public Class frmOpenItem
             bSaved = True
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Text)
+            bSaved = False
         End Try
 
     End Sub

@@ -39,14 +39,14 @@ Partial Public Class frmResult
             grd.Item("OI Number", lRow).Value = sNr
 
             grd.Rows.Item(lRow).Selected = True
-            ' Index 4 needs at least five selected cells; any exception here is swallowed with the
+            ' Index 4 needs at least five selected cells; any exception here is reported with the
             ' rest.
             grd.SelectedCells.Item(4).Selected = True
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Text)
         Finally
-            ' Runs even after a swallowed exception, so the wait cursor is always cleared.
+            ' Runs even after an exception, so the wait cursor is always cleared.
             Cursor = Cursors.Default
         End Try
 
@@ -119,7 +119,8 @@ Partial Public Class frmResult
                 sDueDate = ""
             End If
 
-            ' A DBNull in the Documents cell throws here, and nothing is created.
+            ' A DBNull in the Documents cell throws here, nothing is created, and CreateOIs reports
+            ' the error.
             bCreateDocuments = CType(grd.Item("Documents", grd.CurrentRow.Index).Value, Boolean)
 
             ' The open item is added first, then documents, then the flag; if an earlier step
@@ -141,7 +142,8 @@ Partial Public Class frmResult
             saveOINumber(CInt(sNr), CInt(ShowOINum(CLng(sNr))))
 
         Catch ex As Exception
-
+            ' CreateOIs reports the failure instead of its success message.
+            Throw
         End Try
 
     End Sub

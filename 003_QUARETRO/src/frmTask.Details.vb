@@ -64,7 +64,10 @@ Partial Public Class frmTask
                 nIndex = -1
             End If
         Catch eBftc1 As Exception
-            '*** Do not clean up.
+            MsgBox(eBftc1.Message, MsgBoxStyle.Exclamation, Me.Text)
+            ' The row is no longer pending, so the next selection change does not save it again.
+            bChanged = False
+            nIndex = -1
         Finally
 
             '*** Details are not so important. They can wait.

@@ -173,8 +173,9 @@ Module modDataExclussion
         sSQL = "SELECT [MLB003].* FROM [MLB003] WHERE (([UserPModNr]=" & lModuleID & ")) "
         sSQL += "AND (([UserPNr]=" & lUser & ")) "
 
-        ' The user's level comes from connection 1 and the process needs from connection 0.
-        DV = BLLDF.ExecuteDataTable(1, sSQL).DefaultView
+        ' The user's level comes from connection 2, as at login, and the process needs from
+        ' connection 0.
+        DV = BLLDF.ExecuteDataTable(2, sSQL).DefaultView
 
         If DV.Count() > 0 Then
             lUserModuleAccessRigth = Val(DV(0)("UserPAccess").ToString)

@@ -13,19 +13,20 @@ Module modMail
         Dim sSendersWithError As String = String.Empty
         Dim iCounter As Short = 0
         ' An exception outside the inner Try, such as a bad address, a missing attachment or a
-        ' non-numeric port, ends the loop. It also skips the error report below.
+        ' non-numeric port, ends the loop. The Catch then reports the address in hand as failed.
         Try
 
             For Each to_Address As String In strTo
 
+                ' Set before the message is built so that the Catches below record the address
+                ' that failed.
+                sSendersWithError = to_Address
                 Using message As New MailMessage(New MailAddress(strFrom.Trim), New MailAddress(to_Address))
                 message.BodyEncoding = System.Text.Encoding.Default
                 message.Subject = strSubject.Trim
                 message.Body = strMessage.Trim & vbCrLf
                 message.Priority = MailPriority.High
                 message.IsBodyHtml = False
-                ' Set before sending so that the Catch below records the address that failed.
-                sSendersWithError = to_Address
                 Dim sMailAddress As String = String.Empty
                 sMailAddress = GetCTF("MCCto", "")
                 If Not sMailAddress = "" Then
@@ -100,7 +101,13 @@ Module modMail
                 frmMeetingProtocol.sEmailErrorPro = sErrorAddress
             End If
         Catch ex As Exception
-
+            If iCounter > 0 Then sErrorAddress = sErrorAddress & ", "
+            sErrorAddress = sErrorAddress & sSendersWithError
+            If frmMeetingI.bInvitation Then
+                frmMeetingI.sEmailError = sErrorAddress
+            Else
+                frmMeetingProtocol.sEmailErrorPro = sErrorAddress
+            End If
         End Try
     End Sub
 

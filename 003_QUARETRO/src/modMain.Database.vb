@@ -124,6 +124,8 @@ Partial Module modMain
                 b_Table = CheckCompanyTables(30)
                 If b_Table = False Then
                     sError = ShowMessage(522, sCatalog, "100100", "Invalid Catalog setup")
+                    ' The rejected catalog gives the connection back to the company still in use.
+                    BLLDF.InitDB(1, Factory, g_sServer, g_sCompanyCatalog, g_sLoginName, g_sPassword, g_bWindowsAuthentication)
                 End If
             End If
         End If
@@ -192,6 +194,8 @@ Partial Module modMain
                 bTable = CheckCompanyTables(30)
                 If bTable = False Then
                     sError = ShowMessage(522, sWhatProject, "100100", "Invalid Catalog setup") & " -- 4 --"
+                    ' The rejected project gives the connection back to the project still in use.
+                    BLLDF.InitDB(1, Factory, g_sServer, g_sCompanyCatalog, g_sLoginName, g_sPassword, g_bWindowsAuthentication)
                 End If
             End If
         End If

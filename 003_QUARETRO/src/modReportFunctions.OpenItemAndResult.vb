@@ -139,10 +139,13 @@ Partial Module modReportFunctions
             ' Crystal binds DataSet tables to report tables by name, so each TableName must match
             ' the table name used in the report design.
             myTempTable.TableName = "Open Item"
-            ' A failed query is ignored here, and the report is still shown without that table's
-            ' rows.
+            ' Without the rows of this main query there is no report.
             myDataSet.Merge(myTempTable, True, MissingSchemaAction.Add)
         Catch exp As Exception
+            MsgBox(ShowMessage(45), vbOKOnly + vbInformation, g_sAppTitle)
+            myReport.Close()
+            myReport.Dispose()
+            Exit Sub
         Finally
             myTempTable = Nothing
         End Try
@@ -350,9 +353,13 @@ Partial Module modReportFunctions
             myTempTable = BLLDF.ExecuteDataTable(1, sSQL)
             ' The table name must match the table name in the Con06l design for the rows to bind.
             myTempTable.TableName = "Result"
-            ' Query failures are ignored, so the report can appear with no result rows.
+            ' Without the rows of this main query there is no report.
             myDataSet.Merge(myTempTable, True, MissingSchemaAction.Add)
         Catch exp As Exception
+            MsgBox(ShowMessage(45), vbOKOnly + vbInformation, g_sAppTitle)
+            myReport.Close()
+            myReport.Dispose()
+            Exit Sub
         Finally
             myTempTable = Nothing
         End Try

@@ -116,14 +116,18 @@ Partial Module modReportFunctions
 			Exit Sub
 		End Try
 
-		' Load errors are swallowed here and in the blocks below, so the report still runs without
-		' the missing table.
+		' Load errors are swallowed in the blocks below, so the report still runs without the
+		' missing table; without the main one there is no report.
 		Try
 			xSQL = sSQL1
 			myTable = BLLDF.ExecuteDataTable(1, xSQL)
 			myTable.TableName = "Result"
 			myData.Merge(myTable, True, MissingSchemaAction.Add)
 		Catch ex As Exception
+			MsgBox(modLanguage.ShowMessage(45), MsgBoxStyle.Information, modServiceDeclares.g_sAppTitle)
+			XPRep.Close()
+			XPRep.Dispose()
+			Exit Sub
 		Finally
 			myTable = Nothing
 		End Try
@@ -306,6 +310,10 @@ Partial Module modReportFunctions
 			myTable.TableName = "Meeting"
 			myData.Merge(myTable, True, MissingSchemaAction.Add)
 		Catch ex As Exception
+			MsgBox(modLanguage.ShowMessage(45), MsgBoxStyle.Information, modServiceDeclares.g_sAppTitle)
+			XPRep.Close()
+			XPRep.Dispose()
+			Exit Sub
 		Finally
 			myTable = Nothing
 		End Try

@@ -318,10 +318,15 @@ Partial Module modReportFunctions
             sSQL = sSQL1
             dt = BLLDF.ExecuteDataTable(1, sSQL)
             dt.TableName = "Open Item"
-            ' Each table load below has its own Try. A failed query is skipped silently, and the
-            ' report then runs without that table's rows.
+            ' Each table load below has its own Try. A failed query there is skipped silently, and
+            ' the report then runs without that table's rows; without this main one there is no
+            ' report.
             ds.Merge(dt, True, MissingSchemaAction.Add)
         Catch ex As Exception
+            MsgBox(ShowMessage(45), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, g_sAppTitle)
+            rpt.Close()
+            rpt.Dispose()
+            Exit Sub
         Finally
             dt = Nothing
         End Try
