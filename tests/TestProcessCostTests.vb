@@ -459,6 +459,11 @@ Public Class TestProcessCostTests
         cc.cbo1.SelectedIndex = Item(cc.cbo1, "1")
         cc.grd.Item(7, 0).Value = "150"
         Assert.Equal("50.00", cc.txt5.Text)
+        ' An effort that is no number is not saved, and the user is told.
+        cc.txt1.Text = "abc"
+        Run(cc, "txt1_KeyDown", cc.txt1, New KeyEventArgs(Keys.A))
+        Assert.Equal(1, AnswerYes(Sub() Run(cc, "txt1_Leave", cc.txt1, EventArgs.Empty)))
+        Assert.Equal("2", Rows("SELECT Effort FROM CostControl").Rows(0)(0).ToString)
     End Sub
 
     <Fact>

@@ -77,8 +77,8 @@ Partial Public Class frmCostControl
             arrField(i).Name = "Effort"
             If Trim(txt1.Text) <> "" Then
 
-                ' CType throws on text that is not a number in the current culture; the empty
-                ' Catch then ends SaveData and nothing is saved.
+                ' CType throws on text that is not a number in the current culture; the Catch
+                ' then shows the error and ends SaveData, and nothing is saved.
                 dEffort = CType(txt1.Text, Double)
 
                 ' The number is rounded to two decimals in the current culture, e.g. 2.456 gives
