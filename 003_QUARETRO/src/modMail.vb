@@ -93,16 +93,12 @@ Module modMail
                 End Try
                 End Using
             Next to_Address
-            ' The failure list goes to the invitation form or the minutes form, depending on
-            ' bInvitation. An empty string means every send succeeded.
-            If frmMeetingI.bInvitation Then
-                frmMeetingI.sEmailError = sErrorAddress
-            Else
-                frmMeetingProtocol.sEmailErrorPro = sErrorAddress
-            End If
         Catch ex As Exception
             If iCounter > 0 Then sErrorAddress = sErrorAddress & ", "
             sErrorAddress = sErrorAddress & sSendersWithError
+        Finally
+            ' The failure list goes to the invitation form or the minutes form, depending on
+            ' bInvitation. An empty string means every send succeeded.
             If frmMeetingI.bInvitation Then
                 frmMeetingI.sEmailError = sErrorAddress
             Else
