@@ -1050,7 +1050,7 @@ Public Class frmGantt
                             ReDim Preserve arrWhere(nField)
                             arrWhere(nField).Name = "Nr"
                             arrWhere(nField).Value = " = " & CInt(Val(iValue))
-                            BLLDF.UpdateDataWithValidation(1, arrField, m_sTable, arrWhere, sInfo)
+                            If Not BLLDF.UpdateDataWithValidation(1, arrField, m_sTable, arrWhere, sInfo) Then Throw New Exception(Err.Description)
                         Else
                             If bExists = False Then
                                 bExists = True
@@ -1106,7 +1106,7 @@ Public Class frmGantt
                                 arrField(nField).Label = Nothing
                                 arrField(nField).Textbox = Nothing
 
-                                BLLDF.AddData(1, arrField, m_sTable)
+                                If Not BLLDF.AddData(1, arrField, m_sTable) Then Throw New Exception(Err.Description)
 
                                 'Need to get nNR from Reloaded return to put into grd and Gantt1
                                 sInfo = "SELECT * FROM Task ORDER BY Nr Desc"
@@ -1182,7 +1182,7 @@ Public Class frmGantt
                             arrField(nField).Label = Nothing
                             arrField(nField).Textbox = Nothing
 
-                            BLLDF.AddData(1, arrField, m_sTable)
+                            If Not BLLDF.AddData(1, arrField, m_sTable) Then Throw New Exception(Err.Description)
 
                             'Need to get nNR from Reloaded return to put into grd and Gantt1
                             sInfo = "SELECT * FROM Task ORDER BY Nr Desc"
@@ -1200,6 +1200,7 @@ Public Class frmGantt
                 Next
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
     End Sub
 

@@ -87,6 +87,7 @@ Partial Public Class frmResult
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
     End Sub
 #End Region

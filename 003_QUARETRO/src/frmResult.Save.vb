@@ -426,8 +426,8 @@ Partial Public Class frmResult
 
         'Add a new record -or update existing record
         ubWhere = 0
-        ' A non-empty Nr means update. Otherwise the record is added with no validation, no
-        ' message and no grid refresh, and bChanged is left as it was.
+        ' A non-empty Nr means update. Otherwise the record is added with no validation and no
+        ' grid refresh, a failed insert shows its error, and bChanged is left as it was.
         If Not IsNothing(grd("Nr", nRowIndex).Value) Then
             If grd("Nr", nRowIndex).Value.ToString <> "" Then
                 ReDim Preserve arrWhere(ubWhere)
@@ -527,15 +527,17 @@ Partial Public Class frmResult
                             sMsg = ShowMessage(192)
                         End If
                         MsgBox(sMsg, vbExclamation + vbOKOnly, Me.Text)
+                    ElseIf Err.Number <> 0 Then
+                        MsgBox(Err.Description, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, Me.Text)
                     End If
                 End If
             Else
                 'add record
-                BLLDF.AddData(1, arrField, m_sTable)
+                If Not BLLDF.AddData(1, arrField, m_sTable) Then MsgBox(Err.Description, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, Me.Text)
             End If
         Else
             'add record
-            BLLDF.AddData(1, arrField, m_sTable)
+            If Not BLLDF.AddData(1, arrField, m_sTable) Then MsgBox(Err.Description, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, Me.Text)
         End If
 
         ' Both arrays are cleared so the next call starts empty.
